@@ -1,0 +1,7 @@
+Imports System.Math
+Imports System.Drawing.Printing
+
+Partial Public Class Form1
+    Inherits System.Windows.Forms.Form
+
+End Class

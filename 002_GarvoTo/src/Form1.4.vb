@@ -1,0 +1,5 @@
+Partial Public Class Form1
+    Inherits System.Windows.Forms.Form
+
+
+End Class

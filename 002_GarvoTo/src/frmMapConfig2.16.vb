@@ -1,0 +1,337 @@
+Option Compare Text
+
+Partial Public Class frmMapConfig2
+    Inherits System.Windows.Forms.Form
+
+    Private Sub C_comboRZlayer_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles C_comboRZlayer.SelectedIndexChanged
+        If m_isInit Then
+            Return
+        End If
+
+        Dim tableFile As String
+
+        Cursor = Cursors.WaitCursor
+        C_comboRZfield.Items.Clear()
+        C_txtRZ.Text = ""
+        Dim da As New Odbc.OdbcDataAdapter
+        Dim ds As New DataSet
+        On Error Resume Next
+        Dim i As Integer
+        If Not C_comboRZlayer.SelectedItem = "NONE" Then
+            tableFile = callingForm.readGis(g_ProjectPath & callingForm.comboOpenMap.SelectedItem & ".gis", "#LAY_" & C_comboRZlayer.SelectedItem & "_DATA")
+            tableFile = tableFile.Replace("DATA ", "")
+            Dim xPath As String = g_DataPath
+            Dim ConnectionString As String
+
+            ConnectionString = "Provider=MSDASQL/SQLServer ODBC;Driver={Microsoft Visual FoxPro Driver};SourceType=DBF;SourceDB=" & xPath & ";InternetTimeout=300000;Transact Updates=False"
+            Dim SQLcmd As String
+            SQLcmd = "select * from " & tableFile & ".dbf"
+            da = New Odbc.OdbcDataAdapter(SQLcmd, ConnectionString)
+            da.Fill(ds)
+            For i = 0 To ds.Tables(0).Columns.Count - 1
+                C_comboRZfield.Items.Add(UCase(ds.Tables(0).Columns(i).Caption.ToString))
+            Next i
+            C_comboRZfield.Enabled = True
+            da.Dispose()
+            ds.Dispose()
+            ' if selected NONE for layer then reset the layer entry in gis file
+        Else
+            Dim filename As String = g_ProjectPath & callingForm.comboOpenMap.SelectedItem & ".gis"
+            Dim filename2 As String = g_ProjectPath & callingForm.comboOpenMap.SelectedItem & "_tmp.gis"
+            If Not System.IO.File.Exists(filename) Then
+                MsgBox(filename & " not found")
+                Cursor = Nothing
+                Return
+            End If
+            If System.IO.File.Exists(filename2) Then
+                System.IO.File.Delete(filename2)
+            End If
+            Dim inFile As IO.FileStream = System.IO.File.OpenRead(filename)
+            Dim outFile As IO.FileStream = System.IO.File.OpenWrite(filename2)
+            Dim inReader As New IO.StreamReader(inFile)
+            Dim outWriter As New IO.StreamWriter(outFile)
+            Dim inData, outData As String
+            Dim i2 As Long
+            Do Until inData = "#END_MAIN"
+                outData = inReader.ReadLine
+                inData = DeCrypt(outData, "skywalker")
+                If inData = "#BROW_RZ_LAY" Then
+                    'write RZ layer just found  to new .gis
+                    outWriter.Write(outData)
+                    outWriter.WriteLine()
+                    outData = Crypt("#NONE", "skywalker")
+                    outWriter.Write(outData)
+                    outWriter.WriteLine()
+                    'skip RZ layer name to new
+                    outData = inReader.ReadLine
+                Else
+                    'write to new AS IS
+                    outWriter.Write(outData)
+                    outWriter.WriteLine()
+                End If
+                i2 = i2 + 1
+                If i2 > 500000 Then
+                    MsgBox("500000 line limit reached")
+                    Exit Do
+                End If
+            Loop
+            inReader.Close()
+            outWriter.Close()
+            System.IO.File.Delete(filename)
+            System.IO.File.Move(filename2, filename)
+            callingForm.comboOpenMap.SelectedItem = Nothing
+            callingForm.comboOpenMap.SelectedItem = m_Map
+            callingForm.lstZoom2.DataBindings.Clear()
+            callingForm.lstZoom2.DataSource = Nothing
+            callingForm.lstZoom2.Items.Clear()
+            callingForm.lstZoom2.Refresh()
+            C_comboRZfield.Items.Clear()
+            C_comboRZfield.Enabled = False
+        End If
+        Cursor = Nothing
+
+    End Sub
+
+    Private Sub C_comboRZfield_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles C_comboRZfield.SelectedIndexChanged
+        If m_isInit Then
+            Return
+        End If
+    End Sub
+
+    Private Sub C_radioFULL_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles C_radioFULL.CheckedChanged
+        If m_isInit Then
+            Return
+        End If
+        If C_radioFULL.Checked = True Then
+            C_comboFullScreenSelect.Enabled = True
+            C_comboTiledSelect.Enabled = False
+            C_btnColor.Enabled = False
+        End If
+        If Not C_comboFullScreenSelect.SelectedItem = Nothing Then
+            Cursor = Cursors.WaitCursor
+            Dim filestream As IO.FileStream
+            Dim streamwriter As IO.StreamWriter
+
+            m_strBackgroundDir = g_BackgroundPath & "Full\"
+            m_strBackgroundType = "full"
+            m_strBackground = C_comboFullScreenSelect.SelectedItem
+            callingForm.BackgroundImage = Image.FromFile(m_strBackgroundDir & m_strBackground)
+            Dim resizedimage2 As New Bitmap(callingForm.BackgroundImage, callingForm.Width, callingForm.Height)
+            callingForm.BackgroundImage = resizedimage2
+            If System.IO.File.Exists(g_ConfigPath) Then
+                System.IO.File.Delete(g_ConfigPath)
+            End If
+            filestream = System.IO.File.OpenWrite(g_ConfigPath)
+            streamwriter = New System.IO.StreamWriter(filestream)
+
+            streamwriter.Write(Crypt("C:\", "skywalker"))
+            streamwriter.WriteLine()
+            streamwriter.Write(Crypt("Program Files\Synelia\MunicipalGIS", "skywalker"))
+            streamwriter.WriteLine()
+            streamwriter.Write(Crypt("..", "skywalker"))
+            streamwriter.WriteLine()
+            streamwriter.Write(Crypt("\Maps\", "skywalker"))
+            streamwriter.WriteLine()
+            streamwriter.Write(Crypt("\Data\", "skywalker"))
+            streamwriter.WriteLine()
+            streamwriter.Write(Crypt(m_strBackgroundDir, "skywalker"))
+            streamwriter.WriteLine()
+            streamwriter.Write(Crypt(m_strBackground, "skywalker"))
+            streamwriter.WriteLine()
+            streamwriter.Write(Crypt(m_strBackgroundType, "skywalker"))
+            streamwriter.WriteLine()
+            streamwriter.Write(Crypt(m_strBackgroundColor, "skywalker"))
+            streamwriter.WriteLine()
+            streamwriter.Write(Crypt(m_strDefaultMap, "skywalker"))
+            streamwriter.WriteLine()
+            streamwriter.Write(Crypt(m_strBrowserTitle, "skywalker"))
+            streamwriter.WriteLine()
+            streamwriter.Write(Crypt(m_strStreetZoomLayerName, "skywalker"))
+            streamwriter.WriteLine()
+            streamwriter.Write(Crypt(m_strStreetZoomStreetFieldName, "skywalker"))
+            streamwriter.WriteLine()
+            streamwriter.Write(Crypt(m_strStreetZoomAddressFieldName, "skywalker"))
+            streamwriter.WriteLine()
+            streamwriter.Write(Crypt(m_strZoomLayerName, "skywalker"))
+            streamwriter.WriteLine()
+            streamwriter.Write(Crypt(m_strZoomFieldName, "skywalker"))
+            streamwriter.WriteLine()
+            streamwriter.Write(Crypt("\Utilities\bin\engine.exe", "skywalker"))
+            streamwriter.WriteLine()
+            streamwriter.Write(Crypt("\Temp\", "skywalker"))
+            streamwriter.WriteLine()
+            streamwriter.Write(Crypt("\Logo\", "skywalker"))
+            streamwriter.WriteLine()
+            streamwriter.Write(Crypt(m_strTextColor, "skywalker"))
+            streamwriter.WriteLine()
+            streamwriter.Write(Crypt(m_strListBoxColor, "skywalker"))
+            streamwriter.WriteLine()
+            streamwriter.Write(Crypt(m_strListBoxText, "skywalker"))
+            streamwriter.WriteLine()
+            streamwriter.Write(Crypt(m_strBlockConfigure, "skywalker"))
+            streamwriter.WriteLine()
+            streamwriter.Write(Crypt(m_strPasswordProtect, "skywalker"))
+            streamwriter.WriteLine()
+            streamwriter.Write(Crypt(m_strPassword, "skywalker"))
+            streamwriter.WriteLine()
+            streamwriter.Write(Crypt(m_strDisplayText1, "skywalker"))
+            streamwriter.WriteLine()
+            streamwriter.Write(Crypt(m_strDisplayText2, "skywalker"))
+            streamwriter.WriteLine()
+            streamwriter.Write(Crypt(m_strDisplayText3, "skywalker"))
+            streamwriter.WriteLine()
+            streamwriter.Write(Crypt(m_strHyperlinkLayer, "skywalker"))
+            streamwriter.WriteLine()
+            streamwriter.Write(Crypt(m_strHyperlinkField, "skywalker"))
+            streamwriter.WriteLine()
+            streamwriter.Write(Crypt(g_PMB_strKioskMode, "skywalker"))
+            streamwriter.WriteLine()
+            streamwriter.Write(Crypt(g_PMB_strAllowPrinting, "skywalker"))
+            streamwriter.WriteLine()
+            streamwriter.Write(Crypt(g_PMB_strHideOpenMap, "skywalker"))
+            streamwriter.WriteLine()
+            streamwriter.Write(Crypt(g_PMB_strHideExport, "skywalker"))
+            streamwriter.WriteLine()
+            streamwriter.Write(Crypt(g_PMB_strHidePlugins, "skywalker"))
+            streamwriter.WriteLine()
+            streamwriter.Write(Crypt(g_PMB_strShutdownOnClose, "skywalker"))
+            streamwriter.WriteLine()
+            streamwriter.Write(Crypt(g_PMB_strPrintPrice, "skywalker"))
+            streamwriter.WriteLine()
+            streamwriter.Write(Crypt(g_PMB_strPrintMessage, "skywalker"))
+            streamwriter.WriteLine()
+            streamwriter.Write(Crypt(g_strNetworkMapDir, "skywalker"))
+            streamwriter.WriteLine()
+            streamwriter.Write(Crypt(g_PMB_strPrintInfo, "skywalker"))
+            streamwriter.WriteLine()
+            streamwriter.Close()
+            Cursor = Nothing
+
+        End If
+    End Sub
+
+    Private Sub C_radioTILED_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles C_radioTILED.CheckedChanged
+        If m_isInit Then
+            Return
+        End If
+        If C_radioTILED.Checked = True Then
+            C_comboFullScreenSelect.Enabled = False
+            C_comboTiledSelect.Enabled = True
+            C_btnColor.Enabled = False
+        End If
+        If Not C_comboTiledSelect.SelectedItem = Nothing Then
+            Cursor = Cursors.WaitCursor
+            Dim filestream As IO.FileStream
+            Dim streamwriter As IO.StreamWriter
+
+            m_strBackgroundDir = g_BackgroundPath & "Tile\"
+            m_strBackgroundType = "tiled"
+            m_strBackground = C_comboTiledSelect.SelectedItem
+
+            callingForm.BackgroundImage = Image.FromFile(m_strBackgroundDir & m_strBackground)
+            'dont resize
+            If System.IO.File.Exists(g_ConfigPath) Then
+                System.IO.File.Delete(g_ConfigPath)
+            End If
+            filestream = System.IO.File.OpenWrite(g_ConfigPath)
+            streamwriter = New System.IO.StreamWriter(filestream)
+
+            streamwriter.Write(Crypt("C:\", "skywalker"))
+            streamwriter.WriteLine()
+            streamwriter.Write(Crypt("Program Files\Synelia\MunicipalGIS", "skywalker"))
+            streamwriter.WriteLine()
+            streamwriter.Write(Crypt("..", "skywalker"))
+            streamwriter.WriteLine()
+            streamwriter.Write(Crypt("\Maps\", "skywalker"))
+            streamwriter.WriteLine()
+            streamwriter.Write(Crypt("\Data\", "skywalker"))
+            streamwriter.WriteLine()
+            streamwriter.Write(Crypt(m_strBackgroundDir, "skywalker"))
+            streamwriter.WriteLine()
+            streamwriter.Write(Crypt(m_strBackground, "skywalker"))
+            streamwriter.WriteLine()
+            streamwriter.Write(Crypt(m_strBackgroundType, "skywalker"))
+            streamwriter.WriteLine()
+            streamwriter.Write(Crypt(m_strBackgroundColor, "skywalker"))
+            streamwriter.WriteLine()
+            streamwriter.Write(Crypt(m_strDefaultMap, "skywalker"))
+            streamwriter.WriteLine()
+            streamwriter.Write(Crypt(m_strBrowserTitle, "skywalker"))
+            streamwriter.WriteLine()
+            streamwriter.Write(Crypt(m_strStreetZoomLayerName, "skywalker"))
+            streamwriter.WriteLine()
+            streamwriter.Write(Crypt(m_strStreetZoomStreetFieldName, "skywalker"))
+            streamwriter.WriteLine()
+            streamwriter.Write(Crypt(m_strStreetZoomAddressFieldName, "skywalker"))
+            streamwriter.WriteLine()
+            streamwriter.Write(Crypt(m_strZoomLayerName, "skywalker"))
+            streamwriter.WriteLine()
+            streamwriter.Write(Crypt(m_strZoomFieldName, "skywalker"))
+            streamwriter.WriteLine()
+            streamwriter.Write(Crypt("\Utilities\bin\engine.exe", "skywalker"))
+            streamwriter.WriteLine()
+            streamwriter.Write(Crypt("\Temp\", "skywalker"))
+            streamwriter.WriteLine()
+            streamwriter.Write(Crypt("\Logo\", "skywalker"))
+            streamwriter.WriteLine()
+            streamwriter.Write(Crypt(m_strTextColor, "skywalker"))
+            streamwriter.WriteLine()
+            streamwriter.Write(Crypt(m_strListBoxColor, "skywalker"))
+            streamwriter.WriteLine()
+            streamwriter.Write(Crypt(m_strListBoxText, "skywalker"))
+            streamwriter.WriteLine()
+            streamwriter.Write(Crypt(m_strBlockConfigure, "skywalker"))
+            streamwriter.WriteLine()
+            streamwriter.Write(Crypt(m_strPasswordProtect, "skywalker"))
+            streamwriter.WriteLine()
+            streamwriter.Write(Crypt(m_strPassword, "skywalker"))
+            streamwriter.WriteLine()
+            streamwriter.Write(Crypt(m_strDisplayText1, "skywalker"))
+            streamwriter.WriteLine()
+            streamwriter.Write(Crypt(m_strDisplayText2, "skywalker"))
+            streamwriter.WriteLine()
+            streamwriter.Write(Crypt(m_strDisplayText3, "skywalker"))
+            streamwriter.WriteLine()
+            streamwriter.Write(Crypt(m_strHyperlinkLayer, "skywalker"))
+            streamwriter.WriteLine()
+            streamwriter.Write(Crypt(m_strHyperlinkField, "skywalker"))
+            streamwriter.WriteLine()
+            streamwriter.Write(Crypt(g_PMB_strKioskMode, "skywalker"))
+            streamwriter.WriteLine()
+            streamwriter.Write(Crypt(g_PMB_strAllowPrinting, "skywalker"))
+            streamwriter.WriteLine()
+            streamwriter.Write(Crypt(g_PMB_strHideOpenMap, "skywalker"))
+            streamwriter.WriteLine()
+            streamwriter.Write(Crypt(g_PMB_strHideExport, "skywalker"))
+            streamwriter.WriteLine()
+            streamwriter.Write(Crypt(g_PMB_strHidePlugins, "skywalker"))
+            streamwriter.WriteLine()
+            streamwriter.Write(Crypt(g_PMB_strShutdownOnClose, "skywalker"))
+            streamwriter.WriteLine()
+            streamwriter.Write(Crypt(g_PMB_strPrintPrice, "skywalker"))
+            streamwriter.WriteLine()
+            streamwriter.Write(Crypt(g_PMB_strPrintMessage, "skywalker"))
+            streamwriter.WriteLine()
+            streamwriter.Write(Crypt(g_strNetworkMapDir, "skywalker"))
+            streamwriter.WriteLine()
+            streamwriter.Write(Crypt(g_PMB_strPrintInfo, "skywalker"))
+            streamwriter.WriteLine()
+            streamwriter.Close()
+
+            Cursor = Nothing
+
+        End If
+    End Sub
+
+    Private Sub C_radioCOLOR_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles C_radioCOLOR.CheckedChanged
+        If m_isInit Then
+            Return
+        End If
+        If C_radioCOLOR.Checked = True Then
+            C_comboFullScreenSelect.Enabled = False
+            C_comboTiledSelect.Enabled = False
+            C_btnColor.Enabled = True
+        End If
+    End Sub
+
+End Class
