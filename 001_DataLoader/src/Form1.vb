@@ -25,8 +25,10 @@ Public Class Form1
 
         ' copy files
         Dim sStartDir As String = Application.StartupPath & "\Data\"
-        ' This destination path is fixed, and every target folder below is built from it.
+        ' Every target folder below is built from this destination path.
         Dim sEndDir As String = "C:\Program Files\PelleTro\MunicipalGIS\"
+        ' InstallPath in DataLoader.exe.config, relative to this program's folder, points it elsewhere.
+        If System.Configuration.ConfigurationManager.AppSettings("InstallPath") <> "" Then sEndDir = Application.StartupPath & "\" & System.Configuration.ConfigurationManager.AppSettings("InstallPath")
 
         ' data directories
         Dim putMapsHere As String = sEndDir & "Maps\"

@@ -3,7 +3,6 @@ Option Strict Off
 Option Explicit On
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
-    Const SW_SHOWDEFAULT As Integer = 10
 
     Private Sub PB1_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PB1.MouseMove
         If m_isMapLoaded = False Then Exit Sub

@@ -28,8 +28,6 @@ Partial Public Class Form1
 
 #End Region
 
-    Private Const SW_SHOWDEFAULT As Int32 = &HA
-    Private Const SE_ERR_DDEBUSY As Int32 = 30
 
 #Region "ASF_FastImages"
 

@@ -13,16 +13,7 @@ Imports Microsoft.Win32
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
-    Const SW_SHOWDEFAULT = 10
 
-    <DllImport("user32", _
-    EntryPoint:="ExitWindowsEx", _
-    ExactSpelling:=True, _
-    CharSet:=CharSet.Ansi, _
-    SetLastError:=True)> _
-    Private Shared Function ExitWindowsEx(ByVal dwOptions As Integer, _
-    ByVal dwReserved As Integer) As Integer
-    End Function
 
 
     Public Sub BufferPoly(ByVal myPoints() As Point, ByVal bufferSize As Integer)

@@ -11,9 +11,7 @@ Partial Public Class Form1
 
     'set to true when printing all
 
-    Private Const SW_SHOWDEFAULT As Integer = 10
 
-    Private Const SE_ERR_DDEBUSY As Integer = 30
 
     Private Const SWP_HIDEWINDOW As Integer = &H80
 

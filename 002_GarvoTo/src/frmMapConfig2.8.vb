@@ -7,9 +7,6 @@ Imports ADODB
 Imports System.IO
 Partial Public Class frmMapConfig2
     Inherits System.Windows.Forms.Form
-    Private Const EM_SETREADONLY As Integer = 207
-    Private Declare Ansi Function FindWindowEx Lib "user32.dll" Alias "FindWindowExA" (ByVal hWnd1 As IntPtr, ByVal hWnd2 As Integer, ByVal lpsz1 As String, ByVal lpsz2 As String) As IntPtr
-    Private Declare Ansi Function SendMessage Lib "user32.dll" Alias "SendMessageA" (ByVal hwnd As IntPtr, ByVal wMsg As Integer, ByVal wParam As Boolean, ByVal lParam As Integer) As Integer
 
 
     ''' <summary>

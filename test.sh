@@ -1,0 +1,6 @@
+#!/usr/bin/env bash
+# Builds everything and runs the tests under a virtual display.
+set -euo pipefail
+cd "$(dirname "$0")"
+dotnet build MunicipalGIS.slnx -nologo -v q
+MONO_IOMAP=all xvfb-run -a mono build/tests/xunit.console.exe build/tests/Tests.dll -noshadow
