@@ -512,11 +512,10 @@ Partial Public Class Form1
         'GET ALL LAYERS
         arrLayerFiles = Directory.GetFiles(g_DocumentsPath, "*.*")
 
-        ' Each item is a file name with the documents folder prefix cut off by a case-sensitive
-        ' String.Replace, unlike the VB Replace used for the map lists.
+        ' Each item is a file name without its folder.
         For o1 = 0 To arrLayerFiles.GetLength(0) - 1
 
-            comboLabelType.Items.Add(arrLayerFiles(o1).Replace(g_DocumentsPath, ""))
+            comboLabelType.Items.Add(Path.GetFileName(arrLayerFiles(o1)))
 
         Next o1
 
@@ -585,7 +584,7 @@ Partial Public Class Form1
         ' VB Replace with compare mode 1 matches text case-insensitively, so ".GIS" is stripped as
         ' well as ".gis". For example, "<project>\Parcels.GIS" becomes "Parcels".
         For z3 = 0 To arrLayerFiles.GetLength(0) - 1
-            FILE_NAME = Replace(arrLayerFiles(z3), g_ProjectPath, "", 1, -1, 1)
+            FILE_NAME = Path.GetFileName(arrLayerFiles(z3))
             FILE_NAME = Replace(FILE_NAME, ".gis", "", 1, -1, 1)
 
             comboOpenMap.Items.Add(FILE_NAME)
@@ -600,7 +599,7 @@ Partial Public Class Form1
             arrLayerFiles = Directory.GetFiles(g_strNetworkMapDir, "*.gis")
 
             For q1 = 0 To arrLayerFiles.GetLength(0) - 1
-                strFileName = Replace(arrLayerFiles(q1), g_strNetworkMapDir, "", 1, -1, 1)
+                strFileName = Path.GetFileName(arrLayerFiles(q1))
                 strFileName = Replace(strFileName, ".gis", "", 1, -1, 1)
 
                 comboOpenMap.Items.Add("*" & strFileName)

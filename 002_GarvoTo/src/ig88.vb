@@ -114,7 +114,7 @@ Public Class IG88
         Do While fsMapfile.Read(ByteArray, 0, ByteArray.Length) > 0
             strTemp = strTemp & utfString.GetString(ByteArray, 0, ByteArray.Length)
         Loop
-        strMapLines = Split(strTemp, vbCrLf)
+        strMapLines = Split(Replace(strTemp, vbCrLf, vbLf), vbLf)
         For lngCount = 0 To strMapLines.Length - 1
             strLayerLine = parseMapFileLine(strMapLines(lngCount))
             ' Option Compare Text makes this match case-insensitive and true for any line
