@@ -35,7 +35,7 @@ Public NotInheritable Class TableQuery
     End Function
 
     ' The folder from Data Source (Jet), SourceDB (FoxPro ODBC) or DBQ (dBase ODBC), in this machine's form.
-    Friend Shared Function Folder(ByVal connectionString As String) As String
+    Public Shared Function Folder(ByVal connectionString As String) As String
         For Each m As Match In Regex.Matches(connectionString, "([^=;]+)=(""[^""]*""|[^;]*)")
             Dim key = m.Groups(1).Value.Trim().ToLowerInvariant()
             If key = "data source" OrElse key = "sourcedb" OrElse key = "dbq" Then
