@@ -16,7 +16,7 @@ Namespace Global.System.Data.Odbc
         End Sub
 
         Public Sub Open()
-            Dim dir = ADODB.TableQuery.Folder(ConnectionString)
+            Dim dir As String = ADODB.TableQuery.Folder(ConnectionString)
             If Not IO.Directory.Exists(dir) Then Throw New IO.DirectoryNotFoundException("'" & dir & "' is not a valid path.")
         End Sub
 
@@ -90,7 +90,7 @@ Namespace Global.System.Data.Odbc
 
         ' Adds the query's result to dataSet as the table "Table", as DbDataAdapter.Fill does.
         Public Function Fill(ByVal dataSet As DataSet) As Integer
-            Dim result = SelectCommand.Run()
+            Dim result As DataTable = SelectCommand.Run()
             result.TableName = "Table"
             dataSet.Tables.Add(result)
             Return result.Rows.Count

@@ -9,14 +9,14 @@ Namespace Global.System.Data.OleDb
         ' Adds the recordset's rows, from the current one to the end, to dataTable; columns missing from
         ' it are added, named and typed after the recordset's fields. The recordset stays open at EOF.
         Public Function Fill(ByVal dataTable As DataTable, ByVal ADODBRecordSet As Object) As Integer
-            Dim rs As ADODB.Recordset = ADODBRecordSet
+            Dim rs As ADODB.Recordset = CType(ADODBRecordSet, ADODB.Recordset)
             Dim count As Integer
-            For i = 0 To rs.Fields.Count - 1
+            For i As Integer = 0 To rs.Fields.Count - 1
                 If Not dataTable.Columns.Contains(rs.Fields(i).Name) Then dataTable.Columns.Add(rs.Fields(i).Name, ColumnType(rs.Fields(i).Type))
             Next
             While Not rs.EOF
-                Dim row = dataTable.NewRow()
-                For i = 0 To rs.Fields.Count - 1
+                Dim row As DataRow = dataTable.NewRow()
+                For i As Integer = 0 To rs.Fields.Count - 1
                     row(rs.Fields(i).Name) = rs.Fields(i).Value
                 Next
                 dataTable.Rows.Add(row)
