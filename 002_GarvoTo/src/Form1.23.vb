@@ -352,7 +352,52 @@ Partial Public Class Form1
         g_SELECTION_LINES = Nothing
         g_SELECTION_POLYS = Nothing
 
+        DrawOverlays()
+
+        'set selection in list to last one
+        lstSelParcelIDs.SelectedIndex = lstSelParcelIDs.Items.Count - 1
+
+        'ReLoad original area
+        ORG_Mode = GIS.IG88_Mode
+        ORG_Zoom = GIS.IG88_Zoom
+        'Declare function variables from Manifold object
+        GIS.IG88_Mode = "browse"
+        GIS.IG88_XY = CStr(Me.PB1.Width / 2) & "+" & CStr(Me.PB1.Height / 2)
+        ' The saved extent is restored before the reload so the map returns to the view it showed
+        ' before the add.
+        GIS.IG88_Extent = ORG_IG88_Extent
+        GIS.IG88_Zoom = "0"
+        'get map from server
+        loadMap()
+        GIS.IG88_Mode = ORG_Mode
+        GIS.IG88_Zoom = ORG_Zoom
+
+        Me.btnAddToSelection.Visible = False
+        Me.btnRemoveFromSelection.Visible = False
+        Me.btnClearSelection.Visible = False
+        Me.ProgressBar1.Visible = False
+        txtNotice.Text = ""
+        txtNotice.Visible = False
+        pbCover.Visible = False
+        pbCover.Image = Nothing
+        pbCover.SendToBack()
+
+        Me.Cursor = cur
+
+    End Sub
+
+    ''' <summary>
+    ''' Draws the selection list, the highlight and the buffer over the last map picture into PB1
+    ''' (btnAddToSelection and every loadMap on PB1).
+    ''' </summary>
+    Private Sub DrawOverlays()
+        Dim TEMPimage As System.Drawing.Image
+        Dim PB As System.Drawing.Bitmap
+        Dim G As Graphics
+        Dim i As Integer
+
         TEMPimage = PB1.Image
+        If Not m_imgMapOnly Is Nothing Then TEMPimage = m_imgMapOnly
 
         ' Drawing goes onto a copy of the map image, which then replaces PB1.Image.
         PB = New Bitmap(TEMPimage)
@@ -459,37 +504,6 @@ Partial Public Class Form1
 
         PB1.Image = PB
         PB1.Refresh()
-
-        'set selection in list to last one
-        lstSelParcelIDs.SelectedIndex = lstSelParcelIDs.Items.Count - 1
-
-        'ReLoad original area
-        ORG_Mode = GIS.IG88_Mode
-        ORG_Zoom = GIS.IG88_Zoom
-        'Declare function variables from Manifold object
-        GIS.IG88_Mode = "browse"
-        GIS.IG88_XY = CStr(Me.PB1.Width / 2) & "+" & CStr(Me.PB1.Height / 2)
-        ' The saved extent is restored before the reload so the map returns to the view it showed
-        ' before the add.
-        GIS.IG88_Extent = ORG_IG88_Extent
-        GIS.IG88_Zoom = "0"
-        'get map from server
-        loadMap()
-        GIS.IG88_Mode = ORG_Mode
-        GIS.IG88_Zoom = ORG_Zoom
-
-        Me.btnAddToSelection.Visible = False
-        Me.btnRemoveFromSelection.Visible = False
-        Me.btnClearSelection.Visible = False
-        Me.ProgressBar1.Visible = False
-        txtNotice.Text = ""
-        txtNotice.Visible = False
-        pbCover.Visible = False
-        pbCover.Image = Nothing
-        pbCover.SendToBack()
-
-        Me.Cursor = cur
-
     End Sub
 
     Private Sub lstSelParcelIDs_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lstSelParcelIDs.SelectedIndexChanged

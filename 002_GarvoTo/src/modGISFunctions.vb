@@ -136,4 +136,17 @@ ErrorHandler:
             NewMapScale = "ERROR"
             Exit Function
 	End Function
+
+	''' <summary>
+	''' Redraws the map of the open main window (Form1.loadMap), for callers that name the module.
+	''' </summary>
+	Public Sub loadMap()
+		Dim frm As System.Windows.Forms.Form
+		For Each frm In System.Windows.Forms.Application.OpenForms
+			If TypeOf frm Is Form1 Then
+				CType(frm, Form1).loadMap()
+				Exit Sub
+			End If
+		Next
+	End Sub
 End Module
