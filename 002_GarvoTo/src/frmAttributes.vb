@@ -178,6 +178,20 @@ Public Class frmAttributes
 
     End Function
 
+    ''' <summary>
+    ''' Zooms the map to the feature of the row chosen in DG_ATTRIBUTES and marks it.
+    ''' </summary>
+    Private Sub btnZoomOut_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Dim tbl As DataTable = DG_ATTRIBUTES.DataSource
+        If tbl Is Nothing OrElse DG_ATTRIBUTES.CurrentRowIndex < 0 OrElse DG_ATTRIBUTES.CurrentRowIndex >= tbl.DefaultView.Count Then
+            MsgBox("Please select a row first")
+            Exit Sub
+        End If
+        Dim ids() As Integer = callingForm.RowsFeatureIDs(ListBox1.SelectedItem, tbl, _
+            New DataRow() {tbl.DefaultView(DG_ATTRIBUTES.CurrentRowIndex).Row}, m_isJoinedTable)
+        callingForm.ZoomToFeatures(ListBox1.SelectedItem, ids, m_penSelectPoly)
+    End Sub
+
     Private Sub DG_ATTRIBUTES_Navigate(ByVal sender As Object, ByVal ne As System.Windows.Forms.NavigateEventArgs) Handles DG_ATTRIBUTES.Navigate
 
     End Sub

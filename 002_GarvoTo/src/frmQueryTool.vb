@@ -1071,6 +1071,48 @@ errorhandler:
 
 #End Region
 
+#Region " zoom to and export the query's features"
+    ''' <summary>
+    ''' Zooms the map to the feature of the row chosen in DG_QUERYOUT and outlines it.
+    ''' </summary>
+    Private Sub btnZoomTo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Dim tblOut As DataTable = DG_QUERYOUT.DataSource
+        If tblOut Is Nothing OrElse DG_QUERYOUT.CurrentRowIndex < 0 OrElse DG_QUERYOUT.CurrentRowIndex >= tblOut.DefaultView.Count Then
+            MsgBox("Please select a row first")
+            Exit Sub
+        End If
+        Dim ids() As Integer = callingForm.RowsFeatureIDs(comboLayer.SelectedItem, DG_ALL.DataSource, _
+            New DataRow() {tblOut.DefaultView(DG_QUERYOUT.CurrentRowIndex).Row}, m_isJoinedTable)
+        callingForm.ZoomToFeatures(comboLayer.SelectedItem, ids, m_penSelectPoly)
+    End Sub
+
+    ''' <summary>
+    ''' Writes the features of the current query result as a new shapefile (.shp, .shx, .dbf, .prj).
+    ''' </summary>
+    Private Sub btnExportShape_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Dim tblOut As DataTable = DG_QUERYOUT.DataSource
+        If tblOut Is Nothing Then Exit Sub
+        Dim rows(tblOut.Rows.Count - 1) As DataRow
+        tblOut.Rows.CopyTo(rows, 0)
+        Dim ids() As Integer = callingForm.RowsFeatureIDs(comboLayer.SelectedItem, DG_ALL.DataSource, rows, m_isJoinedTable)
+        If ids.Length = 0 Then
+            MsgBox("There are no features to export")
+            Exit Sub
+        End If
+        SaveFileDialog2.Filter = "Shapefile (*.shp)|*.shp"
+        If SaveFileDialog2.ShowDialog() <> DialogResult.OK Then Exit Sub
+        m_strFile = SaveFileDialog2.FileName
+        If m_strFile.ToLower.EndsWith(".shp") Then m_strFile = m_strFile.Substring(0, m_strFile.Length - 4)
+        Try
+            WriteShapeSubset(callingForm.LayerDataPath(comboLayer.SelectedItem), ids, m_strFile)
+            MsgBox(ids.Length & " features exported to " & m_strFile & ".shp")
+        Catch ex As Exception
+            MsgBox("There was an error exporting the shapefile.")
+        End Try
+    End Sub
+
+#End Region
+
 #Region " windows api's"
     Private Declare Function FindWindowEx Lib "user32.dll" Alias "FindWindowExA" (ByVal hWnd1 As IntPtr, ByVal hWnd2 As Integer, ByVal lpsz1 As String, ByVal lpsz2 As String) As IntPtr
     Private Declare Function SendMessage Lib "user32.dll" Alias "SendMessageA" (ByVal hwnd As IntPtr, ByVal wMsg As Integer, ByVal wParam As Boolean, ByVal lParam As Integer) As Integer
