@@ -1005,4 +1005,24 @@ SKIPPER:
 
 
     End Sub
+
+    ''' <summary>
+    ''' Enables SeShutdownPrivilege in this process's token, which ExitWindowsEx needs to shut the
+    ''' machine down.
+    ''' </summary>
+    Private Sub AdjustToken()
+        Const TOKEN_ADJUST_PRIVILEGES As Integer = &H20
+        Const TOKEN_QUERY As Integer = &H8
+        Const SE_PRIVILEGE_ENABLED As Integer = &H2
+        Dim hToken As Integer
+        Dim tkpNew As TOKEN_PRIVILEGES
+        Dim tkpOld As TOKEN_PRIVILEGES
+        Dim lngReturn As Integer
+
+        OpenProcessToken(GetCurrentProcess(), TOKEN_ADJUST_PRIVILEGES Or TOKEN_QUERY, hToken)
+        LookupPrivilegeValue(Nothing, "SeShutdownPrivilege", tkpNew.TheLuid)
+        tkpNew.PrivilegeCount = 1
+        tkpNew.Attributes = SE_PRIVILEGE_ENABLED
+        AdjustTokenPrivileges(hToken, 0, tkpNew, Marshal.SizeOf(tkpOld), tkpOld, lngReturn)
+    End Sub
 End Class

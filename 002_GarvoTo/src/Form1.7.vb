@@ -670,4 +670,26 @@ Partial Public Class Form1
             MsgBox("Welcome to the evaluation version of SyteVio-MunicipalGIS Desktop" & Chr(13) & Chr(10) & "Please enjoy your visit to our mythical town of Pleasantville, USA" & Chr(13) & Chr(10) & "To purchase the full version and install data from your town," & Chr(13) & Chr(10) & "please visit www.town-maps-vendor.example")
         End If
     End Sub
+
+    ''' <summary>
+    ''' True when another copy of this program is running. Mono names its own process after the exe
+    ''' but every other managed program "mono" or "mono-sgen", so there a process counts when its
+    ''' command line names this exe.
+    ''' </summary>
+    Private Function CheckInstanceOfApp() As Boolean
+        Dim pMe As System.Diagnostics.Process = System.Diagnostics.Process.GetCurrentProcess()
+        Dim strExe As String = Path.GetFileName(Application.ExecutablePath)
+        Dim p As System.Diagnostics.Process
+        For Each p In System.Diagnostics.Process.GetProcesses()
+            If p.Id <> pMe.Id Then
+                Try
+                    If p.ProcessName = pMe.ProcessName Then Return True
+                    If p.ProcessName.StartsWith("mono") AndAlso InStr(File.ReadAllText("/proc/" & p.Id & "/cmdline"), strExe) > 0 Then Return True
+                Catch ex As Exception
+                    ' A process that ends during the scan is skipped.
+                End Try
+            End If
+        Next
+        Return False
+    End Function
 End Class

@@ -973,4 +973,15 @@ Partial Public Class frmMapConfig2
 
 #End Region
 
+
+    ''' <summary>
+    ''' Appends every HatchStyle name in its exact case, so that the saved fill name can be read
+    ''' back with Enum.Parse. Min and Max are only other names for the first and last style.
+    ''' </summary>
+    Private Sub HatchStylesToCombo(ByVal combo As ComboBox)
+        Dim strName As String
+        For Each strName In System.Enum.GetNames(GetType(System.Drawing.Drawing2D.HatchStyle))
+            If strName <> "Min" And strName <> "Max" Then combo.Items.Add(strName)
+        Next
+    End Sub
 End Class

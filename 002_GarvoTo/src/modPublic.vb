@@ -147,6 +147,15 @@ Module modPublic
     Public g_CurrentSelectionPoints_WORLD() As Point
     Public g_CurrentSelectionPoints_FORM() As Point
     Public g_CurrentSelectionType As Integer
+    ''' <summary>
+    ''' Kinds of feature in the highlight, the values of g_CurrentSelectionType.
+    ''' </summary>
+    Public Enum SelectionTypes
+        NONE = 0
+        POINTS = 1
+        LINES = 2
+        POLYGONS = 3
+    End Enum
 
     Public g_RasterTypes() As String
     Public g_RasterPrefix As String
