@@ -551,7 +551,7 @@ Partial Public Class Form1
         Next
 
         If System.IO.File.Exists(g_TempPath & "legend" & strImageExt) Then
-            pbLegend.Image = Bitmap.FromFile(g_TempPath & "legend" & strImageExt)
+            pbLegend.Image = Bitmap.FromFile(Replace(g_TempPath & "legend" & strImageExt, "\", "/"))
         End If
 
         ProgressBar1.Value = 80

@@ -547,14 +547,14 @@ Partial Public Class Form1
                         If File.Exists(g_PhotoPath & strTmp & ".jpg") Then
                             txtNoPhoto.Visible = False
                             ' Image.FromFile keeps the file open while the image is in use.
-                            Me.pbHousePhoto.Image = Image.FromFile(g_PhotoPath & strTmp & ".jpg")
+                            Me.pbHousePhoto.Image = Image.FromFile(Replace(g_PhotoPath & strTmp & ".jpg", "\", "/"))
                         Else
                             txtNoPhoto.Visible = True
                         End If
                     Else
                         If File.Exists(g_PhotoPath & strTempParcelID & ".jpg") Then
                             txtNoPhoto.Visible = False
-                            Me.pbHousePhoto.Image = Image.FromFile(g_PhotoPath & strTempParcelID & ".jpg")
+                            Me.pbHousePhoto.Image = Image.FromFile(Replace(g_PhotoPath & strTempParcelID & ".jpg", "\", "/"))
                         Else
                             txtNoPhoto.Visible = True
                         End If

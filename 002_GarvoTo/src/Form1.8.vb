@@ -192,7 +192,7 @@ Partial Public Class Form1
 
             If System.IO.File.Exists(g_TempPath & "legend" & m_strMapImageFormat) Then
                 ' Image.FromFile keeps the legend file locked until this image is disposed.
-                pbLegend.Image = System.Drawing.Image.FromFile(g_TempPath & "legend" & m_strMapImageFormat)
+                pbLegend.Image = System.Drawing.Image.FromFile(Replace(g_TempPath & "legend" & m_strMapImageFormat, "\", "/"))
             End If
         End If
 
