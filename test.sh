@@ -3,4 +3,4 @@
 set -euo pipefail
 cd "$(dirname "$0")"
 dotnet build MunicipalGIS.slnx -nologo -v q
-MONO_IOMAP=all xvfb-run -a mono build/tests/xunit.console.exe build/tests/Tests.dll -noshadow
+MONO_IOMAP=all xvfb-run -a mono build/tests/xunit.console.exe build/tests/Tests.dll -noshadow -parallel none

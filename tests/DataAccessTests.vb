@@ -1,7 +1,3 @@
-' NOT YET COMPILED: Tests.vbproj removes this file from the build (<Compile Remove="DataAccessTests.vb" />)
-' until GarvoTo compiles whole. To enable it: drop that line, add
-' <ProjectReference Include="..\002_GarvoTo\src\GarvoTo.vbproj" /> to Tests.vbproj, and let GarvoTo grant
-' its internals (its modules are Friend) to this assembly: InternalsVisibleTo("Tests").
 Imports NetTopologySuite.IO.Esri.Dbf
 Imports NetTopologySuite.IO.Esri.Dbf.Fields
 
