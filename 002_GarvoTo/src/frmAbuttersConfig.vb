@@ -134,11 +134,11 @@ LocalErr:
 
         While m_DeCrypted <> "#END_MAIN"
             m_Encrypted = aReader.ReadLine()
-            m_DeCrypted = DeCrypt(m_Encrypted, "DECRYPT_KEY_PLACEHOLDER")
+            m_DeCrypted = DeCrypt(m_Encrypted, "skywalker")
             Select Case m_DeCrypted
                 Case strKey
                     m_Encrypted = aReader.ReadLine()
-                    m_DeCrypted = DeCrypt(m_Encrypted, "DECRYPT_KEY_PLACEHOLDER")
+                    m_DeCrypted = DeCrypt(m_Encrypted, "skywalker")
                     m_retStr = m_DeCrypted
                     Exit While
             End Select
@@ -312,11 +312,11 @@ LocalErr:
 
         While m_DeCrypted <> "#END_MAIN"
             m_Encrypted = aReader.ReadLine()
-            m_DeCrypted = DeCrypt(m_Encrypted, "DECRYPT_KEY_PLACEHOLDER")
+            m_DeCrypted = DeCrypt(m_Encrypted, "skywalker")
             Select Case m_DeCrypted
                 Case strKey
                     m_Encrypted = aReader.ReadLine()
-                    m_DeCrypted = DeCrypt(m_Encrypted, "DECRYPT_KEY_PLACEHOLDER")
+                    m_DeCrypted = DeCrypt(m_Encrypted, "skywalker")
                     m_retStr = m_DeCrypted
                     Exit While
             End Select

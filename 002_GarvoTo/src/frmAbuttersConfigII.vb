@@ -136,11 +136,11 @@ ErrorHandler:
         ' Option Compare Text makes this test and the Select Case ignore case.
         Do Until strReadLine = "#END_MAIN"
             Dim strLine As String = datafsRead.ReadLine
-            strReadLine = modEncrypt.DeCrypt(strLine, "YOUR_GIS_FILE_KEY")
+            strReadLine = modEncrypt.DeCrypt(strLine, "skywalker")
             Select Case strReadLine
                 Case strKey
                     strLine = datafsRead.ReadLine
-                    strReadLine = modEncrypt.DeCrypt(strLine, "YOUR_GIS_FILE_KEY")
+                    strReadLine = modEncrypt.DeCrypt(strLine, "skywalker")
                     readGis2 = strReadLine
                     Exit Do
             End Select
@@ -303,11 +303,11 @@ ErrorHandler:
 
         Do Until strReadLine = "#END_MAIN"
             Dim strLine As String = datafsRead.ReadLine
-            strReadLine = modEncrypt.DeCrypt(strLine, "YOUR_GIS_FILE_KEY")
+            strReadLine = modEncrypt.DeCrypt(strLine, "skywalker")
             Select Case strReadLine
                 Case strKey
                     strLine = datafsRead.ReadLine
-                    strReadLine = modEncrypt.DeCrypt(strLine, "YOUR_GIS_FILE_KEY")
+                    strReadLine = modEncrypt.DeCrypt(strLine, "skywalker")
                     readGis = strReadLine
                     Exit Do
             End Select

@@ -44,7 +44,7 @@ Partial Public Class frmMapConfig2
         ' is written before the loop stops, and any lines after it are not copied into temp2.
         Do While (StrComp(record, "#END_MAIN", 1) <> 0)
             sIn = objStreamReader.ReadLine()
-            record = DeCrypt(sIn, "CRYPT_KEY_PLACEHOLDER")
+            record = DeCrypt(sIn, "skywalker")
             If StrComp(record, "#INTER_SB_LBL_SIZE", 1) = 0 Then
                 ' If the selected item is not "1" to "5", only the marker is copied and the old
                 ' value line passes through unchanged on the next pass.
@@ -52,7 +52,7 @@ Partial Public Class frmMapConfig2
                     Case "1"
                         objStreamWriter.Write(sIn)
                         objStreamWriter.WriteLine()
-                        objStreamWriter.Write(Crypt("SIZE TINY", "CRYPT_KEY_PLACEHOLDER"))
+                        objStreamWriter.Write(Crypt("SIZE TINY", "skywalker"))
                         objStreamWriter.WriteLine()
                         ' The value sits on the line right after its marker. Reading that line
                         ' here throws it away, because the next pass overwrites sIn before
@@ -61,25 +61,25 @@ Partial Public Class frmMapConfig2
                     Case "2"
                         objStreamWriter.Write(sIn)
                         objStreamWriter.WriteLine()
-                        objStreamWriter.Write(Crypt("SIZE SMALL", "CRYPT_KEY_PLACEHOLDER"))
+                        objStreamWriter.Write(Crypt("SIZE SMALL", "skywalker"))
                         objStreamWriter.WriteLine()
                         sIn = objStreamReader.ReadLine()
                     Case "3"
                         objStreamWriter.Write(sIn)
                         objStreamWriter.WriteLine()
-                        objStreamWriter.Write(Crypt("SIZE MEDIUM", "CRYPT_KEY_PLACEHOLDER"))
+                        objStreamWriter.Write(Crypt("SIZE MEDIUM", "skywalker"))
                         objStreamWriter.WriteLine()
                         sIn = objStreamReader.ReadLine()
                     Case "4"
                         objStreamWriter.Write(sIn)
                         objStreamWriter.WriteLine()
-                        objStreamWriter.Write(Crypt("SIZE LARGE", "CRYPT_KEY_PLACEHOLDER"))
+                        objStreamWriter.Write(Crypt("SIZE LARGE", "skywalker"))
                         objStreamWriter.WriteLine()
                         sIn = objStreamReader.ReadLine()
                     Case "5"
                         objStreamWriter.Write(sIn)
                         objStreamWriter.WriteLine()
-                        objStreamWriter.Write(Crypt("SIZE GIANT", "CRYPT_KEY_PLACEHOLDER"))
+                        objStreamWriter.Write(Crypt("SIZE GIANT", "skywalker"))
                         objStreamWriter.WriteLine()
                         sIn = objStreamReader.ReadLine()
                 End Select
@@ -158,13 +158,13 @@ Partial Public Class frmMapConfig2
         Dim iCount As Long
         Do While (StrComp(record, "#END_MAIN", 1) <> 0)
             sIn = objStreamReader.ReadLine()
-            record = DeCrypt(sIn, "CRYPT_KEY_PLACEHOLDER")
+            record = DeCrypt(sIn, "skywalker")
             If StrComp(record, "#INTER_SB_LBL_COLOR", 1) = 0 Then
                 objStreamWriter.Write(sIn)
                 objStreamWriter.WriteLine()
                 ' Only R, G and B are written, as decimals from 0 to 255. Pure red, for example,
                 ' becomes "COLOR 255 0 0", and any alpha value is not stored.
-                sIn = Crypt("COLOR " & selColor.R & " " & selColor.G & " " & selColor.B, "CRYPT_KEY_PLACEHOLDER")
+                sIn = Crypt("COLOR " & selColor.R & " " & selColor.G & " " & selColor.B, "skywalker")
                 objStreamWriter.Write(sIn)
                 objStreamWriter.WriteLine()
                 sIn = objStreamReader.ReadLine()
@@ -233,13 +233,13 @@ Partial Public Class frmMapConfig2
         Dim iCount As Long
         Do While (StrComp(record, "#END_MAIN", 1) <> 0)
             sIn = objStreamReader.ReadLine()
-            record = DeCrypt(sIn, "CRYPT_KEY_PLACEHOLDER")
+            record = DeCrypt(sIn, "skywalker")
             If StrComp(record, "#INTER_SB_OUTLINECOLOR", 1) = 0 Then
                 objStreamWriter.Write(sIn)
                 objStreamWriter.WriteLine()
                 ' The keyword here is OUTLINECOLOR, not COLOR. For example, a black outline
                 ' becomes "OUTLINECOLOR 0 0 0".
-                sIn = Crypt("OUTLINECOLOR " & selColor.R & " " & selColor.G & " " & selColor.B, "CRYPT_KEY_PLACEHOLDER")
+                sIn = Crypt("OUTLINECOLOR " & selColor.R & " " & selColor.G & " " & selColor.B, "skywalker")
                 objStreamWriter.Write(sIn)
                 objStreamWriter.WriteLine()
                 sIn = objStreamReader.ReadLine()
@@ -306,13 +306,13 @@ Partial Public Class frmMapConfig2
         Dim iCount As Long
         Do While (StrComp(record, "#END_MAIN", 1) <> 0)
             sIn = objStreamReader.ReadLine()
-            record = DeCrypt(sIn, "CRYPT_KEY_PLACEHOLDER")
+            record = DeCrypt(sIn, "skywalker")
             ' This marker and #INTER_SB_LBL_COLOR both carry a COLOR line. Which scale bar part
             ' changes depends only on the marker matched here.
             If StrComp(record, "#INTER_SB_COLOR", 1) = 0 Then
                 objStreamWriter.Write(sIn)
                 objStreamWriter.WriteLine()
-                sIn = Crypt("COLOR " & selColor.R & " " & selColor.G & " " & selColor.B, "CRYPT_KEY_PLACEHOLDER")
+                sIn = Crypt("COLOR " & selColor.R & " " & selColor.G & " " & selColor.B, "skywalker")
                 objStreamWriter.Write(sIn)
                 objStreamWriter.WriteLine()
                 sIn = objStreamReader.ReadLine()
@@ -378,11 +378,11 @@ Partial Public Class frmMapConfig2
         If Me.chkScaleBarVisible.Checked = True Then
             Do While (StrComp(record, "#END_MAIN", 1) <> 0)
                 sIn = objStreamReader.ReadLine()
-                record = DeCrypt(sIn, "CRYPT_KEY_PLACEHOLDER")
+                record = DeCrypt(sIn, "skywalker")
                 If StrComp(record, "#INTER_SB_STATUS", 1) = 0 Then
                     objStreamWriter.Write(sIn)
                     objStreamWriter.WriteLine()
-                    sIn = Crypt("STATUS EMBED", "CRYPT_KEY_PLACEHOLDER")
+                    sIn = Crypt("STATUS EMBED", "skywalker")
                     objStreamWriter.Write(sIn)
                     objStreamWriter.WriteLine()
                     sIn = objStreamReader.ReadLine()
@@ -400,11 +400,11 @@ Partial Public Class frmMapConfig2
         Else
             Do While (StrComp(record, "#END_MAIN", 1) <> 0)
                 sIn = objStreamReader.ReadLine()
-                record = DeCrypt(sIn, "CRYPT_KEY_PLACEHOLDER")
+                record = DeCrypt(sIn, "skywalker")
                 If StrComp(record, "#INTER_SB_STATUS", 1) = 0 Then
                     objStreamWriter.Write(sIn)
                     objStreamWriter.WriteLine()
-                    sIn = Crypt("STATUS OFF", "CRYPT_KEY_PLACEHOLDER")
+                    sIn = Crypt("STATUS OFF", "skywalker")
                     objStreamWriter.Write(sIn)
                     objStreamWriter.WriteLine()
                     sIn = objStreamReader.ReadLine()
@@ -493,13 +493,13 @@ Partial Public Class frmMapConfig2
         Dim iCount As Long
         Do While (StrComp(record, "#END_MAIN", 1) <> 0)
             Line = srIN.ReadLine()
-            record = DeCrypt(Line, "CRYPT_KEY_PLACEHOLDER")
+            record = DeCrypt(Line, "skywalker")
             ' The marker is built from the layer name as selected. For example, a layer ROADS is
             ' matched by "#LAY_ROADS_STATUS", in any letter case.
             If StrComp(record, "#LAY_" & LayerName & "_STATUS", 1) = 0 Then
                 swOUT.Write(Line)
                 swOUT.WriteLine()
-                Line = Crypt("STATUS " & sToggle, "CRYPT_KEY_PLACEHOLDER")
+                Line = Crypt("STATUS " & sToggle, "skywalker")
                 swOUT.Write(Line)
                 swOUT.WriteLine()
                 Line = srIN.ReadLine()

@@ -175,7 +175,7 @@ Partial Public Class frmMapConfig2
         ' that tag are consumed inside the matching Case, so they are never tested as tags.
         While strLine <> "#END_MAIN"
             strLayerLine = streamReaderLayer.ReadLine()
-            strLine = DeCrypt(strLayerLine, "DECRYPT_KEY_PLACEHOLDER")
+            strLine = DeCrypt(strLayerLine, "skywalker")
             ' Option Compare Text makes each Case a case-insensitive whole-line match. "_SIZE" and
             ' "_OVERLAYSIZE", or "_SYMBOL" and "_SYMBOLSCALE", therefore never collide. When a tag
             ' repeats, the last value read wins, except for _SYMCLS, which accumulates.
@@ -185,7 +185,7 @@ Partial Public Class frmMapConfig2
                 Case "#LAY_" & strSelected & "_PROJECTION"
                     strLayerLine = streamReaderLayer.ReadLine()
                     strLayerLine = streamReaderLayer.ReadLine()
-                    strLine = DeCrypt(strLayerLine, "DECRYPT_KEY_PLACEHOLDER")
+                    strLine = DeCrypt(strLayerLine, "skywalker")
                     strProjection = strLine
                 ' A class expression sits on the fifth line after its tag; the four lines between
                 ' are skipped undecrypted. Classes are stored in file order, and intC counts them.
@@ -195,172 +195,172 @@ Partial Public Class frmMapConfig2
                     strLayerLine = streamReaderLayer.ReadLine()
                     strLayerLine = streamReaderLayer.ReadLine()
                     strLayerLine = streamReaderLayer.ReadLine()
-                    strLine = DeCrypt(strLayerLine, "DECRYPT_KEY_PLACEHOLDER")
+                    strLine = DeCrypt(strLayerLine, "skywalker")
                     strLayerS(intC) = Replace(strLine, "EXPRESSION ", "")
                     intC = intC + 1
                 Case "#LAY_" & strSelected & "_TYPE"
                     strLayerLine = streamReaderLayer.ReadLine()
-                    strLine = DeCrypt(strLayerLine, "DECRYPT_KEY_PLACEHOLDER")
+                    strLine = DeCrypt(strLayerLine, "skywalker")
                     strLayerType = strLine
                 Case "#LAY_" & strSelected & "_STATUS"
                     strLayerLine = streamReaderLayer.ReadLine()
-                    strLine = DeCrypt(strLayerLine, "DECRYPT_KEY_PLACEHOLDER")
+                    strLine = DeCrypt(strLayerLine, "skywalker")
                     strLayerStatus = strLine
                 Case "#LAY_" & strSelected & "_DATA"
                     strLayerLine = streamReaderLayer.ReadLine()
-                    strLine = DeCrypt(strLayerLine, "DECRYPT_KEY_PLACEHOLDER")
+                    strLine = DeCrypt(strLayerLine, "skywalker")
                     strLayerData = strLine
                 Case "#LAY_" & strSelected & "_GROUP"
                     strLayerLine = streamReaderLayer.ReadLine()
-                    strLine = DeCrypt(strLayerLine, "DECRYPT_KEY_PLACEHOLDER")
+                    strLine = DeCrypt(strLayerLine, "skywalker")
                     strLayerGroup = strLine
                 Case "#LAY_" & strSelected & "_TRANSPARENCY"
                     strLayerLine = streamReaderLayer.ReadLine()
-                    strLine = DeCrypt(strLayerLine, "DECRYPT_KEY_PLACEHOLDER")
+                    strLine = DeCrypt(strLayerLine, "skywalker")
                     strLayerTransparency = strLine
                 Case "#LAY_" & strSelected & "_TOLERANCE"
                     strLayerLine = streamReaderLayer.ReadLine()
-                    strLine = DeCrypt(strLayerLine, "DECRYPT_KEY_PLACEHOLDER")
+                    strLine = DeCrypt(strLayerLine, "skywalker")
                     strLayerTolerance = strLine
                 Case "#LAY_" & strSelected & "_TOLERANCEUNITS"
                     strLayerLine = streamReaderLayer.ReadLine()
-                    strLine = DeCrypt(strLayerLine, "DECRYPT_KEY_PLACEHOLDER")
+                    strLine = DeCrypt(strLayerLine, "skywalker")
                     strLayerToleranceUnits = strLine
                 Case "#LAY_" & strSelected & "_CLASSITEM"
                     strLayerLine = streamReaderLayer.ReadLine()
-                    strLine = DeCrypt(strLayerLine, "DECRYPT_KEY_PLACEHOLDER")
+                    strLine = DeCrypt(strLayerLine, "skywalker")
                     strLayerClassItem = strLine
                 Case "#LAY_" & strSelected & "_FILTER"
                     strLayerLine = streamReaderLayer.ReadLine()
-                    strLine = DeCrypt(strLayerLine, "DECRYPT_KEY_PLACEHOLDER")
+                    strLine = DeCrypt(strLayerLine, "skywalker")
                     strLayerFilter = strLine
                 Case "#LAY_" & strSelected & "_FILTERITEM"
                     strLayerLine = streamReaderLayer.ReadLine()
-                    strLine = DeCrypt(strLayerLine, "DECRYPT_KEY_PLACEHOLDER")
+                    strLine = DeCrypt(strLayerLine, "skywalker")
                     strLayerFilterItem = strLine
                 Case "#LAY_" & strSelected & "_MAXSCALE"
                     strLayerLine = streamReaderLayer.ReadLine()
-                    strLine = DeCrypt(strLayerLine, "DECRYPT_KEY_PLACEHOLDER")
+                    strLine = DeCrypt(strLayerLine, "skywalker")
                     strLayerMaxScale = strLine
                 Case "#LAY_" & strSelected & "_MINSCALE"
                     strLayerLine = streamReaderLayer.ReadLine()
-                    strLine = DeCrypt(strLayerLine, "DECRYPT_KEY_PLACEHOLDER")
+                    strLine = DeCrypt(strLayerLine, "skywalker")
                     strLayerMinScale = strLine
                 Case "#LAY_" & strSelected & "_SYMBOLSCALE"
                     strLayerLine = streamReaderLayer.ReadLine()
-                    strLine = DeCrypt(strLayerLine, "DECRYPT_KEY_PLACEHOLDER")
+                    strLine = DeCrypt(strLayerLine, "skywalker")
                     strLayerSymbolScale = strLine
                 Case "#LAY_" & strSelected & "_LABELITEM"
                     strLayerLine = streamReaderLayer.ReadLine()
-                    strLine = DeCrypt(strLayerLine, "DECRYPT_KEY_PLACEHOLDER")
+                    strLine = DeCrypt(strLayerLine, "skywalker")
                     strLayerLabelItem = strLine
                 Case "#LAY_" & strSelected & "_LABELMAXSCALE"
                     strLayerLine = streamReaderLayer.ReadLine()
-                    strLine = DeCrypt(strLayerLine, "DECRYPT_KEY_PLACEHOLDER")
+                    strLine = DeCrypt(strLayerLine, "skywalker")
                     strLayerLabelMaxScale = strLine
                 Case "#LAY_" & strSelected & "_LABELMINSCALE"
                     strLayerLine = streamReaderLayer.ReadLine()
-                    strLine = DeCrypt(strLayerLine, "DECRYPT_KEY_PLACEHOLDER")
+                    strLine = DeCrypt(strLayerLine, "skywalker")
                     strLayerLabelMinScale = strLine
                 Case "#LAY_" & strSelected & "_TRANSFORM"
                     strLayerLine = streamReaderLayer.ReadLine()
-                    strLine = DeCrypt(strLayerLine, "DECRYPT_KEY_PLACEHOLDER")
+                    strLine = DeCrypt(strLayerLine, "skywalker")
                     strLayerTransform = strLine
                 Case "#LAY_" & strSelected & "_EXPRESSION"
                     strLayerLine = streamReaderLayer.ReadLine()
-                    strLine = DeCrypt(strLayerLine, "DECRYPT_KEY_PLACEHOLDER")
+                    strLine = DeCrypt(strLayerLine, "skywalker")
                     strLayerExpression = strLine
                 ' TEMPLATE is kept twice: once with its keyword stripped, and once raw, so that a
                 ' leading "#" can be tested further down to decide whether the layer is
                 ' selectable.
                 Case "#LAY_" & strSelected & "_TEMPLATE"
                     strLayerLine = streamReaderLayer.ReadLine()
-                    strLine = DeCrypt(strLayerLine, "DECRYPT_KEY_PLACEHOLDER")
+                    strLine = DeCrypt(strLayerLine, "skywalker")
                     strTemplate = strLine
                     strTemplateSelectable = strLine
                 Case "#LAY_" & strSelected & "_NAME"
                     strLayerLine = streamReaderLayer.ReadLine()
-                    strLine = DeCrypt(strLayerLine, "DECRYPT_KEY_PLACEHOLDER")
+                    strLine = DeCrypt(strLayerLine, "skywalker")
                     strLayerName = strLine
                 Case "#LAY_" & strSelected & "_COLOR"
                     strLayerLine = streamReaderLayer.ReadLine()
-                    strLine = DeCrypt(strLayerLine, "DECRYPT_KEY_PLACEHOLDER")
+                    strLine = DeCrypt(strLayerLine, "skywalker")
                     strLayerColor = strLine
                 Case "#LAY_" & strSelected & "_OUTLINECOLOR"
                     strLayerLine = streamReaderLayer.ReadLine()
-                    strLine = DeCrypt(strLayerLine, "DECRYPT_KEY_PLACEHOLDER")
+                    strLine = DeCrypt(strLayerLine, "skywalker")
                     strLayerOutlineColor = strLine
                 Case "#LAY_" & strSelected & "_LABEL_FORCE"
                     strLayerLine = streamReaderLayer.ReadLine()
-                    strLine = DeCrypt(strLayerLine, "DECRYPT_KEY_PLACEHOLDER")
+                    strLine = DeCrypt(strLayerLine, "skywalker")
                     strLayerLabelForce = strLine
                 Case "#LAY_" & strSelected & "_LABEL_COLOR"
                     strLayerLine = streamReaderLayer.ReadLine()
-                    strLine = DeCrypt(strLayerLine, "DECRYPT_KEY_PLACEHOLDER")
+                    strLine = DeCrypt(strLayerLine, "skywalker")
                     strLayerLabelColor = strLine
                 Case "#LAY_" & strSelected & "_LABEL_SHADOWCOLOR"
                     strLayerLine = streamReaderLayer.ReadLine()
-                    strLine = DeCrypt(strLayerLine, "DECRYPT_KEY_PLACEHOLDER")
+                    strLine = DeCrypt(strLayerLine, "skywalker")
                     strLayerLabelShadowColor = strLine
                 Case "#LAY_" & strSelected & "_LABEL_SHADOWSIZE"
                     strLayerLine = streamReaderLayer.ReadLine()
-                    strLine = DeCrypt(strLayerLine, "DECRYPT_KEY_PLACEHOLDER")
+                    strLine = DeCrypt(strLayerLine, "skywalker")
                     strLayerLabelShadowSize = strLine
                 Case "#LAY_" & strSelected & "_LABEL_TYPE"
                     strLayerLine = streamReaderLayer.ReadLine()
-                    strLine = DeCrypt(strLayerLine, "DECRYPT_KEY_PLACEHOLDER")
+                    strLine = DeCrypt(strLayerLine, "skywalker")
                     strLayerLabelType = strLine
                 Case "#LAY_" & strSelected & "_LABEL_FONT"
                     strLayerLine = streamReaderLayer.ReadLine()
-                    strLine = DeCrypt(strLayerLine, "DECRYPT_KEY_PLACEHOLDER")
+                    strLine = DeCrypt(strLayerLine, "skywalker")
                     strLayerLabelFont = strLine
                 Case "#LAY_" & strSelected & "_LABEL_SIZE"
                     strLayerLine = streamReaderLayer.ReadLine()
-                    strLine = DeCrypt(strLayerLine, "DECRYPT_KEY_PLACEHOLDER")
+                    strLine = DeCrypt(strLayerLine, "skywalker")
                     strLayerLabelSize = strLine
                 Case "#LAY_" & strSelected & "_LABEL_ANTIALIAS"
                     strLayerLine = streamReaderLayer.ReadLine()
-                    strLine = DeCrypt(strLayerLine, "DECRYPT_KEY_PLACEHOLDER")
+                    strLine = DeCrypt(strLayerLine, "skywalker")
                     strLayerLabelAntiAlias = strLine
                 Case "#LAY_" & strSelected & "_LABEL_POSITION"
                     strLayerLine = streamReaderLayer.ReadLine()
-                    strLine = DeCrypt(strLayerLine, "DECRYPT_KEY_PLACEHOLDER")
+                    strLine = DeCrypt(strLayerLine, "skywalker")
                     strLayerLabelPosition = strLine
                 Case "#LAY_" & strSelected & "_LABEL_PARTIAL"
                     strLayerLine = streamReaderLayer.ReadLine()
-                    strLine = DeCrypt(strLayerLine, "DECRYPT_KEY_PLACEHOLDER")
+                    strLine = DeCrypt(strLayerLine, "skywalker")
                     strLayerLabelPartial = strLine
                 Case "#LAY_" & strSelected & "_LABEL_MINDISTANCE"
                     strLayerLine = streamReaderLayer.ReadLine()
-                    strLine = DeCrypt(strLayerLine, "DECRYPT_KEY_PLACEHOLDER")
+                    strLine = DeCrypt(strLayerLine, "skywalker")
                     strLayerLabelMinDistance = strLine
                 Case "#LAY_" & strSelected & "_LABEL_BUFFER"
                     strLayerLine = streamReaderLayer.ReadLine()
-                    strLine = DeCrypt(strLayerLine, "DECRYPT_KEY_PLACEHOLDER")
+                    strLine = DeCrypt(strLayerLine, "skywalker")
                     strLayerLabelBuffer = strLine
                 Case "#LAY_" & strSelected & "_SYMBOL"
                     strLayerLine = streamReaderLayer.ReadLine()
-                    strLine = DeCrypt(strLayerLine, "DECRYPT_KEY_PLACEHOLDER")
+                    strLine = DeCrypt(strLayerLine, "skywalker")
                     strLayerSymbol = strLine
                 Case "#LAY_" & strSelected & "_OVERLAYSYMBOL"
                     strLayerLine = streamReaderLayer.ReadLine()
-                    strLine = DeCrypt(strLayerLine, "DECRYPT_KEY_PLACEHOLDER")
+                    strLine = DeCrypt(strLayerLine, "skywalker")
                     strLyrOverlaySymbol = strLine
                 Case "#LAY_" & strSelected & "_SIZE"
                     strLayerLine = streamReaderLayer.ReadLine()
-                    strLine = DeCrypt(strLayerLine, "DECRYPT_KEY_PLACEHOLDER")
+                    strLine = DeCrypt(strLayerLine, "skywalker")
                     strLayerSize = strLine
                 Case "#LAY_" & strSelected & "_OVERLAYSIZE"
                     strLayerLine = streamReaderLayer.ReadLine()
-                    strLine = DeCrypt(strLayerLine, "DECRYPT_KEY_PLACEHOLDER")
+                    strLine = DeCrypt(strLayerLine, "skywalker")
                     strLayerOverlaySize = strLine
                 Case "#LAY_" & strSelected & "_OVERLAYCOLOR"
                     strLayerLine = streamReaderLayer.ReadLine()
-                    strLine = DeCrypt(strLayerLine, "DECRYPT_KEY_PLACEHOLDER")
+                    strLine = DeCrypt(strLayerLine, "skywalker")
                     strrgbOverlay = strLine
                 Case "#LAY_" & strSelected & "_HYPFLD"
                     strLayerLine = streamReaderLayer.ReadLine()
-                    strLine = DeCrypt(strLayerLine, "DECRYPT_KEY_PLACEHOLDER")
+                    strLine = DeCrypt(strLayerLine, "skywalker")
                     strHypField = strLine
                     ' Only the first character of the decrypted line is dropped, with no keyword
                     ' stripping. An empty line here makes Remove throw
@@ -368,33 +368,33 @@ Partial Public Class frmMapConfig2
                     strHypField = strHypField.Remove(0, 1)
                 Case "#LAY_" & strSelected & "_JNFL"
                     strLayerLine = streamReaderLayer.ReadLine()
-                    strLine = DeCrypt(strLayerLine, "DECRYPT_KEY_PLACEHOLDER")
+                    strLine = DeCrypt(strLayerLine, "skywalker")
                     strJoinFieldLines = strLine
                     strJoinFieldLines = strJoinFieldLines.Remove(0, 1)
                 Case "#LAY_" & strSelected & "_JNFLD"
                     strLayerLine = streamReaderLayer.ReadLine()
-                    strLine = DeCrypt(strLayerLine, "DECRYPT_KEY_PLACEHOLDER")
+                    strLine = DeCrypt(strLayerLine, "skywalker")
                     strJoinField = strLine
                     strJoinField = strJoinField.Remove(0, 1)
                 Case "#LAY_" & strSelected & "_JNFLFLD"
                     strLayerLine = streamReaderLayer.ReadLine()
-                    strLine = DeCrypt(strLayerLine, "DECRYPT_KEY_PLACEHOLDER")
+                    strLine = DeCrypt(strLayerLine, "skywalker")
                     strJoinTableField = strLine
                     strJoinTableField = strJoinTableField.Remove(0, 1)
 
                 Case "#LAY_" & strSelected & "_JNFL2"
                     strLayerLine = streamReaderLayer.ReadLine()
-                    strLine = DeCrypt(strLayerLine, "DECRYPT_KEY_PLACEHOLDER")
+                    strLine = DeCrypt(strLayerLine, "skywalker")
                     strField2 = strLine
                     strField2 = strField2.Remove(0, 1)
                 Case "#LAY_" & strSelected & "_JNFLD2"
                     strLayerLine = streamReaderLayer.ReadLine()
-                    strLine = DeCrypt(strLayerLine, "DECRYPT_KEY_PLACEHOLDER")
+                    strLine = DeCrypt(strLayerLine, "skywalker")
                     strJoinField2 = strLine
                     strJoinField2 = strJoinField2.Remove(0, 1)
                 Case "#LAY_" & strSelected & "_JNFLFLD2"
                     strLayerLine = streamReaderLayer.ReadLine()
-                    strLine = DeCrypt(strLayerLine, "DECRYPT_KEY_PLACEHOLDER")
+                    strLine = DeCrypt(strLayerLine, "skywalker")
                     strJoinTableField2 = strLine
                     strJoinTableField2 = strJoinTableField2.Remove(0, 1)
 

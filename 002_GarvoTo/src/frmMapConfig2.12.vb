@@ -91,7 +91,7 @@ Partial Public Class frmMapConfig2
 		Do Until strLine = "#END_MAIN"
 
 			inLine = objStreamReader.ReadLine()
-			strLine = DeCrypt(inLine, "<encryption-key>")
+			strLine = DeCrypt(inLine, "skywalker")
 			' Each layer setting is a marker line followed by exactly one value line. The marker
 			' is kept, a new value line is written after it, and the old value line is read and
 			' dropped.
@@ -99,7 +99,7 @@ Partial Public Class frmMapConfig2
 				objStreamWriter.Write(inLine)
 				objStreamWriter.WriteLine()
 				strText = "POSITION " & strLabelPosn
-				inLine = Crypt(strText, "<encryption-key>")
+				inLine = Crypt(strText, "skywalker")
 				objStreamWriter.Write(inLine)
 				objStreamWriter.WriteLine()
 				inLine = objStreamReader.ReadLine()
@@ -198,12 +198,12 @@ Partial Public Class frmMapConfig2
 		Do Until strLine = "#END_MAIN"
 
 			inLine = objStreamReader.ReadLine()
-			strLine = DeCrypt(inLine, "<encryption-key>")
+			strLine = DeCrypt(inLine, "skywalker")
 			If strLine = "#LAY_" & lyrName & "_LABEL_SIZE" Then
 				objStreamWriter.Write(inLine)
 				objStreamWriter.WriteLine()
 				strText = "SIZE " & size
-				inLine = Crypt(strText, "<encryption-key>")
+				inLine = Crypt(strText, "skywalker")
 				objStreamWriter.Write(inLine)
 				objStreamWriter.WriteLine()
 				inLine = objStreamReader.ReadLine()
@@ -284,12 +284,12 @@ Partial Public Class frmMapConfig2
 		Do Until strLine = "#END_MAIN"
 
 			inLine = objStreamReader.ReadLine()
-			strLine = DeCrypt(inLine, "<encryption-key>")
+			strLine = DeCrypt(inLine, "skywalker")
 			If strLine = "#LAY_" & lyrName & "_LABEL_FONT" Then
 				objStreamWriter.Write(inLine)
 				objStreamWriter.WriteLine()
 				strText = "FONT " & font
-				inLine = Crypt(strText, "<encryption-key>")
+				inLine = Crypt(strText, "skywalker")
 				objStreamWriter.Write(inLine)
 				objStreamWriter.WriteLine()
 				inLine = objStreamReader.ReadLine()
@@ -385,7 +385,7 @@ Partial Public Class frmMapConfig2
 
 		Do Until strLine = "#END_MAIN"
 			inLine = objStreamReader.ReadLine()
-			strLine = DeCrypt(inLine, "<encryption-key>")
+			strLine = DeCrypt(inLine, "skywalker")
 			' Inside a matching class, lines are copied up to #END_CLASS, and only this layer's
 			' COLOR marker in that class gets a new value line. Every class with the same
 			' expression line is handled this way. Lines read here do not count toward the 500000
@@ -395,14 +395,14 @@ Partial Public Class frmMapConfig2
 				objStreamWriter.WriteLine()
 				Do Until strLine = "#END_CLASS"
 					inLine = objStreamReader.ReadLine()
-					strLine = DeCrypt(inLine, "<encryption-key>")
+					strLine = DeCrypt(inLine, "skywalker")
 					If strLine = "#LAY_" & lyrName & "_COLOR" Then
 						objStreamWriter.Write(inLine)
 						objStreamWriter.WriteLine()
 						'color 32 65 223
 						strText = "COLOR " & myColor.R & " " & myColor.G & " " & myColor.B
 						' R, G and B are written as decimals from 0 to 255. Alpha is not stored.
-						inLine = Crypt(strText, "<encryption-key>")
+						inLine = Crypt(strText, "skywalker")
 						objStreamWriter.Write(inLine)
 						objStreamWriter.WriteLine()
 						inLine = objStreamReader.ReadLine()
@@ -501,20 +501,20 @@ Partial Public Class frmMapConfig2
 
 		Do Until strLine = "#END_MAIN"
 			inLine = objStreamReader.ReadLine()
-			strLine = DeCrypt(inLine, "<encryption-key>")
+			strLine = DeCrypt(inLine, "skywalker")
 			If strLine = className Then
 				objStreamWriter.Write(inLine)
 				objStreamWriter.WriteLine()
 
 				Do Until strLine = "#END_CLASS"
 					inLine = objStreamReader.ReadLine()
-					strLine = DeCrypt(inLine, "<encryption-key>")
+					strLine = DeCrypt(inLine, "skywalker")
 					If strLine = "#LAY_" & lyrName & "_OUTLINECOLOR" Then
 						objStreamWriter.Write(inLine)
 						objStreamWriter.WriteLine()
 						'color 32 65 223
 						strText = "OUTLINECOLOR " & myColor.R & " " & myColor.G & " " & myColor.B
-						inLine = Crypt(strText, "<encryption-key>")
+						inLine = Crypt(strText, "skywalker")
 						objStreamWriter.Write(inLine)
 						objStreamWriter.WriteLine()
 						inLine = objStreamReader.ReadLine()
@@ -603,13 +603,13 @@ Partial Public Class frmMapConfig2
 
 		Do Until strLine = "#END_MAIN"
 			inLine = objStreamReader.ReadLine()
-			strLine = DeCrypt(inLine, "<encryption-key>")
+			strLine = DeCrypt(inLine, "skywalker")
 			If strLine = "#LAY_" & lyrName & "_LABEL_COLOR" Then
 				objStreamWriter.Write(inLine)
 				objStreamWriter.WriteLine()
 				'color 32 65 223
 				strText = "COLOR " & myColor.R & " " & myColor.G & " " & myColor.B
-				inLine = Crypt(strText, "<encryption-key>")
+				inLine = Crypt(strText, "skywalker")
 				objStreamWriter.Write(inLine)
 				objStreamWriter.WriteLine()
 				inLine = objStreamReader.ReadLine()
@@ -692,13 +692,13 @@ Partial Public Class frmMapConfig2
 
 		Do Until strLine = "#END_MAIN"
 			inLine = objStreamReader.ReadLine()
-			strLine = DeCrypt(inLine, "<encryption-key>")
+			strLine = DeCrypt(inLine, "skywalker")
 			If strLine = "#LAY_" & lyrName & "_LABEL_SHADOWCOLOR" Then
 				objStreamWriter.Write(inLine)
 				objStreamWriter.WriteLine()
 				'color 32 65 223
 				strText = "SHADOWCOLOR " & myColor.R & " " & myColor.G & " " & myColor.B
-				inLine = Crypt(strText, "<encryption-key>")
+				inLine = Crypt(strText, "skywalker")
 				objStreamWriter.Write(inLine)
 				objStreamWriter.WriteLine()
 				inLine = objStreamReader.ReadLine()

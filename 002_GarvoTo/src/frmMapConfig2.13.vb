@@ -92,7 +92,7 @@ Partial Public Class frmMapConfig2
         ' first pass always runs.
         While (tmpStr <> "#END_MAIN")
             eachL = srInLayer.ReadLine
-            tmpStr = DeCrypt(eachL, "ENCRYPTION_KEY_PLACEHOLDER")
+            tmpStr = DeCrypt(eachL, "skywalker")
             ' Option Compare Text makes this match case-insensitive. A setting lives in the single
             ' line after its #LAY_<layer>_<KEY> marker. The marker is kept, the new value is
             ' written, and the ReadLine below drops the old value line. If no value line follows
@@ -100,7 +100,7 @@ Partial Public Class frmMapConfig2
             If tmpStr = "#LAY_" & targetLayer & "_LABELITEM" Then
                 swOutLayer.Write(eachL)
                 swOutLayer.WriteLine()
-                eachL = Crypt(final, "ENCRYPTION_KEY_PLACEHOLDER")
+                eachL = Crypt(final, "skywalker")
                 swOutLayer.Write(eachL)
                 swOutLayer.WriteLine()
 
@@ -168,7 +168,7 @@ Partial Public Class frmMapConfig2
         Dim lineCount As Long
         While (tmpStr <> "#END_MAIN")
             eachL = srInLayer.ReadLine
-            tmpStr = DeCrypt(eachL, "ENCRYPTION_KEY_PLACEHOLDER")
+            tmpStr = DeCrypt(eachL, "skywalker")
             ' The projection entry after the marker is a three-line block: keyword, value, END.
             ' Every case writes three lines and skips three, so the block must stay three lines in
             ' all cases.
@@ -179,11 +179,11 @@ Partial Public Class frmMapConfig2
                     Case "NONE"
                         swOutLayer.Write(eachL)
                         swOutLayer.WriteLine()
-                        swOutLayer.Write(Crypt("#PROJECTION", "ENCRYPTION_KEY_PLACEHOLDER"))
+                        swOutLayer.Write(Crypt("#PROJECTION", "skywalker"))
                         swOutLayer.WriteLine()
-                        swOutLayer.Write(Crypt("#'proj=latlong'", "ENCRYPTION_KEY_PLACEHOLDER"))
+                        swOutLayer.Write(Crypt("#'proj=latlong'", "skywalker"))
                         swOutLayer.WriteLine()
-                        swOutLayer.Write(Crypt("#END", "ENCRYPTION_KEY_PLACEHOLDER"))
+                        swOutLayer.Write(Crypt("#END", "skywalker"))
                         swOutLayer.WriteLine()
                         eachL = srInLayer.ReadLine
                         eachL = srInLayer.ReadLine
@@ -191,11 +191,11 @@ Partial Public Class frmMapConfig2
                     Case "Lat/Long"
                         swOutLayer.Write(eachL)
                         swOutLayer.WriteLine()
-                        swOutLayer.Write(Crypt("PROJECTION", "ENCRYPTION_KEY_PLACEHOLDER"))
+                        swOutLayer.Write(Crypt("PROJECTION", "skywalker"))
                         swOutLayer.WriteLine()
-                        swOutLayer.Write(Crypt("'proj=latlong'", "ENCRYPTION_KEY_PLACEHOLDER"))
+                        swOutLayer.Write(Crypt("'proj=latlong'", "skywalker"))
                         swOutLayer.WriteLine()
-                        swOutLayer.Write(Crypt("END", "ENCRYPTION_KEY_PLACEHOLDER"))
+                        swOutLayer.Write(Crypt("END", "skywalker"))
                         swOutLayer.WriteLine()
                         eachL = srInLayer.ReadLine
                         eachL = srInLayer.ReadLine
@@ -207,11 +207,11 @@ Partial Public Class frmMapConfig2
                         projStr = "init=" & projStr.Substring(0, projStr.IndexOf(" "))
                         swOutLayer.Write(eachL)
                         swOutLayer.WriteLine()
-                        swOutLayer.Write(Crypt("PROJECTION", "ENCRYPTION_KEY_PLACEHOLDER"))
+                        swOutLayer.Write(Crypt("PROJECTION", "skywalker"))
                         swOutLayer.WriteLine()
-                        swOutLayer.Write(Crypt("'" & projStr & "'", "ENCRYPTION_KEY_PLACEHOLDER"))
+                        swOutLayer.Write(Crypt("'" & projStr & "'", "skywalker"))
                         swOutLayer.WriteLine()
-                        swOutLayer.Write(Crypt("END", "ENCRYPTION_KEY_PLACEHOLDER"))
+                        swOutLayer.Write(Crypt("END", "skywalker"))
                         swOutLayer.WriteLine()
                         eachL = srInLayer.ReadLine
                         eachL = srInLayer.ReadLine
@@ -288,7 +288,7 @@ Partial Public Class frmMapConfig2
         Dim lineCount As Long
         While (tmpStr <> "#END_MAIN")
             eachL = srInLayer.ReadLine
-            tmpStr = DeCrypt(eachL, "ENCRYPTION_KEY_PLACEHOLDER")
+            tmpStr = DeCrypt(eachL, "skywalker")
             If tmpStr = searchStr Then
                 swOutLayer.Write(eachL)
                 swOutLayer.WriteLine()
@@ -297,16 +297,16 @@ Partial Public Class frmMapConfig2
                 ' matched class must end with #END_CLASS.
                 While (tmpStr <> "#END_CLASS")
                     eachL = srInLayer.ReadLine
-                    tmpStr = DeCrypt(eachL, "ENCRYPTION_KEY_PLACEHOLDER")
+                    tmpStr = DeCrypt(eachL, "skywalker")
                     If tmpStr = "#LAY_" & targetLayer & "_SYMBOL" Then
                         swOutLayer.Write(eachL)
                         swOutLayer.WriteLine()
                         ' As with the label field, NONE keeps one line after the marker, prefixed
                         ' with '#'.
                         If comboLyrSymbol.SelectedItem = "NONE" Then
-                            eachL = Crypt("#SYMBOL '" & comboLyrSymbol.SelectedItem & "'", "ENCRYPTION_KEY_PLACEHOLDER")
+                            eachL = Crypt("#SYMBOL '" & comboLyrSymbol.SelectedItem & "'", "skywalker")
                         Else
-                            eachL = Crypt("SYMBOL '" & comboLyrSymbol.SelectedItem & "'", "ENCRYPTION_KEY_PLACEHOLDER")
+                            eachL = Crypt("SYMBOL '" & comboLyrSymbol.SelectedItem & "'", "skywalker")
                         End If
                         swOutLayer.Write(eachL)
                         swOutLayer.WriteLine()
@@ -390,13 +390,13 @@ Partial Public Class frmMapConfig2
         Dim lineCount As Long
         While (tmpStr <> "#END_MAIN")
             eachL = srInLayer.ReadLine
-            tmpStr = DeCrypt(eachL, "ENCRYPTION_KEY_PLACEHOLDER")
+            tmpStr = DeCrypt(eachL, "skywalker")
             If tmpStr = "#LAY_" & targetLayer & "_TRANSPARENCY" Then
                 swOutLayer.Write(eachL)
                 swOutLayer.WriteLine()
                 ' The text is written as typed, not as the parsed Double, e.g. '50.0' becomes
                 ' TRANSPARENCY 50.0.
-                eachL = Crypt("TRANSPARENCY " & tmpStr2, "ENCRYPTION_KEY_PLACEHOLDER")
+                eachL = Crypt("TRANSPARENCY " & tmpStr2, "skywalker")
                 swOutLayer.Write(eachL)
                 swOutLayer.WriteLine()
                 eachL = srInLayer.ReadLine
@@ -468,12 +468,12 @@ Partial Public Class frmMapConfig2
         Dim lineCount As Long
         While (tmpStr <> "#END_MAIN")
             eachL = srInLayer.ReadLine
-            tmpStr = DeCrypt(eachL, "ENCRYPTION_KEY_PLACEHOLDER")
+            tmpStr = DeCrypt(eachL, "skywalker")
             If tmpStr = "#LAY_" & targetLayer & "_MAXSCALE" Then
                 swOutLayer.Write(eachL)
                 swOutLayer.WriteLine()
                 ' The scale is written as typed, e.g. '25000' becomes MAXSCALE 25000.
-                eachL = Crypt("MAXSCALE " & tmpStr2, "ENCRYPTION_KEY_PLACEHOLDER")
+                eachL = Crypt("MAXSCALE " & tmpStr2, "skywalker")
                 swOutLayer.Write(eachL)
                 swOutLayer.WriteLine()
                 eachL = srInLayer.ReadLine
@@ -544,11 +544,11 @@ Partial Public Class frmMapConfig2
         Dim lineCount As Long
         While (tmpStr <> "#END_MAIN")
             eachL = srInLayer.ReadLine
-            tmpStr = DeCrypt(eachL, "ENCRYPTION_KEY_PLACEHOLDER")
+            tmpStr = DeCrypt(eachL, "skywalker")
             If tmpStr = "#LAY_" & targetLayer & "_MINSCALE" Then
                 swOutLayer.Write(eachL)
                 swOutLayer.WriteLine()
-                eachL = Crypt("MINSCALE " & tmpStr2, "ENCRYPTION_KEY_PLACEHOLDER")
+                eachL = Crypt("MINSCALE " & tmpStr2, "skywalker")
                 swOutLayer.Write(eachL)
                 swOutLayer.WriteLine()
                 eachL = srInLayer.ReadLine

@@ -63,14 +63,14 @@ Private Sub btnLyrLabelSetMaxScale_Click(ByVal sender As System.Object, ByVal e 
 	' rewrite.
 	Do Until strKey = "#END_MAIN"
 		strLine = streMap.ReadLine()
-		strKey = DeCrypt(strLine, "YOUR_ENCRYPTION_KEY")
+		strKey = DeCrypt(strLine, "skywalker")
 		' Option Compare Text makes these key comparisons case-insensitive.
 		If strKey = "#LAY_" & strLayerName & "_LABELMAXSCALE" Then
 			strmTemp.Write(strLine)
 			strmTemp.WriteLine()
 			' The new setting is encrypted with the same key the reader decrypts with. For
 			' example, entering 25000 writes the plain text "LABELMAXSCALE 25000".
-			strLine = Crypt("LABELMAXSCALE " & strSetting, "YOUR_ENCRYPTION_KEY")
+			strLine = Crypt("LABELMAXSCALE " & strSetting, "skywalker")
 			strmTemp.Write(strLine)
 			strmTemp.WriteLine()
 			' This read drops the old value line that follows the marker, so the marker
@@ -151,11 +151,11 @@ Private Sub btnLyrLabelSetMinScale_Click(ByVal sender As System.Object, ByVal e 
 	
 	Do Until strKey = "#END_MAIN"
 		strLine = streMap.ReadLine()
-		strKey = DeCrypt(strLine, "YOUR_ENCRYPTION_KEY")
+		strKey = DeCrypt(strLine, "skywalker")
 		If strKey = "#LAY_" & strLayerName & "_LABELMINSCALE" Then
 			strmTemp.Write(strLine)
 			strmTemp.WriteLine()
-			strLine = Crypt("LABELMINSCALE " & strSetting, "YOUR_ENCRYPTION_KEY")
+			strLine = Crypt("LABELMINSCALE " & strSetting, "skywalker")
 			strmTemp.Write(strLine)
 			strmTemp.WriteLine()
 			' This read drops the old LABELMINSCALE line that follows the marker. The new
@@ -235,7 +235,7 @@ Private Sub Button6_Click(ByVal sender As System.Object, ByVal e As System.Event
 	Do Until strKey = "#END_MAIN"
 		'read and write line from source encrypted file
 		strLine = streMap.ReadLine()
-		strKey = DeCrypt(strLine, "YOUR_ENCRYPTION_KEY")
+		strKey = DeCrypt(strLine, "skywalker")
 		' The whole layer block is dropped, from its begin marker through its end marker,
 		' and none of it is written.
 		If strKey = "#CLASS_BEGIN_LAY_" & strLayerName Then
@@ -245,7 +245,7 @@ Private Sub Button6_Click(ByVal sender As System.Object, ByVal e As System.Event
 				strLine = streMap.ReadLine()
 				' The end marker is matched against the decrypted text, so strLine holds
 				' plain text from here on.
-				strLine = DeCrypt(strLine, "YOUR_ENCRYPTION_KEY")
+				strLine = DeCrypt(strLine, "skywalker")
 			Loop 
 			'skip reading line below class end
 			strLine = streMap.ReadLine()
@@ -344,7 +344,7 @@ Private Sub comboOverlaySymbol_SelectedIndexChanged(ByVal sender As System.Objec
 	Do Until strKey = "#END_MAIN"
 		'read and write line from source encrypted file
 		strLine = streMap.ReadLine()
-		strKey = DeCrypt(strLine, "YOUR_ENCRYPTION_KEY")
+		strKey = DeCrypt(strLine, "skywalker")
 		' Only a class whose EXPRESSION line equals strFind is edited. The layer's marker
 		' lines in other classes are copied unchanged.
 		If strKey = strFind Then
@@ -353,7 +353,7 @@ Private Sub comboOverlaySymbol_SelectedIndexChanged(ByVal sender As System.Objec
 			'read and write line from source encrypted file until classend
 			Do Until strKey = "#END_CLASS"
 				strLine = streMap.ReadLine()
-				strKey = DeCrypt(strLine, "YOUR_ENCRYPTION_KEY")
+				strKey = DeCrypt(strLine, "skywalker")
 				
 				'check for a class overlaysymbol entry
 				If strKey = "#LAY_" & strLayerName & "_OVERLAYSYMBOL" Then
@@ -364,9 +364,9 @@ Private Sub comboOverlaySymbol_SelectedIndexChanged(ByVal sender As System.Objec
 					' otherwise it is written as a plain OVERLAYSYMBOL entry. In both
 					' cases the symbol name is wrapped in single quotes.
 					If comboLyrSymbol.SelectedItem = "NONE" Then
-						strLine = Crypt("#OVERLAYSYMBOL " & "'" & comboOverlaySymbol.SelectedItem & "'", "YOUR_ENCRYPTION_KEY")
+						strLine = Crypt("#OVERLAYSYMBOL " & "'" & comboOverlaySymbol.SelectedItem & "'", "skywalker")
 					Else
-						strLine = Crypt("OVERLAYSYMBOL " & "'" & comboOverlaySymbol.SelectedItem & "'", "YOUR_ENCRYPTION_KEY")
+						strLine = Crypt("OVERLAYSYMBOL " & "'" & comboOverlaySymbol.SelectedItem & "'", "skywalker")
 					End If
 					strmTemp.Write(strLine)
 					strmTemp.WriteLine()
@@ -452,14 +452,14 @@ Private Sub btnLyrOverlayColor_Click(ByVal sender As System.Object, ByVal e As S
 	Do Until strKey = "#END_MAIN"
 		'read and write line from source encrypted file
 		strLine = streMap.ReadLine()
-		strKey = DeCrypt(strLine, "YOUR_ENCRYPTION_KEY")
+		strKey = DeCrypt(strLine, "skywalker")
 		If strKey = strFind Then
 			strmTemp.Write(strLine)
 			strmTemp.WriteLine()
 			'read and write line from source encrypted file until classend
 			Do Until strKey = "#END_CLASS"
 				strLine = streMap.ReadLine()
-				strKey = DeCrypt(strLine, "YOUR_ENCRYPTION_KEY")
+				strKey = DeCrypt(strLine, "skywalker")
 				'check for a class overlaycolor entry
 				If strKey = "#LAY_" & strLayerName & "_OVERLAYCOLOR" Then
 					'replace line with setting
@@ -467,7 +467,7 @@ Private Sub btnLyrOverlayColor_Click(ByVal sender As System.Object, ByVal e As S
 					strmTemp.WriteLine()
 					' The colour is written as decimal RGB; for example, orange (255, 128,
 					' 0) becomes "OVERLAYCOLOR 255 128 0".
-					strLine = Crypt("OVERLAYCOLOR " & CStr(CC.R) & " " & CStr(CC.G) & " " & CStr(CC.B), "YOUR_ENCRYPTION_KEY")
+					strLine = Crypt("OVERLAYCOLOR " & CStr(CC.R) & " " & CStr(CC.G) & " " & CStr(CC.B), "skywalker")
 					strmTemp.Write(strLine)
 					strmTemp.WriteLine()
 					strLine = streMap.ReadLine()
@@ -545,14 +545,14 @@ Private Sub comboLyrOverlaySize_SelectedIndexChanged(ByVal sender As System.Obje
 	Do Until strKey = "#END_MAIN"
 		'read and write line from source encrypted file
 		strLine = streMap.ReadLine()
-		strKey = DeCrypt(strLine, "YOUR_ENCRYPTION_KEY")
+		strKey = DeCrypt(strLine, "skywalker")
 		If strKey = strFind Then
 			strmTemp.Write(strLine)
 			strmTemp.WriteLine()
 			'read and write line from source encrypted file until classend
 			Do Until strKey = "#END_CLASS"
 				strLine = streMap.ReadLine()
-				strKey = DeCrypt(strLine, "YOUR_ENCRYPTION_KEY")
+				strKey = DeCrypt(strLine, "skywalker")
 				'check for a class overlaysize entry
 				If strKey = "#LAY_" & strLayerName & "_OVERLAYSIZE" Then
 					'replace line with setting
@@ -560,7 +560,7 @@ Private Sub comboLyrOverlaySize_SelectedIndexChanged(ByVal sender As System.Obje
 					strmTemp.WriteLine()
 					' The chosen size is appended as text; for example, selecting 8 writes
 					' "OVERLAYSIZE 8".
-					strLine = Crypt("OVERLAYSIZE " & comboLyrOverlaySize.SelectedItem, "YOUR_ENCRYPTION_KEY")
+					strLine = Crypt("OVERLAYSIZE " & comboLyrOverlaySize.SelectedItem, "skywalker")
 					strmTemp.Write(strLine)
 					strmTemp.WriteLine()
 					strLine = streMap.ReadLine()
@@ -636,14 +636,14 @@ Private Sub comboSymbolSize_SelectedIndexChanged(ByVal sender As System.Object, 
 	Do Until strKey = "#END_MAIN"
 		'read and write line from source encrypted file
 		strLine = streMap.ReadLine()
-		strKey = DeCrypt(strLine, "YOUR_ENCRYPTION_KEY")
+		strKey = DeCrypt(strLine, "skywalker")
 		If strKey = strFind Then
 			strmTemp.Write(strLine)
 			strmTemp.WriteLine()
 			'read and write line from source encrypted file until classend
 			Do Until strKey = "#END_CLASS"
 				strLine = streMap.ReadLine()
-				strKey = DeCrypt(strLine, "YOUR_ENCRYPTION_KEY")
+				strKey = DeCrypt(strLine, "skywalker")
 				'check for a class size entry
 				If strKey = "#LAY_" & strLayerName & "_SIZE" Then
 					'replace line with setting
@@ -651,7 +651,7 @@ Private Sub comboSymbolSize_SelectedIndexChanged(ByVal sender As System.Object, 
 					strmTemp.WriteLine()
 					' The SIZE line is the class symbol size, which is separate from
 					' OVERLAYSIZE. Selecting 6 writes "SIZE 6".
-					strLine = Crypt("SIZE " & comboSymbolSize.SelectedItem, "YOUR_ENCRYPTION_KEY")
+					strLine = Crypt("SIZE " & comboSymbolSize.SelectedItem, "skywalker")
 					strmTemp.Write(strLine)
 					strmTemp.WriteLine()
 					strLine = streMap.ReadLine()

@@ -123,7 +123,7 @@ Partial Public Class frmMapConfig2
         ' Compare Text makes this test and every Select Case below case-insensitive.
         Do While qString <> "#END_MAIN"
             lineIn = fileReader.ReadLine
-            qString = DeCrypt(lineIn, "YOUR_ENCRYPTION_KEY")
+            qString = DeCrypt(lineIn, "skywalker")
 
             'line is now in plain text
             Select Case qString
@@ -131,7 +131,7 @@ Partial Public Class frmMapConfig2
                 ' loop.
                 Case ("#LAY_" & currLyr & "_TYPE")
                     lineIn = fileReader.ReadLine
-                    qString = DeCrypt(lineIn, "YOUR_ENCRYPTION_KEY")
+                    qString = DeCrypt(lineIn, "skywalker")
                     lyrType = qString
 
                 ' A class block starts with this marker, and its fifth line holds the class
@@ -144,7 +144,7 @@ Partial Public Class frmMapConfig2
                     lineIn = fileReader.ReadLine
                     lineIn = fileReader.ReadLine
                     lineIn = fileReader.ReadLine
-                    qString = DeCrypt(lineIn, "YOUR_ENCRYPTION_KEY")
+                    qString = DeCrypt(lineIn, "skywalker")
                     ' Stripping the keyword leaves "(name)", which is why multiClass is wrapped in
                     ' parentheses before the search.
                     multiSymbol = Replace(qString, "EXPRESSION ", "")
@@ -155,205 +155,205 @@ Partial Public Class frmMapConfig2
                         ' settings of other classes go past the outer Select without being stored.
                         Do While classString <> "#END_CLASS"
                             classLineIn = fileReader.ReadLine
-                            classString = DeCrypt(classLineIn, "YOUR_ENCRYPTION_KEY")
+                            classString = DeCrypt(classLineIn, "skywalker")
 
 
                             Select Case classString
                                 Case ("#LAY_" & currLyr & "_STATUS")
                                     classLineIn = fileReader.ReadLine
-                                    classString = DeCrypt(classLineIn, "YOUR_ENCRYPTION_KEY")
+                                    classString = DeCrypt(classLineIn, "skywalker")
                                     lyrStatus = classString
 
                                 Case ("#LAY_" & currLyr & "_DATA")
                                     classLineIn = fileReader.ReadLine
-                                    classString = DeCrypt(classLineIn, "YOUR_ENCRYPTION_KEY")
+                                    classString = DeCrypt(classLineIn, "skywalker")
                                     lyrData = classString
 
 
                                 Case ("#LAY_" & currLyr & "_GROUP")
                                     classLineIn = fileReader.ReadLine
-                                    classString = DeCrypt(classLineIn, "YOUR_ENCRYPTION_KEY")
+                                    classString = DeCrypt(classLineIn, "skywalker")
                                     lyrGroup = classString
 
                                 Case ("#LAY_" & currLyr & "_TRANSPARENCY")
                                     classLineIn = fileReader.ReadLine
-                                    classString = DeCrypt(classLineIn, "YOUR_ENCRYPTION_KEY")
+                                    classString = DeCrypt(classLineIn, "skywalker")
                                     lyrTransparency = classString
 
 
                                 Case ("#LAY_" & currLyr & "_TOLERANCE")
                                     classLineIn = fileReader.ReadLine
-                                    classString = DeCrypt(classLineIn, "YOUR_ENCRYPTION_KEY")
+                                    classString = DeCrypt(classLineIn, "skywalker")
                                     lyrTolerance = classString
 
                                 Case ("#LAY_" & currLyr & "_TOLERANCEUNITS")
                                     classLineIn = fileReader.ReadLine
-                                    classString = DeCrypt(classLineIn, "YOUR_ENCRYPTION_KEY")
+                                    classString = DeCrypt(classLineIn, "skywalker")
                                     lyrToleranceUnits = classString
 
 
                                 Case ("#LAY_" & currLyr & "_CLASSITEM")
                                     classLineIn = fileReader.ReadLine
-                                    classString = DeCrypt(classLineIn, "YOUR_ENCRYPTION_KEY")
+                                    classString = DeCrypt(classLineIn, "skywalker")
                                     lyrClassItem = classString
 
 
                                 Case ("#LAY_" & currLyr & "_FILTER")
                                     classLineIn = fileReader.ReadLine
-                                    classString = DeCrypt(classLineIn, "YOUR_ENCRYPTION_KEY")
+                                    classString = DeCrypt(classLineIn, "skywalker")
                                     lyrFilter = classString
 
                                 Case ("#LAY_" & currLyr & "_FILTERITEM")
                                     classLineIn = fileReader.ReadLine
-                                    classString = DeCrypt(classLineIn, "YOUR_ENCRYPTION_KEY")
+                                    classString = DeCrypt(classLineIn, "skywalker")
                                     lyrFilterItem = classString
 
 
                                 Case ("#LAY_" & currLyr & "_MAXSCALE")
                                     classLineIn = fileReader.ReadLine
-                                    classString = DeCrypt(classLineIn, "YOUR_ENCRYPTION_KEY")
+                                    classString = DeCrypt(classLineIn, "skywalker")
                                     lyrMaxScale = classString
 
                                 Case ("#LAY_" & currLyr & "_MINSCALE")
                                     classLineIn = fileReader.ReadLine
-                                    classString = DeCrypt(classLineIn, "YOUR_ENCRYPTION_KEY")
+                                    classString = DeCrypt(classLineIn, "skywalker")
                                     lyrMinScale = classString
 
                                 Case ("#LAY_" & currLyr & "_SYMBOLSCALE")
                                     classLineIn = fileReader.ReadLine
-                                    classString = DeCrypt(classLineIn, "YOUR_ENCRYPTION_KEY")
+                                    classString = DeCrypt(classLineIn, "skywalker")
                                     lyrSymbolScale = classString
 
 
                                 Case ("#LAY_" & currLyr & "_LABELITEM")
                                     classLineIn = fileReader.ReadLine
-                                    classString = DeCrypt(classLineIn, "YOUR_ENCRYPTION_KEY")
+                                    classString = DeCrypt(classLineIn, "skywalker")
                                     lyrLabelItem = classString
 
                                 Case ("#LAY_" & currLyr & "_LABELMAXSCALE")
                                     classLineIn = fileReader.ReadLine
-                                    classString = DeCrypt(classLineIn, "YOUR_ENCRYPTION_KEY")
+                                    classString = DeCrypt(classLineIn, "skywalker")
                                     lyrLabelMaxScale = classString
 
                                 Case ("#LAY_" & currLyr & "_LABELMINSCALE")
                                     classLineIn = fileReader.ReadLine
-                                    classString = DeCrypt(classLineIn, "YOUR_ENCRYPTION_KEY")
+                                    classString = DeCrypt(classLineIn, "skywalker")
                                     lyrLabelMinScale = classString
 
                                 Case ("#LAY_" & currLyr & "_TRANSFORM")
                                     classLineIn = fileReader.ReadLine
-                                    classString = DeCrypt(classLineIn, "YOUR_ENCRYPTION_KEY")
+                                    classString = DeCrypt(classLineIn, "skywalker")
                                     lyrTransform = classString
 
                                 Case ("#LAY_" & currLyr & "_EXPRESSION")
                                     classLineIn = fileReader.ReadLine
-                                    classString = DeCrypt(classLineIn, "YOUR_ENCRYPTION_KEY")
+                                    classString = DeCrypt(classLineIn, "skywalker")
                                     lyrExpression = classString
 
                                 Case ("#LAY_" & currLyr & "_TEMPLATE")
                                     classLineIn = fileReader.ReadLine
-                                    classString = DeCrypt(classLineIn, "YOUR_ENCRYPTION_KEY")
+                                    classString = DeCrypt(classLineIn, "skywalker")
                                     lyrTemplate = classString
 
                                 Case ("#LAY_" & currLyr & "_NAME")
                                     classLineIn = fileReader.ReadLine
-                                    classString = DeCrypt(classLineIn, "YOUR_ENCRYPTION_KEY")
+                                    classString = DeCrypt(classLineIn, "skywalker")
                                     lyrName = classString
 
                                 Case ("#LAY_" & currLyr & "_COLOR")
                                     classLineIn = fileReader.ReadLine
-                                    classString = DeCrypt(classLineIn, "YOUR_ENCRYPTION_KEY")
+                                    classString = DeCrypt(classLineIn, "skywalker")
                                     lyrColor = classString
 
                                 Case ("#LAY_" & currLyr & "_OUTLINECOLOR")
                                     classLineIn = fileReader.ReadLine
-                                    classString = DeCrypt(classLineIn, "YOUR_ENCRYPTION_KEY")
+                                    classString = DeCrypt(classLineIn, "skywalker")
                                     lyrOutlineColor = classString
 
                                 Case ("#LAY_" & currLyr & "_LABEL_FORCE")
                                     classLineIn = fileReader.ReadLine
-                                    classString = DeCrypt(classLineIn, "YOUR_ENCRYPTION_KEY")
+                                    classString = DeCrypt(classLineIn, "skywalker")
                                     lyrLabelForce = classString
 
                                 Case ("#LAY_" & currLyr & "_LABEL_COLOR")
                                     classLineIn = fileReader.ReadLine
-                                    classString = DeCrypt(classLineIn, "YOUR_ENCRYPTION_KEY")
+                                    classString = DeCrypt(classLineIn, "skywalker")
                                     lyrLabelColor = classString
 
                                 Case ("#LAY_" & currLyr & "_LABEL_SHADOWCOLOR")
                                     classLineIn = fileReader.ReadLine
-                                    classString = DeCrypt(classLineIn, "YOUR_ENCRYPTION_KEY")
+                                    classString = DeCrypt(classLineIn, "skywalker")
                                     lyrLabelShadowColor = classString
 
                                 Case ("#LAY_" & currLyr & "_LABEL_SHADOWSIZE")
                                     classLineIn = fileReader.ReadLine
-                                    classString = DeCrypt(classLineIn, "YOUR_ENCRYPTION_KEY")
+                                    classString = DeCrypt(classLineIn, "skywalker")
                                     lyrLabelShadowSize = classString
 
                                 Case ("#LAY_" & currLyr & "_LABEL_TYPE")
                                     classLineIn = fileReader.ReadLine
-                                    classString = DeCrypt(classLineIn, "YOUR_ENCRYPTION_KEY")
+                                    classString = DeCrypt(classLineIn, "skywalker")
                                     lyrLabelType = classString
 
                                 Case ("#LAY_" & currLyr & "_LABEL_FONT")
                                     classLineIn = fileReader.ReadLine
-                                    classString = DeCrypt(classLineIn, "YOUR_ENCRYPTION_KEY")
+                                    classString = DeCrypt(classLineIn, "skywalker")
                                     lyrLabelFont = classString
 
                                 Case ("#LAY_" & currLyr & "_LABEL_SIZE")
                                     classLineIn = fileReader.ReadLine
-                                    classString = DeCrypt(classLineIn, "YOUR_ENCRYPTION_KEY")
+                                    classString = DeCrypt(classLineIn, "skywalker")
                                     lyrLabelSize = classString
 
                                 Case ("#LAY_" & currLyr & "_LABEL_ANTIALIAS")
                                     classLineIn = fileReader.ReadLine
-                                    classString = DeCrypt(classLineIn, "YOUR_ENCRYPTION_KEY")
+                                    classString = DeCrypt(classLineIn, "skywalker")
                                     lyrLabelAntialias = classString
 
                                 Case ("#LAY_" & currLyr & "_LABEL_POSITION")
                                     classLineIn = fileReader.ReadLine
-                                    classString = DeCrypt(classLineIn, "YOUR_ENCRYPTION_KEY")
+                                    classString = DeCrypt(classLineIn, "skywalker")
                                     lyrLabelPosition = classString
 
                                 Case ("#LAY_" & currLyr & "_LABEL_PARTIAL")
                                     classLineIn = fileReader.ReadLine
-                                    classString = DeCrypt(classLineIn, "YOUR_ENCRYPTION_KEY")
+                                    classString = DeCrypt(classLineIn, "skywalker")
                                     lyrLabelPartials = classString
 
                                 Case ("#LAY_" & currLyr & "_LABEL_MINDISTANCE")
                                     classLineIn = fileReader.ReadLine
-                                    classString = DeCrypt(classLineIn, "YOUR_ENCRYPTION_KEY")
+                                    classString = DeCrypt(classLineIn, "skywalker")
                                     lyrLabelMinDistance = classString
 
                                 Case ("#LAY_" & currLyr & "_LABEL_BUFFER")
                                     classLineIn = fileReader.ReadLine
-                                    classString = DeCrypt(classLineIn, "YOUR_ENCRYPTION_KEY")
+                                    classString = DeCrypt(classLineIn, "skywalker")
                                     lyrLabelBuffer = classString
 
 
                                 Case ("#LAY_" & currLyr & "_SYMBOL")
                                     classLineIn = fileReader.ReadLine
-                                    classString = DeCrypt(classLineIn, "YOUR_ENCRYPTION_KEY")
+                                    classString = DeCrypt(classLineIn, "skywalker")
                                     lyrSymbol = classString
 
                                 Case ("#LAY_" & currLyr & "_OVERLAYSYMBOL")
                                     classLineIn = fileReader.ReadLine
-                                    classString = DeCrypt(classLineIn, "YOUR_ENCRYPTION_KEY")
+                                    classString = DeCrypt(classLineIn, "skywalker")
                                     lyrOverlaySymbol = classString
 
                                 Case ("#LAY_" & currLyr & "_SIZE")
                                     classLineIn = fileReader.ReadLine
-                                    classString = DeCrypt(classLineIn, "YOUR_ENCRYPTION_KEY")
+                                    classString = DeCrypt(classLineIn, "skywalker")
                                     lyrSize = classString
 
                                 Case ("#LAY_" & currLyr & "_OVERLAYSIZE")
                                     classLineIn = fileReader.ReadLine
-                                    classString = DeCrypt(classLineIn, "YOUR_ENCRYPTION_KEY")
+                                    classString = DeCrypt(classLineIn, "skywalker")
                                     lyrOverlaySize = classString
 
                                 Case ("#LAY_" & currLyr & "_OVERLAYCOLOR")
                                     classLineIn = fileReader.ReadLine
-                                    classString = DeCrypt(classLineIn, "YOUR_ENCRYPTION_KEY")
+                                    classString = DeCrypt(classLineIn, "skywalker")
                                     lyrOverlayColor = classString
 
                             End Select
@@ -560,7 +560,7 @@ Partial Public Class frmMapConfig2
 
         Do While qString <> "#END_MAIN"
             lineIn = fileReader.ReadLine
-            qString = DeCrypt(lineIn, "YOUR_ENCRYPTION_KEY")
+            qString = DeCrypt(lineIn, "skywalker")
 
             'line is now in plain text
             Select Case qString
@@ -580,18 +580,18 @@ Partial Public Class frmMapConfig2
 
                         ' Writes the marker and a new header in the same five-line shape the
                         ' readers expect. Each line is encrypted on its own.
-                        fileWriter.Write(Crypt("#LAY_" & currLyr & "_SYMCLS", "YOUR_ENCRYPTION_KEY"))
+                        fileWriter.Write(Crypt("#LAY_" & currLyr & "_SYMCLS", "skywalker"))
                         fileWriter.WriteLine()
-                        fileWriter.Write(Crypt("#01", "YOUR_ENCRYPTION_KEY"))
+                        fileWriter.Write(Crypt("#01", "skywalker"))
                         fileWriter.WriteLine()
-                        fileWriter.Write(Crypt("CLASS", "YOUR_ENCRYPTION_KEY"))
+                        fileWriter.Write(Crypt("CLASS", "skywalker"))
                         fileWriter.WriteLine()
-                        fileWriter.Write(Crypt("#######################", "YOUR_ENCRYPTION_KEY"))
+                        fileWriter.Write(Crypt("#######################", "skywalker"))
                         fileWriter.WriteLine()
 
-                        fileWriter.Write(Crypt("#LAY_" & currLyr & "_EXPRESSION", "YOUR_ENCRYPTION_KEY"))
+                        fileWriter.Write(Crypt("#LAY_" & currLyr & "_EXPRESSION", "skywalker"))
                         fileWriter.WriteLine()
-                        fileWriter.Write(Crypt("EXPRESSION /./", "YOUR_ENCRYPTION_KEY"))
+                        fileWriter.Write(Crypt("EXPRESSION /./", "skywalker"))
                         fileWriter.WriteLine()
 
                     Else
@@ -607,14 +607,14 @@ Partial Public Class frmMapConfig2
                         class4 = fileReader.ReadLine
                         class5 = fileReader.ReadLine
 
-                        qString = DeCrypt(class5, "YOUR_ENCRYPTION_KEY")
+                        qString = DeCrypt(class5, "skywalker")
                         'line is now in plain text
 
                         If qString = "EXPRESSION " & multiClass Then
 
                             Do While qString <> "#END_CLASS"
                                 lineIn = fileReader.ReadLine
-                                qString = DeCrypt(lineIn, "YOUR_ENCRYPTION_KEY")
+                                qString = DeCrypt(lineIn, "skywalker")
                             Loop
                             lineIn = fileReader.ReadLine
                         Else

@@ -77,11 +77,11 @@ Partial Public Class frmMapConfig2
             ' setting this form edits must sit before it.
             While strCode <> "#END_MAIN"
                 strLine = srIn.ReadLine()
-                strCode = DeCrypt(strLine, "ENCRYPTION_KEY_PLACEHOLDER")
+                strCode = DeCrypt(strLine, "skywalker")
                 If strCode = "#BROW_LZTP_LAY" Then
                     srOut.Write(strLine)
                     srOut.WriteLine()
-                    strLine = Crypt("#SINGLE", "ENCRYPTION_KEY_PLACEHOLDER")
+                    strLine = Crypt("#SINGLE", "skywalker")
                     srOut.Write(strLine)
                     srOut.WriteLine()
                     ' The value line directly follows its marker. This read drops the old value so
@@ -169,11 +169,11 @@ Partial Public Class frmMapConfig2
 
             While strCode <> "#END_MAIN"
                 strLine = srIn.ReadLine()
-                strCode = DeCrypt(strLine, "ENCRYPTION_KEY_PLACEHOLDER")
+                strCode = DeCrypt(strLine, "skywalker")
                 If strCode = "#BROW_LZTP_LAY" Then
                     srOut.Write(strLine)
                     srOut.WriteLine()
-                    strLine = Crypt("#MULTI", "ENCRYPTION_KEY_PLACEHOLDER")
+                    strLine = Crypt("#MULTI", "skywalker")
                     srOut.Write(strLine)
                     srOut.WriteLine()
                     strLine = srIn.ReadLine
@@ -258,13 +258,13 @@ Partial Public Class frmMapConfig2
             Dim iCount As Long
             While strCod <> "#END_MAIN"
                 strTemp = sr.ReadLine
-                strCod = DeCrypt(strTemp, "ENCRYPTION_KEY_PLACEHOLDER")
+                strCod = DeCrypt(strTemp, "skywalker")
                 ' The marker is per layer. Its value is the table's full path with a leading "#",
                 ' e.g. "#C:\data\parcels.csv".
                 If strCod = "#LAY_" & strCurLayer & "_JNFL2" Then
                     sw.Write(strTemp)
                     sw.WriteLine()
-                    strTemp = Crypt(strLine, "ENCRYPTION_KEY_PLACEHOLDER")
+                    strTemp = Crypt(strLine, "skywalker")
                     sw.Write(strTemp)
                     sw.WriteLine()
                     strTemp = sr.ReadLine
@@ -408,14 +408,14 @@ L0:
         Dim iCount As Long
         While strCod <> "#END_MAIN"
             strTemp = sr.ReadLine
-            strCod = DeCrypt(strTemp, "ENCRYPTION_KEY_PLACEHOLDER")
+            strCod = DeCrypt(strTemp, "skywalker")
             ' The three join markers differ only in suffix: _JNFL2 holds the table path, _JNFLD2
             ' this layer choice, and _JNFLFLD2 the table field. Mixing them up overwrites the
             ' wrong setting.
             If strCod = "#LAY_" & strCurLayer & "_JNFLD2" Then
                 sw.Write(strTemp)
                 sw.WriteLine()
-                strTemp = Crypt(strLine, "ENCRYPTION_KEY_PLACEHOLDER")
+                strTemp = Crypt(strLine, "skywalker")
                 sw.Write(strTemp)
                 sw.WriteLine()
                 strTemp = sr.ReadLine
@@ -469,11 +469,11 @@ L0:
         Dim iCount As Long
         While strCod <> "#END_MAIN"
             strTemp = sr.ReadLine
-            strCod = DeCrypt(strTemp, "ENCRYPTION_KEY_PLACEHOLDER")
+            strCod = DeCrypt(strTemp, "skywalker")
             If strCod = "#LAY_" & strCurLayer & "_JNFLFLD2" Then
                 sw.Write(strTemp)
                 sw.WriteLine()
-                strTemp = Crypt(strLine, "ENCRYPTION_KEY_PLACEHOLDER")
+                strTemp = Crypt(strLine, "skywalker")
                 sw.Write(strTemp)
                 sw.WriteLine()
                 strTemp = sr.ReadLine
@@ -560,11 +560,11 @@ L0:
 
             While strCode <> "#END_MAIN"
                 strLine = srIn.ReadLine()
-                strCode = DeCrypt(strLine, "ENCRYPTION_KEY_PLACEHOLDER")
+                strCode = DeCrypt(strLine, "skywalker")
                 If strCode = "#BROW_RZ_LAY" Then
                     srOut.Write(strLine)
                     srOut.WriteLine()
-                    strLine = Crypt("#NONE", "ENCRYPTION_KEY_PLACEHOLDER")
+                    strLine = Crypt("#NONE", "skywalker")
                     srOut.Write(strLine)
                     srOut.WriteLine()
                     strLine = srIn.ReadLine

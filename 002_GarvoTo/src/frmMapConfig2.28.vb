@@ -45,13 +45,13 @@ Partial Public Class frmMapConfig2
         ' is carried into the new file.
         While Not strDecrypted = "#END_MAIN"
             strTmp = srTmpGIS.ReadLine
-            strDecrypted = DeCrypt(strTmp, "ENCRYPTION_KEY_PLACEHOLDER")
+            strDecrypted = DeCrypt(strTmp, "skywalker")
             ' A tag line is always followed by exactly one value line. The tag is copied, a
             ' freshly encrypted value is written, and the old value line is read here and dropped.
             If strDecrypted = "#BROW_RZ2_TXT" Then
                 swTmpGIS.Write(strTmp)
                 swTmpGIS.WriteLine()
-                strTmp2 = Crypt("#" & m_strDisplayText4, "ENCRYPTION_KEY_PLACEHOLDER")
+                strTmp2 = Crypt("#" & m_strDisplayText4, "skywalker")
                 swTmpGIS.Write(strTmp2)
                 swTmpGIS.WriteLine()
                 strTmp = srTmpGIS.ReadLine
@@ -150,12 +150,12 @@ Partial Public Class frmMapConfig2
         Dim cnt As Long
         While Not strDecrypted = "#END_MAIN"
             strTmp = srTmpGIS.ReadLine
-            strDecrypted = DeCrypt(strTmp, "ENCRYPTION_KEY_PLACEHOLDER")
+            strDecrypted = DeCrypt(strTmp, "skywalker")
             If strDecrypted = "#LAY_" & strVariableName & "_LABEL_FORCE" Then
                 swTmpGIS.Write(strTmp)
                 swTmpGIS.WriteLine()
                 ' Unlike the other values in the file, this one is written without a leading "#".
-                strTmp2 = Crypt("FORCE " & strForce, "ENCRYPTION_KEY_PLACEHOLDER")
+                strTmp2 = Crypt("FORCE " & strForce, "skywalker")
                 swTmpGIS.Write(strTmp2)
                 swTmpGIS.WriteLine()
                 strTmp = srTmpGIS.ReadLine
@@ -274,7 +274,7 @@ Partial Public Class frmMapConfig2
         Dim cnt As Long
         While Not strDecrypted = "#END_MAIN"
             strTmp = srTmpGIS.ReadLine
-            strDecrypted = DeCrypt(strTmp, "ENCRYPTION_KEY_PLACEHOLDER")
+            strDecrypted = DeCrypt(strTmp, "skywalker")
             ' The whole block from the layer's #CLASS_BEGIN_LAY_ line through its #CLASS_END_LAY_
             ' line is skipped. The BEGIN line is not written either.
             If strDecrypted = "#CLASS_BEGIN_LAY_" & strVariableName Then
@@ -282,7 +282,7 @@ Partial Public Class frmMapConfig2
                 ' marker text.
                 Do While Not strTmp = "#CLASS_END_LAY_" & strVariableName
                     strTmp = srTmpGIS.ReadLine
-                    strTmp = DeCrypt(strTmp, "ENCRYPTION_KEY_PLACEHOLDER")
+                    strTmp = DeCrypt(strTmp, "skywalker")
                 Loop
                 ' The line after #CLASS_END_LAY_ is also consumed here and never written.
                 strTmp = srTmpGIS.ReadLine
@@ -388,11 +388,11 @@ Partial Public Class frmMapConfig2
         While Not strDecrypted = "#END_MAIN"
 
             strTmp = srTmpGIS.ReadLine
-            strDecrypted = DeCrypt(strTmp, "ENCRYPTION_KEY_PLACEHOLDER")
+            strDecrypted = DeCrypt(strTmp, "skywalker")
             If strDecrypted = "#BROW_LZ_LAY" Then
                 swTmpGIS.Write(strTmp)
                 swTmpGIS.WriteLine()
-                strTmp2 = Crypt("#" & m_strStreetZoomLayerName, "ENCRYPTION_KEY_PLACEHOLDER")
+                strTmp2 = Crypt("#" & m_strStreetZoomLayerName, "skywalker")
                 swTmpGIS.Write(strTmp2)
                 swTmpGIS.WriteLine()
                 strTmp = srTmpGIS.ReadLine
@@ -400,7 +400,7 @@ Partial Public Class frmMapConfig2
             ElseIf strDecrypted = "#BROW_LZ_FLD1" Then
                 swTmpGIS.Write(strTmp)
                 swTmpGIS.WriteLine()
-                strTmp2 = Crypt("#" & m_strStreetZoomStreetFieldName, "ENCRYPTION_KEY_PLACEHOLDER")
+                strTmp2 = Crypt("#" & m_strStreetZoomStreetFieldName, "skywalker")
                 swTmpGIS.Write(strTmp2)
                 swTmpGIS.WriteLine()
                 strTmp = srTmpGIS.ReadLine
@@ -408,7 +408,7 @@ Partial Public Class frmMapConfig2
             ElseIf strDecrypted = "#BROW_LZ_FLD2" Then
                 swTmpGIS.Write(strTmp)
                 swTmpGIS.WriteLine()
-                strTmp2 = Crypt("#" & m_strStreetZoomAddressFieldName, "ENCRYPTION_KEY_PLACEHOLDER")
+                strTmp2 = Crypt("#" & m_strStreetZoomAddressFieldName, "skywalker")
                 swTmpGIS.Write(strTmp2)
                 swTmpGIS.WriteLine()
                 strTmp = srTmpGIS.ReadLine
@@ -416,7 +416,7 @@ Partial Public Class frmMapConfig2
             ElseIf strDecrypted = "#BROW_LZ_TXT1" Then
                 swTmpGIS.Write(strTmp)
                 swTmpGIS.WriteLine()
-                strTmp2 = Crypt("#" & m_strDisplayText1, "ENCRYPTION_KEY_PLACEHOLDER")
+                strTmp2 = Crypt("#" & m_strDisplayText1, "skywalker")
                 swTmpGIS.Write(strTmp2)
                 swTmpGIS.WriteLine()
                 strTmp = srTmpGIS.ReadLine
@@ -424,7 +424,7 @@ Partial Public Class frmMapConfig2
             ElseIf strDecrypted = "#BROW_LZ_TXT2" Then
                 swTmpGIS.Write(strTmp)
                 swTmpGIS.WriteLine()
-                strTmp2 = Crypt("#" & m_strDisplayText2, "ENCRYPTION_KEY_PLACEHOLDER")
+                strTmp2 = Crypt("#" & m_strDisplayText2, "skywalker")
                 swTmpGIS.Write(strTmp2)
                 swTmpGIS.WriteLine()
                 strTmp = srTmpGIS.ReadLine
@@ -433,7 +433,7 @@ Partial Public Class frmMapConfig2
                 swTmpGIS.Write(strTmp)
                 swTmpGIS.WriteLine()
                 ' This tag always receives the fixed value MULTI, whatever is selected.
-                strTmp2 = Crypt("#MULTI", "ENCRYPTION_KEY_PLACEHOLDER")
+                strTmp2 = Crypt("#MULTI", "skywalker")
                 swTmpGIS.Write(strTmp2)
                 swTmpGIS.WriteLine()
                 strTmp = srTmpGIS.ReadLine
@@ -441,7 +441,7 @@ Partial Public Class frmMapConfig2
             ElseIf strDecrypted = "#BROW_LZ3_LAY" Then
                 swTmpGIS.Write(strTmp)
                 swTmpGIS.WriteLine()
-                strTmp2 = Crypt("#" & m_strZoomLayerName3, "ENCRYPTION_KEY_PLACEHOLDER")
+                strTmp2 = Crypt("#" & m_strZoomLayerName3, "skywalker")
                 swTmpGIS.Write(strTmp2)
                 swTmpGIS.WriteLine()
                 strTmp = srTmpGIS.ReadLine
@@ -449,7 +449,7 @@ Partial Public Class frmMapConfig2
             ElseIf strDecrypted = "#BROW_LZ3_FLD" Then
                 swTmpGIS.Write(strTmp)
                 swTmpGIS.WriteLine()
-                strTmp2 = Crypt("#" & m_strZoomFieldName3, "ENCRYPTION_KEY_PLACEHOLDER")
+                strTmp2 = Crypt("#" & m_strZoomFieldName3, "skywalker")
                 swTmpGIS.Write(strTmp2)
                 swTmpGIS.WriteLine()
                 strTmp = srTmpGIS.ReadLine
@@ -457,7 +457,7 @@ Partial Public Class frmMapConfig2
             ElseIf strDecrypted = "#BROW_RZ_LAY" Then
                 swTmpGIS.Write(strTmp)
                 swTmpGIS.WriteLine()
-                strTmp2 = Crypt("#" & m_strZoomLayerName, "ENCRYPTION_KEY_PLACEHOLDER")
+                strTmp2 = Crypt("#" & m_strZoomLayerName, "skywalker")
                 swTmpGIS.Write(strTmp2)
                 swTmpGIS.WriteLine()
                 strTmp = srTmpGIS.ReadLine
@@ -465,7 +465,7 @@ Partial Public Class frmMapConfig2
             ElseIf strDecrypted = "#BROW_RZ_FLD" Then
                 swTmpGIS.Write(strTmp)
                 swTmpGIS.WriteLine()
-                strTmp2 = Crypt("#" & m_strZoomFieldName, "ENCRYPTION_KEY_PLACEHOLDER")
+                strTmp2 = Crypt("#" & m_strZoomFieldName, "skywalker")
                 swTmpGIS.Write(strTmp2)
                 swTmpGIS.WriteLine()
                 strTmp = srTmpGIS.ReadLine
@@ -473,7 +473,7 @@ Partial Public Class frmMapConfig2
             ElseIf strDecrypted = "#BROW_RZ_TXT" Then
                 swTmpGIS.Write(strTmp)
                 swTmpGIS.WriteLine()
-                strTmp2 = Crypt("#" & m_strDisplayText3, "ENCRYPTION_KEY_PLACEHOLDER")
+                strTmp2 = Crypt("#" & m_strDisplayText3, "skywalker")
                 swTmpGIS.Write(strTmp2)
                 swTmpGIS.WriteLine()
                 strTmp = srTmpGIS.ReadLine
@@ -481,7 +481,7 @@ Partial Public Class frmMapConfig2
             ElseIf strDecrypted = "#BROW_RZ2_LAY" Then
                 swTmpGIS.Write(strTmp)
                 swTmpGIS.WriteLine()
-                strTmp2 = Crypt("#" & m_strZoomLayerName4, "ENCRYPTION_KEY_PLACEHOLDER")
+                strTmp2 = Crypt("#" & m_strZoomLayerName4, "skywalker")
                 swTmpGIS.Write(strTmp2)
                 swTmpGIS.WriteLine()
                 strTmp = srTmpGIS.ReadLine
@@ -489,7 +489,7 @@ Partial Public Class frmMapConfig2
             ElseIf strDecrypted = "#BROW_RZ2_FLD" Then
                 swTmpGIS.Write(strTmp)
                 swTmpGIS.WriteLine()
-                strTmp2 = Crypt("#" & m_strZoomFieldName4, "ENCRYPTION_KEY_PLACEHOLDER")
+                strTmp2 = Crypt("#" & m_strZoomFieldName4, "skywalker")
                 swTmpGIS.Write(strTmp2)
                 swTmpGIS.WriteLine()
                 strTmp = srTmpGIS.ReadLine
@@ -497,7 +497,7 @@ Partial Public Class frmMapConfig2
             ElseIf strDecrypted = "#BROW_RZ2_TXT" Then
                 swTmpGIS.Write(strTmp)
                 swTmpGIS.WriteLine()
-                strTmp2 = Crypt("#" & m_strDisplayText4, "ENCRYPTION_KEY_PLACEHOLDER")
+                strTmp2 = Crypt("#" & m_strDisplayText4, "skywalker")
                 swTmpGIS.Write(strTmp2)
                 swTmpGIS.WriteLine()
                 strTmp = srTmpGIS.ReadLine
@@ -505,7 +505,7 @@ Partial Public Class frmMapConfig2
             ElseIf strDecrypted = "#LAY_" & m_ParcelLayerName & "_JNFLD" Then
                 swTmpGIS.Write(strTmp)
                 swTmpGIS.WriteLine()
-                strTmp2 = Crypt("#" & strParcelLayerField, "ENCRYPTION_KEY_PLACEHOLDER")
+                strTmp2 = Crypt("#" & strParcelLayerField, "skywalker")
                 swTmpGIS.Write(strTmp2)
                 swTmpGIS.WriteLine()
                 strTmp = srTmpGIS.ReadLine
@@ -513,7 +513,7 @@ Partial Public Class frmMapConfig2
             ElseIf strDecrypted = "#LAY_" & m_ParcelLayerName & "_JNFLFLD" Then
                 swTmpGIS.Write(strTmp)
                 swTmpGIS.WriteLine()
-                strTmp2 = Crypt("#" & strParcelJoinField, "ENCRYPTION_KEY_PLACEHOLDER")
+                strTmp2 = Crypt("#" & strParcelJoinField, "skywalker")
                 swTmpGIS.Write(strTmp2)
                 swTmpGIS.WriteLine()
                 strTmp = srTmpGIS.ReadLine
@@ -521,7 +521,7 @@ Partial Public Class frmMapConfig2
             ElseIf strDecrypted = "#LAY_" & m_ParcelLayerName & "_JNFL" Then
                 swTmpGIS.Write(strTmp)
                 swTmpGIS.WriteLine()
-                strTmp2 = Crypt("#" & strParcelJoinTable, "ENCRYPTION_KEY_PLACEHOLDER")
+                strTmp2 = Crypt("#" & strParcelJoinTable, "skywalker")
                 swTmpGIS.Write(strTmp2)
                 swTmpGIS.WriteLine()
                 strTmp = srTmpGIS.ReadLine

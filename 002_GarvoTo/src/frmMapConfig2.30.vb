@@ -267,7 +267,7 @@ Partial Public Class frmMapConfig2
             ' counter.
             While strTmp <> "#END_MAIN"
                 strLine = tsReader.ReadLine()
-                strTmp = DeCrypt(strLine, "DECRYPT_KEY_PLACEHOLDER")
+                strTmp = DeCrypt(strLine, "skywalker")
 
                 ' Each marker line is followed by its value on the next line, so every Case reads
                 ' one extra line. Option Compare Text makes these Case matches ignore case.
@@ -279,79 +279,79 @@ Partial Public Class frmMapConfig2
                         ' value is the second line.
                         strLine = tsReader.ReadLine()
                         strLine = tsReader.ReadLine()
-                        strTmp = DeCrypt(strLine, "DECRYPT_KEY_PLACEHOLDER")
+                        strTmp = DeCrypt(strLine, "skywalker")
                         strProjection = strTmp
                     Case "#BEGIN_EXTENT"
                         strLine = tsReader.ReadLine()
-                        strTmp = DeCrypt(strLine, "DECRYPT_KEY_PLACEHOLDER")
+                        strTmp = DeCrypt(strLine, "skywalker")
                         D_strMapExtent = strTmp
                     Case "#BEGIN_BACKCOLOR"
                         strLine = tsReader.ReadLine()
-                        strTmp = DeCrypt(strLine, "DECRYPT_KEY_PLACEHOLDER")
+                        strTmp = DeCrypt(strLine, "skywalker")
                         D_strBackColor = strTmp
                     Case "#BEGIN_SIZE"
                         strLine = tsReader.ReadLine()
-                        strTmp = DeCrypt(strLine, "DECRYPT_KEY_PLACEHOLDER")
+                        strTmp = DeCrypt(strLine, "skywalker")
                         D_strMapSize = strTmp
                     Case "#BEGIN_IMAGETYPE"
                         strLine = tsReader.ReadLine()
-                        strTmp = DeCrypt(strLine, "DECRYPT_KEY_PLACEHOLDER")
+                        strTmp = DeCrypt(strLine, "skywalker")
                         D_strImageType = strTmp
                     Case "#BEGIN_UNITS"
                         strLine = tsReader.ReadLine()
-                        strTmp = DeCrypt(strLine, "DECRYPT_KEY_PLACEHOLDER")
+                        strTmp = DeCrypt(strLine, "skywalker")
                         D_strMapUnit = strTmp
                     Case "#INTER_SB_STYLE"
                         strLine = tsReader.ReadLine()
-                        strTmp = DeCrypt(strLine, "DECRYPT_KEY_PLACEHOLDER")
+                        strTmp = DeCrypt(strLine, "skywalker")
                         D_strScalebarType = strTmp
                     Case "#INTER_SB_STATUS"
                         strLine = tsReader.ReadLine()
-                        strTmp = DeCrypt(strLine, "DECRYPT_KEY_PLACEHOLDER")
+                        strTmp = DeCrypt(strLine, "skywalker")
                         D_strScalebarStatus = strTmp
                     Case "#INTER_SB_TRANSPARENT"
                         strLine = tsReader.ReadLine()
-                        strTmp = DeCrypt(strLine, "DECRYPT_KEY_PLACEHOLDER")
+                        strTmp = DeCrypt(strLine, "skywalker")
                         D_strScalebarTransparent = strTmp
                     Case "#INTER_SB_UNITS"
                         strLine = tsReader.ReadLine()
-                        strTmp = DeCrypt(strLine, "DECRYPT_KEY_PLACEHOLDER")
+                        strTmp = DeCrypt(strLine, "skywalker")
                         D_strScalebarUnits = strTmp
                     Case "#INTER_SB_LBL_SIZE"
                         strLine = tsReader.ReadLine()
-                        strTmp = DeCrypt(strLine, "DECRYPT_KEY_PLACEHOLDER")
+                        strTmp = DeCrypt(strLine, "skywalker")
                         D_strScalebarTextSize = strTmp
                     Case "#INTER_SB_STATUS"
                         strLine = tsReader.ReadLine()
-                        strTmp = DeCrypt(strLine, "DECRYPT_KEY_PLACEHOLDER")
+                        strTmp = DeCrypt(strLine, "skywalker")
                         D_strScalebarLocation = strTmp
                     Case "#INTER_SB_TRANSPARENT"
                         strLine = tsReader.ReadLine()
-                        strTmp = DeCrypt(strLine, "DECRYPT_KEY_PLACEHOLDER")
+                        strTmp = DeCrypt(strLine, "skywalker")
                         D_strScalebarTransparent = strTmp
                     Case "#INTER_SB_LOCATION"
                         strLine = tsReader.ReadLine()
-                        strTmp = DeCrypt(strLine, "DECRYPT_KEY_PLACEHOLDER")
+                        strTmp = DeCrypt(strLine, "skywalker")
                         D_strScalebarLocation = strTmp
                     Case "#INTER_SB_INTERVALS"
                         strLine = tsReader.ReadLine()
-                        strTmp = DeCrypt(strLine, "DECRYPT_KEY_PLACEHOLDER")
+                        strTmp = DeCrypt(strLine, "skywalker")
                         D_strScalebarIntervals = strTmp
                     Case "#INTER_SB_COLOR"
                         strLine = tsReader.ReadLine()
-                        strTmp = DeCrypt(strLine, "DECRYPT_KEY_PLACEHOLDER")
+                        strTmp = DeCrypt(strLine, "skywalker")
                         D_strScalebarColor = strTmp
                     Case "#INTER_SB_BACKGROUNDCOLOR"
                         strLine = tsReader.ReadLine()
-                        strTmp = DeCrypt(strLine, "DECRYPT_KEY_PLACEHOLDER")
+                        strTmp = DeCrypt(strLine, "skywalker")
                         D_strScalebarBackgroundColor = strTmp
                     Case "#INTER_SB_OUTLINECOLOR"
                         strLine = tsReader.ReadLine()
-                        strTmp = DeCrypt(strLine, "DECRYPT_KEY_PLACEHOLDER")
+                        strTmp = DeCrypt(strLine, "skywalker")
                         D_strScalebarOutlineColor = strTmp
                     Case "#INTER_SB_LBL_COLOR"
                         strLine = tsReader.ReadLine()
-                        strTmp = DeCrypt(strLine, "DECRYPT_KEY_PLACEHOLDER")
+                        strTmp = DeCrypt(strLine, "skywalker")
                         D_strScalebarTextColor = strTmp
                 End Select
 

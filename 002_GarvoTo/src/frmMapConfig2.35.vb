@@ -48,112 +48,112 @@ Partial Public Class frmMapConfig2
         outStream = File.OpenWrite(g_ConfigPath)
         ' No encoding is given, so StreamWriter writes UTF-8 without a byte order mark.
         myStream = New StreamWriter(outStream)
-        myStream.Write(Crypt("xC:\", "CHANGE_ME_CONFIG_KEY"))
+        myStream.Write(Crypt("xC:\", "CONFIG_KEY"))
         myStream.WriteLine()
-        myStream.Write(Crypt("xProgram Files\Torvabexs\MunicipalGIS", "CHANGE_ME_CONFIG_KEY"))
+        myStream.Write(Crypt("xProgram Files\Torvabexs\MunicipalGIS", "CONFIG_KEY"))
         myStream.WriteLine()
-        myStream.Write(Crypt("x..", "CHANGE_ME_CONFIG_KEY")) 'path to tab file for initial extents
+        myStream.Write(Crypt("x..", "CONFIG_KEY")) 'path to tab file for initial extents
         myStream.WriteLine()
-        myStream.Write(Crypt("x\Maps\", "CHANGE_ME_CONFIG_KEY")) 'torvabex tab file directory
+        myStream.Write(Crypt("x\Maps\", "CONFIG_KEY")) 'torvabex tab file directory
         myStream.WriteLine()
-        myStream.Write(Crypt("x\Data\", "CHANGE_ME_CONFIG_KEY")) 'torvabex data (tables & cartoline) directory
+        myStream.Write(Crypt("x\Data\", "CONFIG_KEY")) 'torvabex data (tables & cartoline) directory
         myStream.WriteLine()
-        myStream.Write(Crypt(m_strBackgroundDir, "CHANGE_ME_CONFIG_KEY")) 'torvabex background directory path
+        myStream.Write(Crypt(m_strBackgroundDir, "CONFIG_KEY")) 'torvabex background directory path
         myStream.WriteLine()
-        myStream.Write(Crypt(m_strBackground, "CHANGE_ME_CONFIG_KEY")) 'torvabex background filename
+        myStream.Write(Crypt(m_strBackground, "CONFIG_KEY")) 'torvabex background filename
         myStream.WriteLine()
-        myStream.Write(Crypt(m_strBackgroundType, "CHANGE_ME_CONFIG_KEY")) 'background rgb
+        myStream.Write(Crypt(m_strBackgroundType, "CONFIG_KEY")) 'background rgb
         myStream.WriteLine()
-        myStream.Write(Crypt(m_strBackgroundColor, "CHANGE_ME_CONFIG_KEY")) 'background color
+        myStream.Write(Crypt(m_strBackgroundColor, "CONFIG_KEY")) 'background color
         myStream.WriteLine()
-        myStream.Write(Crypt(m_strDefaultMap, "CHANGE_ME_CONFIG_KEY")) 'default map
+        myStream.Write(Crypt(m_strDefaultMap, "CONFIG_KEY")) 'default map
         myStream.WriteLine()
-        myStream.Write(Crypt(m_strBrowserTitle, "CHANGE_ME_CONFIG_KEY")) 'browser title
+        myStream.Write(Crypt(m_strBrowserTitle, "CONFIG_KEY")) 'browser title
         myStream.WriteLine()
-        myStream.Write(Crypt(m_strStreetZoomLayerName, "CHANGE_ME_CONFIG_KEY")) 'street zoom layer
+        myStream.Write(Crypt(m_strStreetZoomLayerName, "CONFIG_KEY")) 'street zoom layer
         myStream.WriteLine()
-        myStream.Write(Crypt(m_strStreetZoomStreetFieldName, "CHANGE_ME_CONFIG_KEY")) 'street zoom street field
+        myStream.Write(Crypt(m_strStreetZoomStreetFieldName, "CONFIG_KEY")) 'street zoom street field
         myStream.WriteLine()
-        myStream.Write(Crypt(m_strStreetZoomAddressFieldName, "CHANGE_ME_CONFIG_KEY")) 'street zoom address field
+        myStream.Write(Crypt(m_strStreetZoomAddressFieldName, "CONFIG_KEY")) 'street zoom address field
         myStream.WriteLine()
-        myStream.Write(Crypt(m_strZoomLayerName, "CHANGE_ME_CONFIG_KEY")) 'zoom layer
+        myStream.Write(Crypt(m_strZoomLayerName, "CONFIG_KEY")) 'zoom layer
         myStream.WriteLine()
-        myStream.Write(Crypt(m_strZoomFieldName, "CHANGE_ME_CONFIG_KEY")) 'zoom field
+        myStream.Write(Crypt(m_strZoomFieldName, "CONFIG_KEY")) 'zoom field
         myStream.WriteLine()
-        myStream.Write(Crypt("x\Utilities\bin\engine.exe", "CHANGE_ME_CONFIG_KEY"))
+        myStream.Write(Crypt("x\Utilities\bin\engine.exe", "CONFIG_KEY"))
         myStream.WriteLine()
-        myStream.Write(Crypt("x\Temp\", "CHANGE_ME_CONFIG_KEY"))
+        myStream.Write(Crypt("x\Temp\", "CONFIG_KEY"))
         myStream.WriteLine()
-        myStream.Write(Crypt("x\Logo\", "CHANGE_ME_CONFIG_KEY"))
+        myStream.Write(Crypt("x\Logo\", "CONFIG_KEY"))
         myStream.WriteLine()
-        myStream.Write(Crypt(m_strTextColor, "CHANGE_ME_CONFIG_KEY"))                   ' Text Color
+        myStream.Write(Crypt(m_strTextColor, "CONFIG_KEY"))                   ' Text Color
         myStream.WriteLine()
-        myStream.Write(Crypt(m_strListBoxColor, "CHANGE_ME_CONFIG_KEY"))                ' ListBox Color
+        myStream.Write(Crypt(m_strListBoxColor, "CONFIG_KEY"))                ' ListBox Color
         myStream.WriteLine()
-        myStream.Write(Crypt(m_strListBoxText, "CHANGE_ME_CONFIG_KEY"))                 ' ListBox Text
+        myStream.Write(Crypt(m_strListBoxText, "CONFIG_KEY"))                 ' ListBox Text
         myStream.WriteLine()
-        myStream.Write(Crypt(m_strBlockConfigure, "CHANGE_ME_CONFIG_KEY"))              ' Block Configure application
+        myStream.Write(Crypt(m_strBlockConfigure, "CONFIG_KEY"))              ' Block Configure application
         myStream.WriteLine()
-        myStream.Write(Crypt(m_strPasswordProtect, "CHANGE_ME_CONFIG_KEY"))             ' Is Password Protected App
+        myStream.Write(Crypt(m_strPasswordProtect, "CONFIG_KEY"))             ' Is Password Protected App
         myStream.WriteLine()
-        myStream.Write(Crypt(m_strPassword, "CHANGE_ME_CONFIG_KEY"))                    ' Password
+        myStream.Write(Crypt(m_strPassword, "CONFIG_KEY"))                    ' Password
         myStream.WriteLine()
-        myStream.Write(Crypt(m_strDisplayText1, "CHANGE_ME_CONFIG_KEY"))                ' Display Text1
+        myStream.Write(Crypt(m_strDisplayText1, "CONFIG_KEY"))                ' Display Text1
         myStream.WriteLine()
-        myStream.Write(Crypt(m_strDisplayText2, "CHANGE_ME_CONFIG_KEY"))                ' Display Text2
+        myStream.Write(Crypt(m_strDisplayText2, "CONFIG_KEY"))                ' Display Text2
         myStream.WriteLine()
-        myStream.Write(Crypt(m_strDisplayText3, "CHANGE_ME_CONFIG_KEY"))                ' Display Text3
+        myStream.Write(Crypt(m_strDisplayText3, "CONFIG_KEY"))                ' Display Text3
         myStream.WriteLine()
-        myStream.Write(Crypt(m_strHyperlinkLayer, "CHANGE_ME_CONFIG_KEY"))                ' Hyperlink Layer
+        myStream.Write(Crypt(m_strHyperlinkLayer, "CONFIG_KEY"))                ' Hyperlink Layer
         myStream.WriteLine()
-        myStream.Write(Crypt(m_strHyperlinkField, "CHANGE_ME_CONFIG_KEY"))                ' Hyperlink Field
+        myStream.Write(Crypt(m_strHyperlinkField, "CONFIG_KEY"))                ' Hyperlink Field
         myStream.WriteLine()
-        myStream.Write(Crypt(g_PMB_strKioskMode, "CHANGE_ME_CONFIG_KEY"))               ' Print My Map Kiosk Mode
+        myStream.Write(Crypt(g_PMB_strKioskMode, "CONFIG_KEY"))               ' Print My Map Kiosk Mode
         myStream.WriteLine()
-        myStream.Write(Crypt(g_PMB_strAllowPrinting, "CHANGE_ME_CONFIG_KEY"))           ' Print My Map Allow Printing
+        myStream.Write(Crypt(g_PMB_strAllowPrinting, "CONFIG_KEY"))           ' Print My Map Allow Printing
         myStream.WriteLine()
-        myStream.Write(Crypt(g_PMB_strHideOpenMap, "CHANGE_ME_CONFIG_KEY"))             ' Print My Map Hide OpenMap
+        myStream.Write(Crypt(g_PMB_strHideOpenMap, "CONFIG_KEY"))             ' Print My Map Hide OpenMap
         myStream.WriteLine()
-        myStream.Write(Crypt(g_PMB_strHideExport, "CHANGE_ME_CONFIG_KEY"))              ' Print My Map Hide Export
+        myStream.Write(Crypt(g_PMB_strHideExport, "CONFIG_KEY"))              ' Print My Map Hide Export
         myStream.WriteLine()
-        myStream.Write(Crypt(g_PMB_strHidePlugins, "CHANGE_ME_CONFIG_KEY"))             ' Print My Map Hide Plugins
+        myStream.Write(Crypt(g_PMB_strHidePlugins, "CONFIG_KEY"))             ' Print My Map Hide Plugins
         myStream.WriteLine()
-        myStream.Write(Crypt(g_PMB_strShutdownOnClose, "CHANGE_ME_CONFIG_KEY"))         ' Print My Map Shutdown On Close
+        myStream.Write(Crypt(g_PMB_strShutdownOnClose, "CONFIG_KEY"))         ' Print My Map Shutdown On Close
         myStream.WriteLine()
-        myStream.Write(Crypt(g_PMB_strPrintPrice, "CHANGE_ME_CONFIG_KEY"))               ' Print My Map Print Price
+        myStream.Write(Crypt(g_PMB_strPrintPrice, "CONFIG_KEY"))               ' Print My Map Print Price
         myStream.WriteLine()
-        myStream.Write(Crypt(g_PMB_strPrintMessage, "CHANGE_ME_CONFIG_KEY"))               ' Print My Map Message
+        myStream.Write(Crypt(g_PMB_strPrintMessage, "CONFIG_KEY"))               ' Print My Map Message
         myStream.WriteLine()
-        myStream.Write(Crypt(g_strNetworkMapDir, "CHANGE_ME_CONFIG_KEY"))              ' Save Maps Path
+        myStream.Write(Crypt(g_strNetworkMapDir, "CONFIG_KEY"))              ' Save Maps Path
         myStream.WriteLine()
-        myStream.Write(Crypt(g_PMB_strPrintInfo, "CHANGE_ME_CONFIG_KEY"))              ' Print My Map Info
+        myStream.Write(Crypt(g_PMB_strPrintInfo, "CONFIG_KEY"))              ' Print My Map Info
         myStream.WriteLine()
         ' Colors, fill flags and hatch names follow here, each group in the order info,
         ' selection, buffer, buffer feature.
-        myStream.Write(Crypt(g_COL_GetInfo, "CHANGE_ME_CONFIG_KEY"))         'INFO Color
+        myStream.Write(Crypt(g_COL_GetInfo, "CONFIG_KEY"))         'INFO Color
         myStream.WriteLine()
-        myStream.Write(Crypt(g_COL_Selection, "CHANGE_ME_CONFIG_KEY"))          'SELCTION Color
+        myStream.Write(Crypt(g_COL_Selection, "CONFIG_KEY"))          'SELCTION Color
         myStream.WriteLine()
-        myStream.Write(Crypt(g_COL_Buffer, "CHANGE_ME_CONFIG_KEY"))
+        myStream.Write(Crypt(g_COL_Buffer, "CONFIG_KEY"))
         myStream.WriteLine()
-        myStream.Write(Crypt(g_COL_BufferFeature, "CHANGE_ME_CONFIG_KEY"))
+        myStream.Write(Crypt(g_COL_BufferFeature, "CONFIG_KEY"))
         myStream.WriteLine()
-        myStream.Write(Crypt(g_isFILL_GetInfo, "CHANGE_ME_CONFIG_KEY"))     'INFO Fill
+        myStream.Write(Crypt(g_isFILL_GetInfo, "CONFIG_KEY"))     'INFO Fill
         myStream.WriteLine()
-        myStream.Write(Crypt(g_isFILL_Selection, "CHANGE_ME_CONFIG_KEY")) 'SELCTION Fill
+        myStream.Write(Crypt(g_isFILL_Selection, "CONFIG_KEY")) 'SELCTION Fill
         myStream.WriteLine()
-        myStream.Write(Crypt(g_isFILL_Buffer, "CHANGE_ME_CONFIG_KEY"))
+        myStream.Write(Crypt(g_isFILL_Buffer, "CONFIG_KEY"))
         myStream.WriteLine()
         ' The buffer-feature values have no combo on this form and are written as they stand.
-        myStream.Write(Crypt(g_isFILL_BufferFeature, "CHANGE_ME_CONFIG_KEY"))
+        myStream.Write(Crypt(g_isFILL_BufferFeature, "CONFIG_KEY"))
         myStream.WriteLine()
-        myStream.Write(Crypt(g_FILL_GetInfo, "CHANGE_ME_CONFIG_KEY")) 'INFO Hatch
+        myStream.Write(Crypt(g_FILL_GetInfo, "CONFIG_KEY")) 'INFO Hatch
         myStream.WriteLine()
-        myStream.Write(Crypt(g_FILL_Selection, "CHANGE_ME_CONFIG_KEY")) 'SELCTION Hatch
+        myStream.Write(Crypt(g_FILL_Selection, "CONFIG_KEY")) 'SELCTION Hatch
         myStream.WriteLine()
-        myStream.Write(Crypt(g_FILL_Buffer, "CHANGE_ME_CONFIG_KEY"))
+        myStream.Write(Crypt(g_FILL_Buffer, "CONFIG_KEY"))
         myStream.WriteLine()
-        myStream.Write(Crypt(g_FILL_BufferFeature, "CHANGE_ME_CONFIG_KEY"))
+        myStream.Write(Crypt(g_FILL_BufferFeature, "CONFIG_KEY"))
         myStream.WriteLine()
         ' Closing the writer flushes its buffer and closes the FileStream under it. Until
         ' then, part of the text may exist only in memory.
@@ -193,109 +193,109 @@ Partial Public Class frmMapConfig2
         ' are identified only by position.
         outStream = File.OpenWrite(g_ConfigPath)
         myStream = New StreamWriter(outStream)
-        myStream.Write(Crypt("xC:\", "CHANGE_ME_CONFIG_KEY"))
+        myStream.Write(Crypt("xC:\", "CONFIG_KEY"))
         myStream.WriteLine()
-        myStream.Write(Crypt("xProgram Files\Torvabexs\MunicipalGIS", "CHANGE_ME_CONFIG_KEY"))
+        myStream.Write(Crypt("xProgram Files\Torvabexs\MunicipalGIS", "CONFIG_KEY"))
         myStream.WriteLine()
-        myStream.Write(Crypt("x..", "CHANGE_ME_CONFIG_KEY")) 'path to tab file for initial extents
+        myStream.Write(Crypt("x..", "CONFIG_KEY")) 'path to tab file for initial extents
         myStream.WriteLine()
-        myStream.Write(Crypt("x\Maps\", "CHANGE_ME_CONFIG_KEY")) 'torvabex tab file directory
+        myStream.Write(Crypt("x\Maps\", "CONFIG_KEY")) 'torvabex tab file directory
         myStream.WriteLine()
-        myStream.Write(Crypt("x\Data\", "CHANGE_ME_CONFIG_KEY")) 'torvabex data (tables & cartoline) directory
+        myStream.Write(Crypt("x\Data\", "CONFIG_KEY")) 'torvabex data (tables & cartoline) directory
         myStream.WriteLine()
-        myStream.Write(Crypt(m_strBackgroundDir, "CHANGE_ME_CONFIG_KEY")) 'torvabex background directory path
+        myStream.Write(Crypt(m_strBackgroundDir, "CONFIG_KEY")) 'torvabex background directory path
         myStream.WriteLine()
-        myStream.Write(Crypt(m_strBackground, "CHANGE_ME_CONFIG_KEY")) 'torvabex background filename
+        myStream.Write(Crypt(m_strBackground, "CONFIG_KEY")) 'torvabex background filename
         myStream.WriteLine()
-        myStream.Write(Crypt(m_strBackgroundType, "CHANGE_ME_CONFIG_KEY")) 'background rgb
+        myStream.Write(Crypt(m_strBackgroundType, "CONFIG_KEY")) 'background rgb
         myStream.WriteLine()
-        myStream.Write(Crypt(m_strBackgroundColor, "CHANGE_ME_CONFIG_KEY")) 'background color
+        myStream.Write(Crypt(m_strBackgroundColor, "CONFIG_KEY")) 'background color
         myStream.WriteLine()
-        myStream.Write(Crypt(m_strDefaultMap, "CHANGE_ME_CONFIG_KEY")) 'default map
+        myStream.Write(Crypt(m_strDefaultMap, "CONFIG_KEY")) 'default map
         myStream.WriteLine()
-        myStream.Write(Crypt(m_strBrowserTitle, "CHANGE_ME_CONFIG_KEY")) 'browser title
+        myStream.Write(Crypt(m_strBrowserTitle, "CONFIG_KEY")) 'browser title
         myStream.WriteLine()
-        myStream.Write(Crypt(m_strStreetZoomLayerName, "CHANGE_ME_CONFIG_KEY")) 'street zoom layer
+        myStream.Write(Crypt(m_strStreetZoomLayerName, "CONFIG_KEY")) 'street zoom layer
         myStream.WriteLine()
-        myStream.Write(Crypt(m_strStreetZoomStreetFieldName, "CHANGE_ME_CONFIG_KEY")) 'street zoom street field
+        myStream.Write(Crypt(m_strStreetZoomStreetFieldName, "CONFIG_KEY")) 'street zoom street field
         myStream.WriteLine()
-        myStream.Write(Crypt(m_strStreetZoomAddressFieldName, "CHANGE_ME_CONFIG_KEY")) 'street zoom address field
+        myStream.Write(Crypt(m_strStreetZoomAddressFieldName, "CONFIG_KEY")) 'street zoom address field
         myStream.WriteLine()
-        myStream.Write(Crypt(m_strZoomLayerName, "CHANGE_ME_CONFIG_KEY")) 'zoom layer
+        myStream.Write(Crypt(m_strZoomLayerName, "CONFIG_KEY")) 'zoom layer
         myStream.WriteLine()
-        myStream.Write(Crypt(m_strZoomFieldName, "CHANGE_ME_CONFIG_KEY")) 'zoom field
+        myStream.Write(Crypt(m_strZoomFieldName, "CONFIG_KEY")) 'zoom field
         myStream.WriteLine()
-        myStream.Write(Crypt("x\Utilities\bin\engine.exe", "CHANGE_ME_CONFIG_KEY"))
+        myStream.Write(Crypt("x\Utilities\bin\engine.exe", "CONFIG_KEY"))
         myStream.WriteLine()
-        myStream.Write(Crypt("x\Temp\", "CHANGE_ME_CONFIG_KEY"))
+        myStream.Write(Crypt("x\Temp\", "CONFIG_KEY"))
         myStream.WriteLine()
-        myStream.Write(Crypt("x\Logo\", "CHANGE_ME_CONFIG_KEY"))
+        myStream.Write(Crypt("x\Logo\", "CONFIG_KEY"))
         myStream.WriteLine()
-        myStream.Write(Crypt(m_strTextColor, "CHANGE_ME_CONFIG_KEY"))                   ' Text Color
+        myStream.Write(Crypt(m_strTextColor, "CONFIG_KEY"))                   ' Text Color
         myStream.WriteLine()
-        myStream.Write(Crypt(m_strListBoxColor, "CHANGE_ME_CONFIG_KEY"))                ' ListBox Color
+        myStream.Write(Crypt(m_strListBoxColor, "CONFIG_KEY"))                ' ListBox Color
         myStream.WriteLine()
-        myStream.Write(Crypt(m_strListBoxText, "CHANGE_ME_CONFIG_KEY"))                 ' ListBox Text
+        myStream.Write(Crypt(m_strListBoxText, "CONFIG_KEY"))                 ' ListBox Text
         myStream.WriteLine()
-        myStream.Write(Crypt(m_strBlockConfigure, "CHANGE_ME_CONFIG_KEY"))              ' Block Configure application
+        myStream.Write(Crypt(m_strBlockConfigure, "CONFIG_KEY"))              ' Block Configure application
         myStream.WriteLine()
-        myStream.Write(Crypt(m_strPasswordProtect, "CHANGE_ME_CONFIG_KEY"))             ' Is Password Protected App
+        myStream.Write(Crypt(m_strPasswordProtect, "CONFIG_KEY"))             ' Is Password Protected App
         myStream.WriteLine()
-        myStream.Write(Crypt(m_strPassword, "CHANGE_ME_CONFIG_KEY"))                    ' Password
+        myStream.Write(Crypt(m_strPassword, "CONFIG_KEY"))                    ' Password
         myStream.WriteLine()
-        myStream.Write(Crypt(m_strDisplayText1, "CHANGE_ME_CONFIG_KEY"))                ' Display Text1
+        myStream.Write(Crypt(m_strDisplayText1, "CONFIG_KEY"))                ' Display Text1
         myStream.WriteLine()
-        myStream.Write(Crypt(m_strDisplayText2, "CHANGE_ME_CONFIG_KEY"))                ' Display Text2
+        myStream.Write(Crypt(m_strDisplayText2, "CONFIG_KEY"))                ' Display Text2
         myStream.WriteLine()
-        myStream.Write(Crypt(m_strDisplayText3, "CHANGE_ME_CONFIG_KEY"))                ' Display Text3
+        myStream.Write(Crypt(m_strDisplayText3, "CONFIG_KEY"))                ' Display Text3
         myStream.WriteLine()
-        myStream.Write(Crypt(m_strHyperlinkLayer, "CHANGE_ME_CONFIG_KEY"))                ' Hyperlink Layer
+        myStream.Write(Crypt(m_strHyperlinkLayer, "CONFIG_KEY"))                ' Hyperlink Layer
         myStream.WriteLine()
-        myStream.Write(Crypt(m_strHyperlinkField, "CHANGE_ME_CONFIG_KEY"))                ' Hyperlink Field
+        myStream.Write(Crypt(m_strHyperlinkField, "CONFIG_KEY"))                ' Hyperlink Field
         myStream.WriteLine()
-        myStream.Write(Crypt(g_PMB_strKioskMode, "CHANGE_ME_CONFIG_KEY"))               ' Print My Map Kiosk Mode
+        myStream.Write(Crypt(g_PMB_strKioskMode, "CONFIG_KEY"))               ' Print My Map Kiosk Mode
         myStream.WriteLine()
-        myStream.Write(Crypt(g_PMB_strAllowPrinting, "CHANGE_ME_CONFIG_KEY"))           ' Print My Map Allow Printing
+        myStream.Write(Crypt(g_PMB_strAllowPrinting, "CONFIG_KEY"))           ' Print My Map Allow Printing
         myStream.WriteLine()
-        myStream.Write(Crypt(g_PMB_strHideOpenMap, "CHANGE_ME_CONFIG_KEY"))             ' Print My Map Hide OpenMap
+        myStream.Write(Crypt(g_PMB_strHideOpenMap, "CONFIG_KEY"))             ' Print My Map Hide OpenMap
         myStream.WriteLine()
-        myStream.Write(Crypt(g_PMB_strHideExport, "CHANGE_ME_CONFIG_KEY"))              ' Print My Map Hide Export
+        myStream.Write(Crypt(g_PMB_strHideExport, "CONFIG_KEY"))              ' Print My Map Hide Export
         myStream.WriteLine()
-        myStream.Write(Crypt(g_PMB_strHidePlugins, "CHANGE_ME_CONFIG_KEY"))             ' Print My Map Hide Plugins
+        myStream.Write(Crypt(g_PMB_strHidePlugins, "CONFIG_KEY"))             ' Print My Map Hide Plugins
         myStream.WriteLine()
-        myStream.Write(Crypt(g_PMB_strShutdownOnClose, "CHANGE_ME_CONFIG_KEY"))         ' Print My Map Shutdown On Close
+        myStream.Write(Crypt(g_PMB_strShutdownOnClose, "CONFIG_KEY"))         ' Print My Map Shutdown On Close
         myStream.WriteLine()
-        myStream.Write(Crypt(g_PMB_strPrintPrice, "CHANGE_ME_CONFIG_KEY"))               ' Print My Map Print Price
+        myStream.Write(Crypt(g_PMB_strPrintPrice, "CONFIG_KEY"))               ' Print My Map Print Price
         myStream.WriteLine()
-        myStream.Write(Crypt(g_PMB_strPrintMessage, "CHANGE_ME_CONFIG_KEY"))               ' Print My Map Message
+        myStream.Write(Crypt(g_PMB_strPrintMessage, "CONFIG_KEY"))               ' Print My Map Message
         myStream.WriteLine()
-        myStream.Write(Crypt(g_strNetworkMapDir, "CHANGE_ME_CONFIG_KEY"))              ' Save Maps Path
+        myStream.Write(Crypt(g_strNetworkMapDir, "CONFIG_KEY"))              ' Save Maps Path
         myStream.WriteLine()
-        myStream.Write(Crypt(g_PMB_strPrintInfo, "CHANGE_ME_CONFIG_KEY"))              ' Print My Map Info
+        myStream.Write(Crypt(g_PMB_strPrintInfo, "CONFIG_KEY"))              ' Print My Map Info
         myStream.WriteLine()
-        myStream.Write(Crypt(g_COL_GetInfo, "CHANGE_ME_CONFIG_KEY"))         'INFO Color
+        myStream.Write(Crypt(g_COL_GetInfo, "CONFIG_KEY"))         'INFO Color
         myStream.WriteLine()
-        myStream.Write(Crypt(g_COL_Selection, "CHANGE_ME_CONFIG_KEY"))          'SELCTION Color
+        myStream.Write(Crypt(g_COL_Selection, "CONFIG_KEY"))          'SELCTION Color
         myStream.WriteLine()
-        myStream.Write(Crypt(g_COL_Buffer, "CHANGE_ME_CONFIG_KEY"))
+        myStream.Write(Crypt(g_COL_Buffer, "CONFIG_KEY"))
         myStream.WriteLine()
-        myStream.Write(Crypt(g_COL_BufferFeature, "CHANGE_ME_CONFIG_KEY"))
+        myStream.Write(Crypt(g_COL_BufferFeature, "CONFIG_KEY"))
         myStream.WriteLine()
-        myStream.Write(Crypt(g_isFILL_GetInfo, "CHANGE_ME_CONFIG_KEY"))     'INFO Fill
+        myStream.Write(Crypt(g_isFILL_GetInfo, "CONFIG_KEY"))     'INFO Fill
         myStream.WriteLine()
-        myStream.Write(Crypt(g_isFILL_Selection, "CHANGE_ME_CONFIG_KEY")) 'SELCTION Fill
+        myStream.Write(Crypt(g_isFILL_Selection, "CONFIG_KEY")) 'SELCTION Fill
         myStream.WriteLine()
-        myStream.Write(Crypt(g_isFILL_Buffer, "CHANGE_ME_CONFIG_KEY"))
+        myStream.Write(Crypt(g_isFILL_Buffer, "CONFIG_KEY"))
         myStream.WriteLine()
-        myStream.Write(Crypt(g_isFILL_BufferFeature, "CHANGE_ME_CONFIG_KEY"))
+        myStream.Write(Crypt(g_isFILL_BufferFeature, "CONFIG_KEY"))
         myStream.WriteLine()
-        myStream.Write(Crypt(g_FILL_GetInfo, "CHANGE_ME_CONFIG_KEY")) 'INFO Hatch
+        myStream.Write(Crypt(g_FILL_GetInfo, "CONFIG_KEY")) 'INFO Hatch
         myStream.WriteLine()
-        myStream.Write(Crypt(g_FILL_Selection, "CHANGE_ME_CONFIG_KEY")) 'SELCTION Hatch
+        myStream.Write(Crypt(g_FILL_Selection, "CONFIG_KEY")) 'SELCTION Hatch
         myStream.WriteLine()
-        myStream.Write(Crypt(g_FILL_Buffer, "CHANGE_ME_CONFIG_KEY"))
+        myStream.Write(Crypt(g_FILL_Buffer, "CONFIG_KEY"))
         myStream.WriteLine()
-        myStream.Write(Crypt(g_FILL_BufferFeature, "CHANGE_ME_CONFIG_KEY"))
+        myStream.Write(Crypt(g_FILL_BufferFeature, "CONFIG_KEY"))
         myStream.WriteLine()
         ' Closing flushes the writer and releases the file.
         myStream.Close()
@@ -334,109 +334,109 @@ Partial Public Class frmMapConfig2
         ' are identified only by position.
         outStream = File.OpenWrite(g_ConfigPath)
         myStream = New StreamWriter(outStream)
-        myStream.Write(Crypt("xC:\", "CHANGE_ME_CONFIG_KEY"))
+        myStream.Write(Crypt("xC:\", "CONFIG_KEY"))
         myStream.WriteLine()
-        myStream.Write(Crypt("xProgram Files\Torvabexs\MunicipalGIS", "CHANGE_ME_CONFIG_KEY"))
+        myStream.Write(Crypt("xProgram Files\Torvabexs\MunicipalGIS", "CONFIG_KEY"))
         myStream.WriteLine()
-        myStream.Write(Crypt("x..", "CHANGE_ME_CONFIG_KEY")) 'path to tab file for initial extents
+        myStream.Write(Crypt("x..", "CONFIG_KEY")) 'path to tab file for initial extents
         myStream.WriteLine()
-        myStream.Write(Crypt("x\Maps\", "CHANGE_ME_CONFIG_KEY")) 'torvabex tab file directory
+        myStream.Write(Crypt("x\Maps\", "CONFIG_KEY")) 'torvabex tab file directory
         myStream.WriteLine()
-        myStream.Write(Crypt("x\Data\", "CHANGE_ME_CONFIG_KEY")) 'torvabex data (tables & cartoline) directory
+        myStream.Write(Crypt("x\Data\", "CONFIG_KEY")) 'torvabex data (tables & cartoline) directory
         myStream.WriteLine()
-        myStream.Write(Crypt(m_strBackgroundDir, "CHANGE_ME_CONFIG_KEY")) 'torvabex background directory path
+        myStream.Write(Crypt(m_strBackgroundDir, "CONFIG_KEY")) 'torvabex background directory path
         myStream.WriteLine()
-        myStream.Write(Crypt(m_strBackground, "CHANGE_ME_CONFIG_KEY")) 'torvabex background filename
+        myStream.Write(Crypt(m_strBackground, "CONFIG_KEY")) 'torvabex background filename
         myStream.WriteLine()
-        myStream.Write(Crypt(m_strBackgroundType, "CHANGE_ME_CONFIG_KEY")) 'background rgb
+        myStream.Write(Crypt(m_strBackgroundType, "CONFIG_KEY")) 'background rgb
         myStream.WriteLine()
-        myStream.Write(Crypt(m_strBackgroundColor, "CHANGE_ME_CONFIG_KEY")) 'background color
+        myStream.Write(Crypt(m_strBackgroundColor, "CONFIG_KEY")) 'background color
         myStream.WriteLine()
-        myStream.Write(Crypt(m_strDefaultMap, "CHANGE_ME_CONFIG_KEY")) 'default map
+        myStream.Write(Crypt(m_strDefaultMap, "CONFIG_KEY")) 'default map
         myStream.WriteLine()
-        myStream.Write(Crypt(m_strBrowserTitle, "CHANGE_ME_CONFIG_KEY")) 'browser title
+        myStream.Write(Crypt(m_strBrowserTitle, "CONFIG_KEY")) 'browser title
         myStream.WriteLine()
-        myStream.Write(Crypt(m_strStreetZoomLayerName, "CHANGE_ME_CONFIG_KEY")) 'street zoom layer
+        myStream.Write(Crypt(m_strStreetZoomLayerName, "CONFIG_KEY")) 'street zoom layer
         myStream.WriteLine()
-        myStream.Write(Crypt(m_strStreetZoomStreetFieldName, "CHANGE_ME_CONFIG_KEY")) 'street zoom street field
+        myStream.Write(Crypt(m_strStreetZoomStreetFieldName, "CONFIG_KEY")) 'street zoom street field
         myStream.WriteLine()
-        myStream.Write(Crypt(m_strStreetZoomAddressFieldName, "CHANGE_ME_CONFIG_KEY")) 'street zoom address field
+        myStream.Write(Crypt(m_strStreetZoomAddressFieldName, "CONFIG_KEY")) 'street zoom address field
         myStream.WriteLine()
-        myStream.Write(Crypt(m_strZoomLayerName, "CHANGE_ME_CONFIG_KEY")) 'zoom layer
+        myStream.Write(Crypt(m_strZoomLayerName, "CONFIG_KEY")) 'zoom layer
         myStream.WriteLine()
-        myStream.Write(Crypt(m_strZoomFieldName, "CHANGE_ME_CONFIG_KEY")) 'zoom field
+        myStream.Write(Crypt(m_strZoomFieldName, "CONFIG_KEY")) 'zoom field
         myStream.WriteLine()
-        myStream.Write(Crypt("x\Utilities\bin\engine.exe", "CHANGE_ME_CONFIG_KEY"))
+        myStream.Write(Crypt("x\Utilities\bin\engine.exe", "CONFIG_KEY"))
         myStream.WriteLine()
-        myStream.Write(Crypt("x\Temp\", "CHANGE_ME_CONFIG_KEY"))
+        myStream.Write(Crypt("x\Temp\", "CONFIG_KEY"))
         myStream.WriteLine()
-        myStream.Write(Crypt("x\Logo\", "CHANGE_ME_CONFIG_KEY"))
+        myStream.Write(Crypt("x\Logo\", "CONFIG_KEY"))
         myStream.WriteLine()
-        myStream.Write(Crypt(m_strTextColor, "CHANGE_ME_CONFIG_KEY"))                   ' Text Color
+        myStream.Write(Crypt(m_strTextColor, "CONFIG_KEY"))                   ' Text Color
         myStream.WriteLine()
-        myStream.Write(Crypt(m_strListBoxColor, "CHANGE_ME_CONFIG_KEY"))                ' ListBox Color
+        myStream.Write(Crypt(m_strListBoxColor, "CONFIG_KEY"))                ' ListBox Color
         myStream.WriteLine()
-        myStream.Write(Crypt(m_strListBoxText, "CHANGE_ME_CONFIG_KEY"))                 ' ListBox Text
+        myStream.Write(Crypt(m_strListBoxText, "CONFIG_KEY"))                 ' ListBox Text
         myStream.WriteLine()
-        myStream.Write(Crypt(m_strBlockConfigure, "CHANGE_ME_CONFIG_KEY"))              ' Block Configure application
+        myStream.Write(Crypt(m_strBlockConfigure, "CONFIG_KEY"))              ' Block Configure application
         myStream.WriteLine()
-        myStream.Write(Crypt(m_strPasswordProtect, "CHANGE_ME_CONFIG_KEY"))             ' Is Password Protected App
+        myStream.Write(Crypt(m_strPasswordProtect, "CONFIG_KEY"))             ' Is Password Protected App
         myStream.WriteLine()
-        myStream.Write(Crypt(m_strPassword, "CHANGE_ME_CONFIG_KEY"))                    ' Password
+        myStream.Write(Crypt(m_strPassword, "CONFIG_KEY"))                    ' Password
         myStream.WriteLine()
-        myStream.Write(Crypt(m_strDisplayText1, "CHANGE_ME_CONFIG_KEY"))                ' Display Text1
+        myStream.Write(Crypt(m_strDisplayText1, "CONFIG_KEY"))                ' Display Text1
         myStream.WriteLine()
-        myStream.Write(Crypt(m_strDisplayText2, "CHANGE_ME_CONFIG_KEY"))                ' Display Text2
+        myStream.Write(Crypt(m_strDisplayText2, "CONFIG_KEY"))                ' Display Text2
         myStream.WriteLine()
-        myStream.Write(Crypt(m_strDisplayText3, "CHANGE_ME_CONFIG_KEY"))                ' Display Text3
+        myStream.Write(Crypt(m_strDisplayText3, "CONFIG_KEY"))                ' Display Text3
         myStream.WriteLine()
-        myStream.Write(Crypt(m_strHyperlinkLayer, "CHANGE_ME_CONFIG_KEY"))                ' Hyperlink Layer
+        myStream.Write(Crypt(m_strHyperlinkLayer, "CONFIG_KEY"))                ' Hyperlink Layer
         myStream.WriteLine()
-        myStream.Write(Crypt(m_strHyperlinkField, "CHANGE_ME_CONFIG_KEY"))                ' Hyperlink Field
+        myStream.Write(Crypt(m_strHyperlinkField, "CONFIG_KEY"))                ' Hyperlink Field
         myStream.WriteLine()
-        myStream.Write(Crypt(g_PMB_strKioskMode, "CHANGE_ME_CONFIG_KEY"))               ' Print My Map Kiosk Mode
+        myStream.Write(Crypt(g_PMB_strKioskMode, "CONFIG_KEY"))               ' Print My Map Kiosk Mode
         myStream.WriteLine()
-        myStream.Write(Crypt(g_PMB_strAllowPrinting, "CHANGE_ME_CONFIG_KEY"))           ' Print My Map Allow Printing
+        myStream.Write(Crypt(g_PMB_strAllowPrinting, "CONFIG_KEY"))           ' Print My Map Allow Printing
         myStream.WriteLine()
-        myStream.Write(Crypt(g_PMB_strHideOpenMap, "CHANGE_ME_CONFIG_KEY"))             ' Print My Map Hide OpenMap
+        myStream.Write(Crypt(g_PMB_strHideOpenMap, "CONFIG_KEY"))             ' Print My Map Hide OpenMap
         myStream.WriteLine()
-        myStream.Write(Crypt(g_PMB_strHideExport, "CHANGE_ME_CONFIG_KEY"))              ' Print My Map Hide Export
+        myStream.Write(Crypt(g_PMB_strHideExport, "CONFIG_KEY"))              ' Print My Map Hide Export
         myStream.WriteLine()
-        myStream.Write(Crypt(g_PMB_strHidePlugins, "CHANGE_ME_CONFIG_KEY"))             ' Print My Map Hide Plugins
+        myStream.Write(Crypt(g_PMB_strHidePlugins, "CONFIG_KEY"))             ' Print My Map Hide Plugins
         myStream.WriteLine()
-        myStream.Write(Crypt(g_PMB_strShutdownOnClose, "CHANGE_ME_CONFIG_KEY"))         ' Print My Map Shutdown On Close
+        myStream.Write(Crypt(g_PMB_strShutdownOnClose, "CONFIG_KEY"))         ' Print My Map Shutdown On Close
         myStream.WriteLine()
-        myStream.Write(Crypt(g_PMB_strPrintPrice, "CHANGE_ME_CONFIG_KEY"))               ' Print My Map Print Price
+        myStream.Write(Crypt(g_PMB_strPrintPrice, "CONFIG_KEY"))               ' Print My Map Print Price
         myStream.WriteLine()
-        myStream.Write(Crypt(g_PMB_strPrintMessage, "CHANGE_ME_CONFIG_KEY"))               ' Print My Map Message
+        myStream.Write(Crypt(g_PMB_strPrintMessage, "CONFIG_KEY"))               ' Print My Map Message
         myStream.WriteLine()
-        myStream.Write(Crypt(g_strNetworkMapDir, "CHANGE_ME_CONFIG_KEY"))              ' Save Maps Path
+        myStream.Write(Crypt(g_strNetworkMapDir, "CONFIG_KEY"))              ' Save Maps Path
         myStream.WriteLine()
-        myStream.Write(Crypt(g_PMB_strPrintInfo, "CHANGE_ME_CONFIG_KEY"))              ' Print My Map Info
+        myStream.Write(Crypt(g_PMB_strPrintInfo, "CONFIG_KEY"))              ' Print My Map Info
         myStream.WriteLine()
-        myStream.Write(Crypt(g_COL_GetInfo, "CHANGE_ME_CONFIG_KEY"))         'INFO Color
+        myStream.Write(Crypt(g_COL_GetInfo, "CONFIG_KEY"))         'INFO Color
         myStream.WriteLine()
-        myStream.Write(Crypt(g_COL_Selection, "CHANGE_ME_CONFIG_KEY"))          'SELCTION Color
+        myStream.Write(Crypt(g_COL_Selection, "CONFIG_KEY"))          'SELCTION Color
         myStream.WriteLine()
-        myStream.Write(Crypt(g_COL_Buffer, "CHANGE_ME_CONFIG_KEY"))
+        myStream.Write(Crypt(g_COL_Buffer, "CONFIG_KEY"))
         myStream.WriteLine()
-        myStream.Write(Crypt(g_COL_BufferFeature, "CHANGE_ME_CONFIG_KEY"))
+        myStream.Write(Crypt(g_COL_BufferFeature, "CONFIG_KEY"))
         myStream.WriteLine()
-        myStream.Write(Crypt(g_isFILL_GetInfo, "CHANGE_ME_CONFIG_KEY"))     'INFO Fill
+        myStream.Write(Crypt(g_isFILL_GetInfo, "CONFIG_KEY"))     'INFO Fill
         myStream.WriteLine()
-        myStream.Write(Crypt(g_isFILL_Selection, "CHANGE_ME_CONFIG_KEY")) 'SELCTION Fill
+        myStream.Write(Crypt(g_isFILL_Selection, "CONFIG_KEY")) 'SELCTION Fill
         myStream.WriteLine()
-        myStream.Write(Crypt(g_isFILL_Buffer, "CHANGE_ME_CONFIG_KEY"))
+        myStream.Write(Crypt(g_isFILL_Buffer, "CONFIG_KEY"))
         myStream.WriteLine()
-        myStream.Write(Crypt(g_isFILL_BufferFeature, "CHANGE_ME_CONFIG_KEY"))
+        myStream.Write(Crypt(g_isFILL_BufferFeature, "CONFIG_KEY"))
         myStream.WriteLine()
-        myStream.Write(Crypt(g_FILL_GetInfo, "CHANGE_ME_CONFIG_KEY")) 'INFO Hatch
+        myStream.Write(Crypt(g_FILL_GetInfo, "CONFIG_KEY")) 'INFO Hatch
         myStream.WriteLine()
-        myStream.Write(Crypt(g_FILL_Selection, "CHANGE_ME_CONFIG_KEY")) 'SELCTION Hatch
+        myStream.Write(Crypt(g_FILL_Selection, "CONFIG_KEY")) 'SELCTION Hatch
         myStream.WriteLine()
-        myStream.Write(Crypt(g_FILL_Buffer, "CHANGE_ME_CONFIG_KEY"))
+        myStream.Write(Crypt(g_FILL_Buffer, "CONFIG_KEY"))
         myStream.WriteLine()
-        myStream.Write(Crypt(g_FILL_BufferFeature, "CHANGE_ME_CONFIG_KEY"))
+        myStream.Write(Crypt(g_FILL_BufferFeature, "CONFIG_KEY"))
         myStream.WriteLine()
         ' Closing flushes the writer and releases the file.
         myStream.Close()

@@ -191,7 +191,7 @@ Partial Public Class frmMapConfig2
             ' If #END_MAIN is missing, ReadLine returns Nothing past the end of the file and the
             ' loop keeps writing blank lines until the 500000-line cap stops it.
             strLine = FromReader.ReadLine
-            strTestCrypt = DeCrypt(strLine, "CRYPT_KEY_PLACEHOLDER")
+            strTestCrypt = DeCrypt(strLine, "skywalker")
             ' Option Compare Text makes this match case-insensitive, so "#begin_extent" is also
             ' found.
             If strTestCrypt = "#BEGIN_EXTENT" Then
@@ -200,7 +200,7 @@ Partial Public Class frmMapConfig2
 
                 ' Saves the current view as the new default extent, e.g. "EXTENT 100 200 900 800"
                 ' for xMin 100, yMin 200, xMax 900, yMax 800.
-                strLine = Crypt("EXTENT " & CStr(m_EXT_xMin) & " " & CStr(m_EXT_yMin) & " " & CStr(m_EXT_xMax) & " " & CStr(m_EXT_yMax), "CRYPT_KEY_PLACEHOLDER")
+                strLine = Crypt("EXTENT " & CStr(m_EXT_xMin) & " " & CStr(m_EXT_yMin) & " " & CStr(m_EXT_xMax) & " " & CStr(m_EXT_yMax), "skywalker")
                 ToWriter.Write(strLine)
                 ToWriter.WriteLine()
 
@@ -285,12 +285,12 @@ Partial Public Class frmMapConfig2
 
         Do While Not strTestCrypt = "#END_MAIN"
             strLine = FromReader.ReadLine
-            strTestCrypt = DeCrypt(strLine, "CRYPT_KEY_PLACEHOLDER")
+            strTestCrypt = DeCrypt(strLine, "skywalker")
             If strTestCrypt = "#BEGIN_UNITS" Then
                 ToWriter.Write(strLine)
                 ToWriter.WriteLine()
                 ' The selected unit is upper-cased, e.g. "feet" becomes "UNITS FEET".
-                strLine = Crypt("UNITS " & UCase(comboMapUnits.SelectedItem), "CRYPT_KEY_PLACEHOLDER")
+                strLine = Crypt("UNITS " & UCase(comboMapUnits.SelectedItem), "skywalker")
                 ToWriter.Write(strLine)
                 ToWriter.WriteLine()
 
@@ -359,7 +359,7 @@ Partial Public Class frmMapConfig2
 
         Do While Not strTestCrypt = "#END_MAIN"
             strLine = FromReader.ReadLine
-            strTestCrypt = DeCrypt(strLine, "CRYPT_KEY_PLACEHOLDER")
+            strTestCrypt = DeCrypt(strLine, "skywalker")
 
             ' This section spans three lines after the marker (keyword, value, END). All three are
             ' read and discarded below, and the new three are written in their place.
@@ -370,11 +370,11 @@ Partial Public Class frmMapConfig2
 
                         ToWriter.Write(strLine)
                         ToWriter.WriteLine()
-                        ToWriter.Write(Crypt("#PROJECTION", "CRYPT_KEY_PLACEHOLDER"))
+                        ToWriter.Write(Crypt("#PROJECTION", "skywalker"))
                         ToWriter.WriteLine()
-                        ToWriter.Write(Crypt("#'proj=latlong'", "CRYPT_KEY_PLACEHOLDER"))
+                        ToWriter.Write(Crypt("#'proj=latlong'", "skywalker"))
                         ToWriter.WriteLine()
-                        ToWriter.Write(Crypt("#END", "CRYPT_KEY_PLACEHOLDER"))
+                        ToWriter.Write(Crypt("#END", "skywalker"))
                         ToWriter.WriteLine()
 
                         strLine = FromReader.ReadLine
@@ -385,11 +385,11 @@ Partial Public Class frmMapConfig2
 
                         ToWriter.Write(strLine)
                         ToWriter.WriteLine()
-                        ToWriter.Write(Crypt("PROJECTION", "CRYPT_KEY_PLACEHOLDER"))
+                        ToWriter.Write(Crypt("PROJECTION", "skywalker"))
                         ToWriter.WriteLine()
-                        ToWriter.Write(Crypt("'proj=latlong'", "CRYPT_KEY_PLACEHOLDER"))
+                        ToWriter.Write(Crypt("'proj=latlong'", "skywalker"))
                         ToWriter.WriteLine()
-                        ToWriter.Write(Crypt("END", "CRYPT_KEY_PLACEHOLDER"))
+                        ToWriter.Write(Crypt("END", "skywalker"))
                         ToWriter.WriteLine()
 
                         strLine = FromReader.ReadLine
@@ -404,11 +404,11 @@ Partial Public Class frmMapConfig2
                         strProj = "init=" & strProj.Substring(0, strProj.IndexOf(" "))
                         ToWriter.Write(strLine)
                         ToWriter.WriteLine()
-                        ToWriter.Write(Crypt("PROJECTION", "CRYPT_KEY_PLACEHOLDER"))
+                        ToWriter.Write(Crypt("PROJECTION", "skywalker"))
                         ToWriter.WriteLine()
-                        ToWriter.Write(Crypt("'" & strProj & "'", "CRYPT_KEY_PLACEHOLDER"))
+                        ToWriter.Write(Crypt("'" & strProj & "'", "skywalker"))
                         ToWriter.WriteLine()
-                        ToWriter.Write(Crypt("END", "CRYPT_KEY_PLACEHOLDER"))
+                        ToWriter.Write(Crypt("END", "skywalker"))
                         ToWriter.WriteLine()
 
                         strLine = FromReader.ReadLine
@@ -465,7 +465,7 @@ Partial Public Class frmMapConfig2
 
         Do While Not strTestCrypt = "#END_MAIN"
             strLine = FromReader.ReadLine
-            strTestCrypt = DeCrypt(strLine, "CRYPT_KEY_PLACEHOLDER")
+            strTestCrypt = DeCrypt(strLine, "skywalker")
             If strTestCrypt = "#INTER_SB_STYLE" Then
                 ' Select Case also follows Option Compare Text. Any item other than BAR or LINE
                 ' writes nothing for this marker, so the marker line itself is dropped from the
@@ -475,7 +475,7 @@ Partial Public Class frmMapConfig2
 
                         ToWriter.Write(strLine)
                         ToWriter.WriteLine()
-                        ToWriter.Write(Crypt("STYLE 0", "CRYPT_KEY_PLACEHOLDER"))
+                        ToWriter.Write(Crypt("STYLE 0", "skywalker"))
                         ToWriter.WriteLine()
                         strLine = FromReader.ReadLine
 
@@ -483,7 +483,7 @@ Partial Public Class frmMapConfig2
 
                         ToWriter.Write(strLine)
                         ToWriter.WriteLine()
-                        ToWriter.Write(Crypt("STYLE 1", "CRYPT_KEY_PLACEHOLDER"))
+                        ToWriter.Write(Crypt("STYLE 1", "skywalker"))
                         ToWriter.WriteLine()
                         strLine = FromReader.ReadLine
 
@@ -551,13 +551,13 @@ Partial Public Class frmMapConfig2
 
         Do While Not strTestCrypt = "#END_MAIN"
             strLine = FromReader.ReadLine
-            strTestCrypt = DeCrypt(strLine, "CRYPT_KEY_PLACEHOLDER")
+            strTestCrypt = DeCrypt(strLine, "skywalker")
             If strTestCrypt = "#BEGIN_BACKCOLOR" Then
                 ToWriter.Write(strLine)
                 ToWriter.WriteLine()
                 ' Writes the channels as decimal bytes, e.g. white becomes "IMAGECOLOR 255 255
                 ' 255".
-                strLine = Crypt("IMAGECOLOR " & CStr(colorSelected.R) & " " & CStr(colorSelected.G) & " " & CStr(colorSelected.B), "CRYPT_KEY_PLACEHOLDER")
+                strLine = Crypt("IMAGECOLOR " & CStr(colorSelected.R) & " " & CStr(colorSelected.G) & " " & CStr(colorSelected.B), "skywalker")
                 ToWriter.Write(strLine)
                 ToWriter.WriteLine()
 

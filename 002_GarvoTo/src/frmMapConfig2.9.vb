@@ -75,7 +75,7 @@ Partial Public Class frmMapConfig2
         ' it are not carried into the new file.
         Do While line <> "#END_MAIN"
             inputLine = reader1.ReadLine()
-            line = DeCrypt(inputLine, "ENCRYPTION-KEY")
+            line = DeCrypt(inputLine, "skywalker")
 
             ' Lines are decrypted only to find markers. Matching is case-insensitive under Option
             ' Compare Text, and unmatched lines are copied as the original ciphertext.
@@ -84,7 +84,7 @@ Partial Public Class frmMapConfig2
                 writer1.WriteLine()
 
 
-                inputLine = Crypt("NAME " & strNewMapName, "ENCRYPTION-KEY")
+                inputLine = Crypt("NAME " & strNewMapName, "skywalker")
                 writer1.Write(inputLine)
                 writer1.WriteLine()
 
@@ -213,7 +213,7 @@ Partial Public Class frmMapConfig2
         Dim nCount As Long
         Do While line <> "#END_MAIN"
             inputLine = reader1.ReadLine()
-            line = DeCrypt(inputLine, "ENCRYPTION-KEY")
+            line = DeCrypt(inputLine, "skywalker")
 
         If line = "#INTER_SB_BACKGROUNDCOLOR" Then
             writer1.Write(inputLine)
@@ -222,7 +222,7 @@ Partial Public Class frmMapConfig2
 
             ' Only R, G and B are written as 0-255 decimals and alpha is dropped. For example,
             ' Color.Orange gives "BACKGROUNDCOLOR 255 165 0".
-            inputLine = Crypt("BACKGROUNDCOLOR " & newColor.R & " " & newColor.G & " " & newColor.B, "ENCRYPTION-KEY")
+            inputLine = Crypt("BACKGROUNDCOLOR " & newColor.R & " " & newColor.G & " " & newColor.B, "skywalker")
             writer1.Write(inputLine)
             writer1.WriteLine()
 
@@ -309,14 +309,14 @@ Partial Public Class frmMapConfig2
         If chkScaleBarTransparent.Checked = True Then
             Do While line <> "#END_MAIN"
                 inputLine = reader1.ReadLine()
-                line = DeCrypt(inputLine, "ENCRYPTION-KEY")
+                line = DeCrypt(inputLine, "skywalker")
 
                 If line = "#INTER_SB_TRANSPARENT" Then
                     writer1.Write(inputLine)
                     writer1.WriteLine()
 
 
-                    inputLine = Crypt("TRANSPARENT ON", "ENCRYPTION-KEY")
+                    inputLine = Crypt("TRANSPARENT ON", "skywalker")
                     writer1.Write(inputLine)
                     writer1.WriteLine()
 
@@ -341,14 +341,14 @@ Partial Public Class frmMapConfig2
         Else
             Do While line <> "#END_MAIN"
                 inputLine = reader1.ReadLine()
-                line = DeCrypt(inputLine, "ENCRYPTION-KEY")
+                line = DeCrypt(inputLine, "skywalker")
 
                 If line = "#INTER_SB_TRANSPARENT" Then
                     writer1.Write(inputLine)
                     writer1.WriteLine()
 
 
-                    inputLine = Crypt("TRANSPARENT OFF", "ENCRYPTION-KEY")
+                    inputLine = Crypt("TRANSPARENT OFF", "skywalker")
                     writer1.Write(inputLine)
                     writer1.WriteLine()
 
@@ -431,7 +431,7 @@ Partial Public Class frmMapConfig2
         Dim nCount As Long
         Do While line <> "#END_MAIN"
             inputLine = reader1.ReadLine()
-            line = DeCrypt(inputLine, "ENCRYPTION-KEY")
+            line = DeCrypt(inputLine, "skywalker")
 
             If line = "#INTER_SB_UNITS" Then
                 ' Every entry in comboScaleBarUnits needs a Case here. For an unmatched item
@@ -445,7 +445,7 @@ Partial Public Class frmMapConfig2
                         writer1.WriteLine()
 
 
-                        inputLine = Crypt("UNITS FEET", "ENCRYPTION-KEY")
+                        inputLine = Crypt("UNITS FEET", "skywalker")
                         writer1.Write(inputLine)
                         writer1.WriteLine()
 
@@ -455,7 +455,7 @@ Partial Public Class frmMapConfig2
                         writer1.WriteLine()
 
 
-                        inputLine = Crypt("UNITS INCHES", "ENCRYPTION-KEY")
+                        inputLine = Crypt("UNITS INCHES", "skywalker")
                         writer1.Write(inputLine)
                         writer1.WriteLine()
 
@@ -466,7 +466,7 @@ Partial Public Class frmMapConfig2
                         writer1.WriteLine()
 
 
-                        inputLine = Crypt("UNITS KILOMETERS", "ENCRYPTION-KEY")
+                        inputLine = Crypt("UNITS KILOMETERS", "skywalker")
                         writer1.Write(inputLine)
                         writer1.WriteLine()
 
@@ -476,7 +476,7 @@ Partial Public Class frmMapConfig2
                         writer1.WriteLine()
 
 
-                        inputLine = Crypt("UNITS METERS", "ENCRYPTION-KEY")
+                        inputLine = Crypt("UNITS METERS", "skywalker")
                         writer1.Write(inputLine)
                         writer1.WriteLine()
 
@@ -487,7 +487,7 @@ Partial Public Class frmMapConfig2
                         writer1.WriteLine()
 
 
-                        inputLine = Crypt("UNITS MILES", "ENCRYPTION-KEY")
+                        inputLine = Crypt("UNITS MILES", "skywalker")
                         writer1.Write(inputLine)
                         writer1.WriteLine()
 
@@ -561,7 +561,7 @@ Partial Public Class frmMapConfig2
         Dim nCount As Long
         Do While line <> "#END_MAIN"
             inputLine = reader1.ReadLine()
-            line = DeCrypt(inputLine, "ENCRYPTION-KEY")
+            line = DeCrypt(inputLine, "skywalker")
 
             If line = "#INTER_SB_LOCATION" Then
                 ' Top and Bottom give U and L, and Left, Center and Right give L, C and R, e.g.
@@ -575,7 +575,7 @@ Partial Public Class frmMapConfig2
                         writer1.WriteLine()
 
 
-                        inputLine = Crypt("POSITION UL", "ENCRYPTION-KEY")
+                        inputLine = Crypt("POSITION UL", "skywalker")
                         writer1.Write(inputLine)
                         writer1.WriteLine()
 
@@ -585,7 +585,7 @@ Partial Public Class frmMapConfig2
                         writer1.WriteLine()
 
 
-                        inputLine = Crypt("POSITION UC", "ENCRYPTION-KEY")
+                        inputLine = Crypt("POSITION UC", "skywalker")
                         writer1.Write(inputLine)
                         writer1.WriteLine()
 
@@ -596,7 +596,7 @@ Partial Public Class frmMapConfig2
                         writer1.WriteLine()
 
 
-                        inputLine = Crypt("POSITION UR", "ENCRYPTION-KEY")
+                        inputLine = Crypt("POSITION UR", "skywalker")
                         writer1.Write(inputLine)
                         writer1.WriteLine()
 
@@ -606,7 +606,7 @@ Partial Public Class frmMapConfig2
                         writer1.WriteLine()
 
 
-                        inputLine = Crypt("POSITION LL", "ENCRYPTION-KEY")
+                        inputLine = Crypt("POSITION LL", "skywalker")
                         writer1.Write(inputLine)
                         writer1.WriteLine()
 
@@ -617,7 +617,7 @@ Partial Public Class frmMapConfig2
                         writer1.WriteLine()
 
 
-                        inputLine = Crypt("POSITION LC", "ENCRYPTION-KEY")
+                        inputLine = Crypt("POSITION LC", "skywalker")
                         writer1.Write(inputLine)
                         writer1.WriteLine()
 
@@ -628,7 +628,7 @@ Partial Public Class frmMapConfig2
                         writer1.WriteLine()
 
 
-                        inputLine = Crypt("POSITION LR", "ENCRYPTION-KEY")
+                        inputLine = Crypt("POSITION LR", "skywalker")
                         writer1.Write(inputLine)
                         writer1.WriteLine()
 
@@ -701,7 +701,7 @@ Partial Public Class frmMapConfig2
         Dim nCount As Long
         Do While line <> "#END_MAIN"
             inputLine = reader1.ReadLine()
-            line = DeCrypt(inputLine, "ENCRYPTION-KEY")
+            line = DeCrypt(inputLine, "skywalker")
 
             If line = "#INTER_SB_INTERVALS" Then
                 writer1.Write(inputLine)
@@ -710,7 +710,7 @@ Partial Public Class frmMapConfig2
 
                 ' The selected item is written as text, e.g. 4 gives "INTERVALS 4". With no
                 ' selection, & turns Nothing into "", leaving "INTERVALS ".
-                inputLine = Crypt("INTERVALS " & Me.comboScaleBarIntervals.SelectedItem, "ENCRYPTION-KEY")
+                inputLine = Crypt("INTERVALS " & Me.comboScaleBarIntervals.SelectedItem, "skywalker")
                 writer1.Write(inputLine)
                 writer1.WriteLine()
 
@@ -792,7 +792,7 @@ Partial Public Class frmMapConfig2
         Dim nCount As Long
         Do While line <> "#END_MAIN"
             inputLine = reader1.ReadLine()
-            line = DeCrypt(inputLine, "ENCRYPTION-KEY")
+            line = DeCrypt(inputLine, "skywalker")
 
             If line = "#BEGIN_IMAGETYPE" Then
                 ' Combo labels and written keywords differ in places: "bmp" becomes BITMAP and
@@ -803,7 +803,7 @@ Partial Public Class frmMapConfig2
                         writer1.WriteLine()
 
 
-                        inputLine = Crypt("IMAGETYPE GIF", "ENCRYPTION-KEY")
+                        inputLine = Crypt("IMAGETYPE GIF", "skywalker")
                         writer1.Write(inputLine)
                         writer1.WriteLine()
 
@@ -813,7 +813,7 @@ Partial Public Class frmMapConfig2
                         writer1.WriteLine()
 
 
-                        inputLine = Crypt("IMAGETYPE PNG", "ENCRYPTION-KEY")
+                        inputLine = Crypt("IMAGETYPE PNG", "skywalker")
                         writer1.Write(inputLine)
                         writer1.WriteLine()
 
@@ -824,7 +824,7 @@ Partial Public Class frmMapConfig2
                         writer1.WriteLine()
 
 
-                        inputLine = Crypt("IMAGETYPE JPEG", "ENCRYPTION-KEY")
+                        inputLine = Crypt("IMAGETYPE JPEG", "skywalker")
                         writer1.Write(inputLine)
                         writer1.WriteLine()
 
@@ -834,7 +834,7 @@ Partial Public Class frmMapConfig2
                         writer1.WriteLine()
 
 
-                        inputLine = Crypt("IMAGETYPE BITMAP", "ENCRYPTION-KEY")
+                        inputLine = Crypt("IMAGETYPE BITMAP", "skywalker")
                         writer1.Write(inputLine)
                         writer1.WriteLine()
 
@@ -844,7 +844,7 @@ Partial Public Class frmMapConfig2
                         writer1.WriteLine()
 
 
-                        inputLine = Crypt("IMAGETYPE SWF", "ENCRYPTION-KEY")
+                        inputLine = Crypt("IMAGETYPE SWF", "skywalker")
                         writer1.Write(inputLine)
                         writer1.WriteLine()
 
@@ -855,7 +855,7 @@ Partial Public Class frmMapConfig2
                         writer1.WriteLine()
 
 
-                        inputLine = Crypt("IMAGETYPE GTIFF", "ENCRYPTION-KEY")
+                        inputLine = Crypt("IMAGETYPE GTIFF", "skywalker")
                         writer1.Write(inputLine)
                         writer1.WriteLine()
 
