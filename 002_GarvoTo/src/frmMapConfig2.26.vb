@@ -677,6 +677,59 @@ Partial Public Class frmMapConfig2
 
     End Sub
 	
+	''' <summary>
+	''' Adds a symbol class with EXPRESSION (strFilter) to layer strLayer in m_strGISTemp1 (frmSymbols
+	''' Save). The class is a copy of the layer's first class, from its _SYMCLS marker through
+	''' #END_CLASS and the class END, and goes in front of it: MapServer draws a feature with the
+	''' first class that matches, and ALL FEATURES (/./) matches every feature.
+	''' </summary>
+	Friend Sub AddSymbolClass(ByVal strLayer As String, ByVal strFilter As String)
+		Dim lines As New System.Collections.Generic.List(Of String)(File.ReadAllLines(m_strGISTemp1))
+		Dim iStart As Integer = 0
+		Do Until iStart >= lines.Count OrElse DeCrypt(lines(iStart), "skywalker") = "#LAY_" & strLayer & "_SYMCLS"
+			iStart += 1
+		Loop
+		Dim iEnd As Integer = iStart
+		Do Until iEnd >= lines.Count - 1 OrElse DeCrypt(lines(iEnd), "skywalker") = "#END_CLASS"
+			iEnd += 1
+		Loop
+		If iEnd >= lines.Count - 1 Then
+			MsgBox("Layer " & strLayer & " has no symbol class to copy")
+			Exit Sub
+		End If
+		Dim newClass As System.Collections.Generic.List(Of String) = lines.GetRange(iStart, iEnd - iStart + 2)
+		newClass(5) = Crypt("EXPRESSION (" & strFilter & ")", "skywalker")
+		lines.InsertRange(iStart, newClass)
+		File.WriteAllLines(m_strGISTemp1, lines.ToArray())
+		comboMultiSymbols.Items.Add(strFilter)
+		comboMultiSymbols.SelectedItem = strFilter
+		m_isChanges = True
+	End Sub
+
+	''' <summary>
+	''' Annotation Only: the layer draws its labels and no symbols. MapServer 8 has no TYPE
+	''' ANNOTATION (a class whose style draws nothing stands in for it), so the COLOR and
+	''' OUTLINECOLOR lines of the layer's classes in m_strGISTemp1 get a leading "#" when checked and
+	''' lose it when unchecked. The symbol controls follow the check, as comboLayers sets them.
+	''' </summary>
+	Private Sub chkAnnotation_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkAnnotation.CheckedChanged
+		If m_isInit Then Exit Sub
+		Dim L As String = comboLayers.SelectedItem
+		Dim lines() As String = File.ReadAllLines(m_strGISTemp1)
+		For i As Integer = 0 To lines.Length - 2
+			Dim strKey As String = DeCrypt(lines(i), "skywalker")
+			If strKey = "#LAY_" & L & "_COLOR" Or strKey = "#LAY_" & L & "_OUTLINECOLOR" Then
+				Dim strValue As String = DeCrypt(lines(i + 1), "skywalker").TrimStart("#"c)
+				lines(i + 1) = Crypt(IIf(chkAnnotation.Checked, "#", "") & strValue, "skywalker")
+			End If
+		Next
+		File.WriteAllLines(m_strGISTemp1, lines)
+		For Each c As Control In New Control() {comboLyrSymbol, comboSymbolSize, btnLyrColor, btnChooseOutlineColor, comboOverlaySymbol, btnLyrOverlayColor, comboLyrOverlaySize}
+			c.Enabled = Not chkAnnotation.Checked
+		Next
+		m_isChanges = True
+	End Sub
+
 	Private Sub btnQuickZoomHelp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
 		MsgBox("This function sets the map zoom extents to that of the current layer." & Chr(13) & Chr(10) & "It is recommended that the Layer Properties " & "and the Map Properties form be used to take advantage of MapScript's dynamic map layer management.", MsgBoxStyle.Information + MsgBoxStyle.OkOnly, "GIS Help")
 	End Sub

@@ -412,4 +412,30 @@ Public Class frmSymbols
     Private Sub lstValues_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles lstValues.SelectedIndexChanged
 
     End Sub
+
+    ''' <summary>
+    ''' Adds every value of the chosen field to the filter: Equals is chosen (it allows several
+    ''' values), all values are selected and btnFilter_Click adds them as one group of clauses.
+    ''' </summary>
+    Private Sub btnAddAll_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnAddAll.Click
+        radioEquals.Checked = True
+        lstValues.SelectionMode = SelectionMode.MultiSimple
+        For i As Integer = 0 To lstValues.Items.Count - 1
+            lstValues.SetSelected(i, True)
+        Next
+        btnFilter_Click(sender, e)
+    End Sub
+
+    ''' <summary>
+    ''' Hands the filter in txtFilter to the editor, which adds it as a new symbol class of the
+    ''' chosen layer, and closes the dialog.
+    ''' </summary>
+    Private Sub btnSave_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnSave.Click
+        If Trim(txtFilter.Text) = "" Then
+            MsgBox("Please build a filter first")
+            Exit Sub
+        End If
+        callingForm2.AddSymbolClass(m_strLayer, Trim(txtFilter.Text))
+        Me.Close()
+    End Sub
 End Class
