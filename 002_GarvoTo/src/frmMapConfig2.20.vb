@@ -545,4 +545,72 @@ Partial Public Class frmMapConfig2
         txtAddLayerLayerName.Text = layerName
     End Sub
 
+    ''' <summary>
+    ''' Adds the data file chosen in lstShapefiles to the map as layer txtAddLayerLayerName: a layer
+    ''' block with every #LAY_ marker comboLayers reads goes into m_strGISTemp1, which is saved to
+    ''' the main file; DoAddLayerThings reloads the map. A shapefile's type comes from byte 32 of
+    ''' its header (1/8 point, 3 line, 5 polygon, +10/+20 for Z/M); it is drawn on top (end of the
+    ''' map). A raster goes first, drawn below, listed by its GROUP, with its class commented out.
+    ''' </summary>
+    Private Sub btnAddLayerAdd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAddLayerAdd.Click
+        Dim strData As String = lstShapefiles.SelectedItem
+        Dim L As String = Trim(txtAddLayerLayerName.Text)
+        If strData = "" Or L = "" Or InStr(L, " ") > 0 Or lstLayerOrder.Items.Contains(L) Or comboLayers.Items.Contains(L) Then
+            MsgBox("Please choose a data file and a new layer name without spaces")
+            Exit Sub
+        End If
+        Dim strType As String = "RASTER"
+        If File.Exists(g_DataPath & strData & ".shp") Then
+            Dim hdr(35) As Byte
+            Dim fsShp As FileStream = File.OpenRead(g_DataPath & strData & ".shp")
+            fsShp.Read(hdr, 0, 36)
+            fsShp.Close()
+            Select Case hdr(32) Mod 10
+                Case 3 : strType = "LINE"
+                Case 5 : strType = "POLYGON"
+                Case Else : strType = "POINT"
+            End Select
+        End If
+        Dim strBlock As String = "#CLASS_BEGIN_LAY_@|LAYER|NAME @|#LAY_@_PROJECTION|#PROJECTION|#'proj=latlong'|#END|#LAY_@_TYPE|TYPE " & strType & _
+            "|#LAY_@_STATUS|STATUS ON|#LAY_@_DATA|DATA " & strData & "|#LAY_@_GROUP|" & IIf(strType = "RASTER", "", "#") & "GROUP '@'" & _
+            "|#LAY_@_TRANSPARENCY|#TRANSPARENCY 100|#LAY_@_TOLERANCE|TOLERANCE 3|#LAY_@_TOLERANCEUNITS|TOLERANCEUNITS PIXELS|#LAY_@_CLASSITEM|#CLASSITEM 'NONE'" & _
+            "|#LAY_@_FILTERITEM|#FILTERITEM 'NONE'|#LAY_@_FILTER|#FILTER 'NONE'|#LAY_@_MAXSCALE|MAXSCALE 1000000|#LAY_@_MINSCALE|MINSCALE 0" & _
+            "|#LAY_@_SYMBOLSCALE|#SYMBOLSCALE 0|#LAY_@_LABELITEM|#LABELITEM 'NONE'|#LAY_@_LABELMAXSCALE|LABELMAXSCALE 100000|#LAY_@_LABELMINSCALE|LABELMINSCALE 0" & _
+            "|#LAY_@_TRANSFORM|TRANSFORM TRUE|#LAY_@_TEMPLATE|#TEMPLATE '..\Data\@.html'|#LAY_@_HYPFLD|#NONE|#LAY_@_JNFLD|#NONE|#LAY_@_JNFL|#NONE|#LAY_@_JNFLFLD|#NONE" & _
+            "|#LAY_@_JNFLD2|#NONE|#LAY_@_JNFL2|#NONE|#LAY_@_JNFLFLD2|#NONE|#LAY_@_SYMCLS|#01|CLASS|#######################|#LAY_@_EXPRESSION|EXPRESSION /./" & _
+            "|#LAY_@_NAME|NAME '@'|STYLE|#LAY_@_COLOR|COLOR 160 160 160|#LAY_@_OUTLINECOLOR|OUTLINECOLOR 0 0 0|#LAY_@_SYMBOL|#SYMBOL 'NONE'|#LAY_@_SIZE|SIZE 1|END" & _
+            "|STYLE|#LAY_@_OVERLAYSYMBOL|#SYMBOL 'NONE'|#LAY_@_OVERLAYSIZE|#SIZE 1|#LAY_@_OVERLAYCOLOR|#COLOR 0 0 0|END|LABEL|#LAY_@_LABEL_TYPE|#TYPE BITMAP" & _
+            "|#LAY_@_LABEL_FONT|#FONT ARIAL|#LAY_@_LABEL_SIZE|SIZE SMALL|#LAY_@_LABEL_COLOR|COLOR 0 0 0|#LAY_@_LABEL_SHADOWCOLOR|SHADOWCOLOR 255 255 255" & _
+            "|#LAY_@_LABEL_SHADOWSIZE|SHADOWSIZE 1 1|#LAY_@_LABEL_ANTIALIAS|#ANTIALIAS TRUE|#LAY_@_LABEL_POSITION|POSITION CC|#LAY_@_LABEL_PARTIAL|PARTIALS FALSE" & _
+            "|#LAY_@_LABEL_FORCE|FORCE FALSE|#LAY_@_LABEL_MINDISTANCE|MINDISTANCE 100|#LAY_@_LABEL_BUFFER|BUFFER 2|END|#END_CLASS|END|#######################" & _
+            "|#CLASS_END_LAY_@|END|###################################"
+        Dim lines As New System.Collections.Generic.List(Of String)(File.ReadAllLines(m_strGISTemp1))
+        Dim newLines As New System.Collections.Generic.List(Of String)
+        Dim isClass As Boolean = False
+        For Each strLine As String In Split(Replace(strBlock, "@", L), "|")
+            If strLine = "#LAY_" & L & "_SYMCLS" Then isClass = (strType = "RASTER")
+            If strLine = "#CLASS_END_LAY_" & L Then isClass = False
+            If isClass And Not strLine.StartsWith("#") Then strLine = "#" & strLine
+            newLines.Add(Crypt(strLine, "skywalker"))
+        Next
+        ' The insertion point is the first layer block for a raster, else the map's closing END.
+        Dim strStop As String = IIf(strType = "RASTER", "#CLASS_BEGIN_LAY_", "#END_MAIN")
+        Dim i As Integer = 0
+        Do Until i >= lines.Count - 1 OrElse DeCrypt(lines(i), "skywalker").StartsWith(strStop)
+            i += 1
+        Loop
+        If strType <> "RASTER" Then
+            Do Until i <= 0 OrElse DeCrypt(lines(i), "skywalker") = "END"
+                i -= 1
+            Loop
+        End If
+        lines.InsertRange(i, newLines)
+        File.WriteAllLines(m_strGISTemp1, lines.ToArray())
+        File.Copy(m_strGISTemp1, m_strGISMain, True)
+        DoAddLayerThings()
+        If strType = "RASTER" Then lstLayerOrder.Items.Add(L) Else lstLayerOrder.Items.Insert(0, L)
+        comboLayers.Items.Insert(0, L)
+        m_isChanges = False
+    End Sub
+
 End Class

@@ -158,10 +158,9 @@ Partial Public Class frmMapConfig2
             For lngStrNext = 0 To (aryFonts.GetLength(0) - 1)
                 Dim strTmptmp As String
 
-                ' g_DataPath has to end with a path separator for the bare name to remain. Replace
-                ' removes every occurrence of the directory text and of ".shp", not just the
-                ' leading or trailing one.
-                strTmptmp = Replace(aryFonts(lngStrNext), g_DataPath, "")
+                ' GetFileName cuts the folder off (Mono joins the name with "/"). Replace removes
+                ' every occurrence of ".shp", not just the trailing one.
+                strTmptmp = System.IO.Path.GetFileName(aryFonts(lngStrNext))
                 strTmptmp = Replace(strTmptmp, ".shp", "")
 
                 ' InStr returns 0 when there is no space, so only names without spaces are listed.
@@ -188,7 +187,7 @@ Partial Public Class frmMapConfig2
                 For lngStrNextRas = 0 To (rasFiles.GetLength(0) - 1)
                     Dim strTmptmp As String
 
-                    strTmptmp = Replace(rasFiles(lngStrNextRas), g_DataPath, "")
+                    strTmptmp = System.IO.Path.GetFileName(rasFiles(lngStrNextRas))
 
                     If InStr(strTmptmp, " ") < 1 Then
 

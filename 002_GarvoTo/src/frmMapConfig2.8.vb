@@ -44,7 +44,7 @@ Partial Public Class frmMapConfig2
 
         Dim strOrig As String = g_ProjectPath & callingForm.comboOpenMap.SelectedItem & ".gis"
         Dim strDest As String = g_TempPath & callingForm.comboOpenMap.SelectedItem & "_tmp1.gis"
-        File.Copy(strOrig, strDest)
+        File.Copy(strOrig, strDest, True)
 
         Me.Cursor = Nothing
     End Sub
