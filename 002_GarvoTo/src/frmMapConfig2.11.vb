@@ -417,7 +417,7 @@ Partial Public Class frmMapConfig2
         strLayerType = Replace(strLayerType, "TYPE ", "")
         strLayerStatus = Replace(strLayerStatus, "STATUS ", "")
         strLayerData = Replace(strLayerData, "DATA ", "")
-        strLayerTransparency = Replace(strLayerTransparency, "TRANSPARENCY ", "")
+        strLayerTransparency = Replace(Replace(Replace(strLayerTransparency, "TRANSPARENCY ", ""), "COMPOSITE OPACITY ", ""), " END", "")
         strLayerTolerance = Replace(strLayerTolerance, "TOLERANCE ", "")
         strLayerToleranceUnits = Replace(strLayerToleranceUnits, "TOLERANCEUNITS ", "")
         strLayerClassItem = Replace(strLayerClassItem, "CLASSITEM ", "")
@@ -448,10 +448,10 @@ Partial Public Class frmMapConfig2
         strLayerLabelMinDistance = Replace(strLayerLabelMinDistance, "MINDISTANCE ", "")
         strLayerLabelBuffer = Replace(strLayerLabelBuffer, "BUFFER ", "")
         strLayerSymbol = Replace(strLayerSymbol, "SYMBOL ", "")
-        strLyrOverlaySymbol = Replace(strLyrOverlaySymbol, "OVERLAYSYMBOL ", "")
+        strLyrOverlaySymbol = Replace(strLyrOverlaySymbol, "SYMBOL ", "")
         strLayerSize = Replace(strLayerSize, "SIZE ", "")
-        strLayerOverlaySize = Replace(strLayerOverlaySize, "OVERLAYSIZE ", "")
-        strrgbOverlay = Replace(strrgbOverlay, "OVERLAYCOLOR ", "")
+        strLayerOverlaySize = Replace(strLayerOverlaySize, "SIZE ", "")
+        strrgbOverlay = Replace(strrgbOverlay, "COLOR ", "")
 
 
 

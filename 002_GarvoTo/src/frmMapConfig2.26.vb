@@ -384,10 +384,10 @@ Partial Public Class frmMapConfig2
         lyrOutlineColor = Replace(lyrOutlineColor, "OUTLINECOLOR ", "")
 
         lyrSymbol = Replace(lyrSymbol, "SYMBOL ", "")
-        lyrOverlaySymbol = Replace(lyrOverlaySymbol, "OVERLAYSYMBOL ", "")
+        lyrOverlaySymbol = Replace(lyrOverlaySymbol, "SYMBOL ", "")
         lyrSize = Replace(lyrSize, "SIZE ", "")
-        lyrOverlaySize = Replace(lyrOverlaySize, "OVERLAYSIZE ", "")
-        lyrOverlayColor = Replace(lyrOverlayColor, "OVERLAYCOLOR ", "")
+        lyrOverlaySize = Replace(lyrOverlaySize, "SIZE ", "")
+        lyrOverlayColor = Replace(lyrOverlayColor, "COLOR ", "")
 
         ' Colour values are three integers separated by single spaces. For "255 128 0": i = 4, r =
         ' "255", g first becomes "128 0", i2 = 4, b = "0", and then g = "128". Fewer than three
