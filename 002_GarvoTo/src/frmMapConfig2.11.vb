@@ -156,9 +156,8 @@ Partial Public Class frmMapConfig2
             Label23.Enabled = True
         End If
 
-        ' The map file is the project path plus the map name chosen on the calling form plus
-        ' ".gis".
-        Dim strMapPath As String = g_ProjectPath & callingForm.comboOpenMap.SelectedItem & ".gis"
+        ' The layer is read from the working copy (tmp1), where the layer edits wait for Apply.
+        Dim strMapPath As String = m_strGISTemp1
         If Not File.Exists(strMapPath) Then
             MsgBox(strMapPath & " not found")
             Me.Cursor = Nothing
@@ -647,7 +646,7 @@ Partial Public Class frmMapConfig2
         End If
 
         If Not strLayerOverlaySize.StartsWith("#") Then
-            For i = 0 To comboSymbolSize.Items.Count - 1
+            For i = 0 To comboLyrOverlaySize.Items.Count - 1
                 If comboLyrOverlaySize.Items(i) = strLayerOverlaySize.Trim(" "c) Then
                     comboLyrOverlaySize.SelectedIndex = i
                     Exit For

@@ -305,7 +305,6 @@ Partial Public Class frmMapConfig2
         callingForm.comboOpenMap.Items.Add(m_Map)
         C_comboDefaultMap.Items.Add(m_Map)
         Me.lstMaps.Items.Add(m_Map) 'map preferences
-        C_comboDefaultMap.Items.Add(m_Map)
         cboMaps.Items.Add(m_Map)
 
         cboMaps.SelectedItem = m_Map

@@ -287,7 +287,7 @@ Partial Public Class frmMapConfig2
         SW.Write(modEncrypt.Crypt(modPublic.g_isFILL_Selection, "CONFIG_KEY"))
         SW.WriteLine()
 
-        SW.Write(modEncrypt.Crypt(modPublic.g_isFILL_Selection, "CONFIG_KEY"))
+        SW.Write(modEncrypt.Crypt(modPublic.g_isFILL_Buffer, "CONFIG_KEY"))
         SW.WriteLine()
 
         SW.Write(modEncrypt.Crypt(modPublic.g_isFILL_BufferFeature, "CONFIG_KEY"))
@@ -436,7 +436,7 @@ Partial Public Class frmMapConfig2
         SW.Write(modEncrypt.Crypt(modPublic.g_isFILL_Selection, "CONFIG_KEY"))
         SW.WriteLine()
 
-        SW.Write(modEncrypt.Crypt(modPublic.g_isFILL_Selection, "CONFIG_KEY"))
+        SW.Write(modEncrypt.Crypt(modPublic.g_isFILL_Buffer, "CONFIG_KEY"))
         SW.WriteLine()
 
         SW.Write(modEncrypt.Crypt(modPublic.g_isFILL_BufferFeature, "CONFIG_KEY"))

@@ -237,6 +237,7 @@ Partial Public Class frmMapConfig2
         Dim strTitle As String
         'make sure this is current with all other modules that write to config.ini
         strTitle = C_txtBrowserTitle.Text()
+        m_strBrowserTitle = strTitle
         myFS = File.OpenWrite(g_ConfigPath)
         myStreamWriter = New StreamWriter(myFS)
         myStreamWriter.Write(modEncrypt.Crypt("xC:\", "CONFIG_KEY"))
@@ -336,7 +337,7 @@ Partial Public Class frmMapConfig2
         myStreamWriter.WriteLine()
         myStreamWriter.Write(modEncrypt.Crypt(g_isFILL_Selection, "CONFIG_KEY"))
         myStreamWriter.WriteLine()
-        myStreamWriter.Write(modEncrypt.Crypt(g_isFILL_Selection, "CONFIG_KEY"))
+        myStreamWriter.Write(modEncrypt.Crypt(g_isFILL_Buffer, "CONFIG_KEY"))
         myStreamWriter.WriteLine()
         myStreamWriter.Write(modEncrypt.Crypt(g_isFILL_BufferFeature, "CONFIG_KEY"))
         myStreamWriter.WriteLine()
@@ -480,7 +481,7 @@ Partial Public Class frmMapConfig2
         myStreamWriter.WriteLine()
         myStreamWriter.Write(modEncrypt.Crypt(g_isFILL_Selection, "CONFIG_KEY"))
         myStreamWriter.WriteLine()
-        myStreamWriter.Write(modEncrypt.Crypt(g_isFILL_Selection, "CONFIG_KEY"))
+        myStreamWriter.Write(modEncrypt.Crypt(g_isFILL_Buffer, "CONFIG_KEY"))
         myStreamWriter.WriteLine()
         myStreamWriter.Write(modEncrypt.Crypt(g_isFILL_BufferFeature, "CONFIG_KEY"))
         myStreamWriter.WriteLine()

@@ -566,12 +566,10 @@ Partial Public Class frmMapConfig2
             Select Case qString
                 Case ("#LAY_" & selectedLayer & "_SYMCLS")
                     ' When only one class is left, its header is rewritten instead of removed, so
-                    ' the layer keeps one class whose expression /./ matches every feature. Six
-                    ' lines are read here but the marker and five lines are written. The line
-                    ' after the old expression line is therefore not carried over, and the rest of
-                    ' the class body is copied by Case Else.
+                    ' the layer keeps one class whose expression /./ matches every feature. The
+                    ' five header lines are read and the marker and five new lines are written;
+                    ' the rest of the class body is copied by Case Else.
                     If onlyone Then
-                        lineIn = fileReader.ReadLine
                         lineIn = fileReader.ReadLine
                         lineIn = fileReader.ReadLine
                         lineIn = fileReader.ReadLine
@@ -618,8 +616,10 @@ Partial Public Class frmMapConfig2
                             Loop
                             lineIn = fileReader.ReadLine
                         Else
-                            ' Header lines of classes that are kept are written back still
-                            ' encrypted, exactly as read, so they need no Crypt call.
+                            ' Header lines of classes that are kept, with their marker, are
+                            ' written back still encrypted, exactly as read (no Crypt call).
+                            fileWriter.Write(lineIn)
+                            fileWriter.WriteLine()
                             fileWriter.Write(class1)
                             fileWriter.WriteLine()
                             fileWriter.Write(class2)
@@ -672,6 +672,7 @@ Partial Public Class frmMapConfig2
         ' The rewritten class now matches every feature, so the list shows ALL FEATURES in place
         ' of the removed entry.
         If onlyone Then comboMultiSymbols.Items.Add("ALL FEATURES")
+        m_isChanges = True
 
         Me.Cursor = Nothing
 

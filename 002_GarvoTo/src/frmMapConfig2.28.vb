@@ -173,7 +173,6 @@ Partial Public Class frmMapConfig2
         swTmpGIS.Close()
         File.Delete(strTmpGIS)
         File.Move(strTmpTmpGIS, strTmpGIS)
-        BuildTempFiles()
         m_isChanges = True
         Me.Cursor = Nothing
     End Sub
@@ -304,6 +303,7 @@ Partial Public Class frmMapConfig2
         comboLayers.Items.Remove(strVariableName)
         C_comboAZlayer.Items.Remove(strVariableName)
         C_comboRZlayer.Items.Remove(strVariableName)
+        C_comboRZlayer2.Items.Remove(strVariableName)
 
         m_isChanges = True
         Me.Cursor = Nothing

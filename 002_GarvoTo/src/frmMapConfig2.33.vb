@@ -79,7 +79,6 @@ Partial Public Class frmMapConfig2
                         sw.Write(strLine2)
                         sw.WriteLine()
                     End If
-                    strLine2 = sr.ReadLine
                 Else
                     If strLine.StartsWith("#") Then
                         strLine2 = Crypt(strLine, "skywalker")
@@ -91,7 +90,6 @@ Partial Public Class frmMapConfig2
                         sw.Write(strLine2)
                         sw.WriteLine()
                     End If
-                    strLine2 = sr.ReadLine
                 End If
             Else
                 'Nothing found, write to output file
@@ -262,7 +260,7 @@ Partial Public Class frmMapConfig2
         sw.WriteLine()
         sw.Write(Crypt(g_isFILL_Selection, "CONFIG_KEY"))
         sw.WriteLine()
-        sw.Write(Crypt(g_isFILL_Selection, "CONFIG_KEY"))
+        sw.Write(Crypt(g_isFILL_Buffer, "CONFIG_KEY"))
         sw.WriteLine()
         sw.Write(Crypt(g_isFILL_BufferFeature, "CONFIG_KEY"))
         sw.WriteLine()
@@ -396,7 +394,7 @@ Partial Public Class frmMapConfig2
         sw.WriteLine()
         sw.Write(Crypt(g_isFILL_Selection, "CONFIG_KEY"))
         sw.WriteLine()
-        sw.Write(Crypt(g_isFILL_Selection, "CONFIG_KEY"))
+        sw.Write(Crypt(g_isFILL_Buffer, "CONFIG_KEY"))
         sw.WriteLine()
         sw.Write(Crypt(g_isFILL_BufferFeature, "CONFIG_KEY"))
         sw.WriteLine()
