@@ -32,87 +32,87 @@ Partial Public Class frmMapConfig2
         ' The file holds one encrypted value per line, and each value's position in this sequence
         ' is part of the format. The tiled handler writes the same sequence, so a change here must
         ' be made there too, in the same place.
-        sw.Write(Crypt("x" & "C:\", "<crypt-key>"))
+        sw.Write(Crypt("x" & "C:\", "CONFIG_KEY"))
         sw.WriteLine()
-        sw.Write(Crypt("x" & "Program Files\Synelia\MunicipalGIS", "<crypt-key>"))
+        sw.Write(Crypt("x" & "Program Files\Synelia\MunicipalGIS", "CONFIG_KEY"))
         sw.WriteLine()
-        sw.Write(Crypt("x" & "..", "<crypt-key>"))
+        sw.Write(Crypt("x" & "..", "CONFIG_KEY"))
         sw.WriteLine()
-        sw.Write(Crypt("x" & "\Maps\", "<crypt-key>"))
+        sw.Write(Crypt("x" & "\Maps\", "CONFIG_KEY"))
         sw.WriteLine()
-        sw.Write(Crypt("x" & "\Data\", "<crypt-key>"))
+        sw.Write(Crypt("x" & "\Data\", "CONFIG_KEY"))
         sw.WriteLine()
         ' These three values are set at the top of this handler, so they describe the image just
         ' chosen.
-        sw.Write(Crypt(m_strBackgroundDir, "<crypt-key>"))
+        sw.Write(Crypt(m_strBackgroundDir, "CONFIG_KEY"))
         sw.WriteLine()
-        sw.Write(Crypt(m_strBackground, "<crypt-key>"))
+        sw.Write(Crypt(m_strBackground, "CONFIG_KEY"))
         sw.WriteLine()
-        sw.Write(Crypt(m_strBackgroundType, "<crypt-key>"))
+        sw.Write(Crypt(m_strBackgroundType, "CONFIG_KEY"))
         sw.WriteLine()
-        sw.Write(Crypt(m_strBackgroundColor, "<crypt-key>"))
+        sw.Write(Crypt(m_strBackgroundColor, "CONFIG_KEY"))
         sw.WriteLine()
-        sw.Write(Crypt(m_strDefaultMap, "<crypt-key>"))
+        sw.Write(Crypt(m_strDefaultMap, "CONFIG_KEY"))
         sw.WriteLine()
-        sw.Write(Crypt(m_strBrowserTitle, "<crypt-key>"))
+        sw.Write(Crypt(m_strBrowserTitle, "CONFIG_KEY"))
         sw.WriteLine()
-        sw.Write(Crypt(m_strStreetZoomLayerName, "<crypt-key>"))
+        sw.Write(Crypt(m_strStreetZoomLayerName, "CONFIG_KEY"))
         sw.WriteLine()
-        sw.Write(Crypt(m_strStreetZoomStreetFieldName, "<crypt-key>"))
+        sw.Write(Crypt(m_strStreetZoomStreetFieldName, "CONFIG_KEY"))
         sw.WriteLine()
-        sw.Write(Crypt(m_strStreetZoomAddressFieldName, "<crypt-key>"))
+        sw.Write(Crypt(m_strStreetZoomAddressFieldName, "CONFIG_KEY"))
         sw.WriteLine()
-        sw.Write(Crypt(m_strZoomLayerName, "<crypt-key>"))
+        sw.Write(Crypt(m_strZoomLayerName, "CONFIG_KEY"))
         sw.WriteLine()
-        sw.Write(Crypt(m_strZoomFieldName, "<crypt-key>"))
+        sw.Write(Crypt(m_strZoomFieldName, "CONFIG_KEY"))
         sw.WriteLine()
-        sw.Write(Crypt("x" & "\Utilities\bin\engine.exe", "<crypt-key>"))
+        sw.Write(Crypt("x" & "\Utilities\bin\engine.exe", "CONFIG_KEY"))
         sw.WriteLine()
-        sw.Write(Crypt("x" & "\Temp\", "<crypt-key>"))
+        sw.Write(Crypt("x" & "\Temp\", "CONFIG_KEY"))
         sw.WriteLine()
-        sw.Write(Crypt("x" & "\Logo\", "<crypt-key>"))
+        sw.Write(Crypt("x" & "\Logo\", "CONFIG_KEY"))
         sw.WriteLine()
-        sw.Write(Crypt(m_strTextColor, "<crypt-key>"))
+        sw.Write(Crypt(m_strTextColor, "CONFIG_KEY"))
         sw.WriteLine()
-        sw.Write(Crypt(m_strListBoxColor, "<crypt-key>"))
+        sw.Write(Crypt(m_strListBoxColor, "CONFIG_KEY"))
         sw.WriteLine()
-        sw.Write(Crypt(m_strListBoxText, "<crypt-key>"))
+        sw.Write(Crypt(m_strListBoxText, "CONFIG_KEY"))
         sw.WriteLine()
-        sw.Write(Crypt(m_strBlockConfigure, "<crypt-key>"))
+        sw.Write(Crypt(m_strBlockConfigure, "CONFIG_KEY"))
         sw.WriteLine()
-        sw.Write(Crypt(m_strPasswordProtect, "<crypt-key>"))
+        sw.Write(Crypt(m_strPasswordProtect, "CONFIG_KEY"))
         sw.WriteLine()
-        sw.Write(Crypt(m_strPassword, "<crypt-key>"))
+        sw.Write(Crypt(m_strPassword, "CONFIG_KEY"))
         sw.WriteLine()
-        sw.Write(Crypt(m_strDisplayText1, "<crypt-key>"))
+        sw.Write(Crypt(m_strDisplayText1, "CONFIG_KEY"))
         sw.WriteLine()
-        sw.Write(Crypt(m_strDisplayText2, "<crypt-key>"))
+        sw.Write(Crypt(m_strDisplayText2, "CONFIG_KEY"))
         sw.WriteLine()
-        sw.Write(Crypt(m_strDisplayText3, "<crypt-key>"))
+        sw.Write(Crypt(m_strDisplayText3, "CONFIG_KEY"))
         sw.WriteLine()
-        sw.Write(Crypt(m_strHyperlinkLayer, "<crypt-key>"))
+        sw.Write(Crypt(m_strHyperlinkLayer, "CONFIG_KEY"))
         sw.WriteLine()
-        sw.Write(Crypt(m_strHyperlinkField, "<crypt-key>"))
+        sw.Write(Crypt(m_strHyperlinkField, "CONFIG_KEY"))
         sw.WriteLine()
-        sw.Write(Crypt(modPublic.g_PMB_strKioskMode, "<crypt-key>"))
+        sw.Write(Crypt(modPublic.g_PMB_strKioskMode, "CONFIG_KEY"))
         sw.WriteLine()
-        sw.Write(Crypt(modPublic.g_PMB_strAllowPrinting, "<crypt-key>"))
+        sw.Write(Crypt(modPublic.g_PMB_strAllowPrinting, "CONFIG_KEY"))
         sw.WriteLine()
-        sw.Write(Crypt(modPublic.g_PMB_strHideOpenMap, "<crypt-key>"))
+        sw.Write(Crypt(modPublic.g_PMB_strHideOpenMap, "CONFIG_KEY"))
         sw.WriteLine()
-        sw.Write(Crypt(modPublic.g_PMB_strHideExport, "<crypt-key>"))
+        sw.Write(Crypt(modPublic.g_PMB_strHideExport, "CONFIG_KEY"))
         sw.WriteLine()
-        sw.Write(Crypt(modPublic.g_PMB_strHidePlugins, "<crypt-key>"))
+        sw.Write(Crypt(modPublic.g_PMB_strHidePlugins, "CONFIG_KEY"))
         sw.WriteLine()
-        sw.Write(Crypt(modPublic.g_PMB_strShutdownOnClose, "<crypt-key>"))
+        sw.Write(Crypt(modPublic.g_PMB_strShutdownOnClose, "CONFIG_KEY"))
         sw.WriteLine()
-        sw.Write(Crypt(modPublic.g_PMB_strPrintPrice, "<crypt-key>"))
+        sw.Write(Crypt(modPublic.g_PMB_strPrintPrice, "CONFIG_KEY"))
         sw.WriteLine()
-        sw.Write(Crypt(modPublic.g_PMB_strPrintMessage, "<crypt-key>"))
+        sw.Write(Crypt(modPublic.g_PMB_strPrintMessage, "CONFIG_KEY"))
         sw.WriteLine()
-        sw.Write(Crypt(modPublic.g_strNetworkMapDir, "<crypt-key>"))
+        sw.Write(Crypt(modPublic.g_strNetworkMapDir, "CONFIG_KEY"))
         sw.WriteLine()
-        sw.Write(Crypt(modPublic.g_PMB_strPrintInfo, "<crypt-key>"))
+        sw.Write(Crypt(modPublic.g_PMB_strPrintInfo, "CONFIG_KEY"))
         sw.WriteLine()
         sw.Close()
 
@@ -134,85 +134,85 @@ Partial Public Class frmMapConfig2
         If File.Exists(g_ConfigPath) Then File.Delete(g_ConfigPath)
         Dim fs As FileStream = File.OpenWrite(g_ConfigPath)
         Dim sw As New StreamWriter(fs)
-        sw.Write(Crypt("x" & "C:\", "<crypt-key>"))
+        sw.Write(Crypt("x" & "C:\", "CONFIG_KEY"))
         sw.WriteLine()
-        sw.Write(Crypt("x" & "Program Files\Synelia\MunicipalGIS", "<crypt-key>"))
+        sw.Write(Crypt("x" & "Program Files\Synelia\MunicipalGIS", "CONFIG_KEY"))
         sw.WriteLine()
-        sw.Write(Crypt("x" & "..", "<crypt-key>"))
+        sw.Write(Crypt("x" & "..", "CONFIG_KEY"))
         sw.WriteLine()
-        sw.Write(Crypt("x" & "\Maps\", "<crypt-key>"))
+        sw.Write(Crypt("x" & "\Maps\", "CONFIG_KEY"))
         sw.WriteLine()
-        sw.Write(Crypt("x" & "\Data\", "<crypt-key>"))
+        sw.Write(Crypt("x" & "\Data\", "CONFIG_KEY"))
         sw.WriteLine()
-        sw.Write(Crypt(m_strBackgroundDir, "<crypt-key>"))
+        sw.Write(Crypt(m_strBackgroundDir, "CONFIG_KEY"))
         sw.WriteLine()
-        sw.Write(Crypt(m_strBackground, "<crypt-key>"))
+        sw.Write(Crypt(m_strBackground, "CONFIG_KEY"))
         sw.WriteLine()
-        sw.Write(Crypt(m_strBackgroundType, "<crypt-key>"))
+        sw.Write(Crypt(m_strBackgroundType, "CONFIG_KEY"))
         sw.WriteLine()
-        sw.Write(Crypt(m_strBackgroundColor, "<crypt-key>"))
+        sw.Write(Crypt(m_strBackgroundColor, "CONFIG_KEY"))
         sw.WriteLine()
-        sw.Write(Crypt(m_strDefaultMap, "<crypt-key>"))
+        sw.Write(Crypt(m_strDefaultMap, "CONFIG_KEY"))
         sw.WriteLine()
-        sw.Write(Crypt(m_strBrowserTitle, "<crypt-key>"))
+        sw.Write(Crypt(m_strBrowserTitle, "CONFIG_KEY"))
         sw.WriteLine()
-        sw.Write(Crypt(m_strStreetZoomLayerName, "<crypt-key>"))
+        sw.Write(Crypt(m_strStreetZoomLayerName, "CONFIG_KEY"))
         sw.WriteLine()
-        sw.Write(Crypt(m_strStreetZoomStreetFieldName, "<crypt-key>"))
+        sw.Write(Crypt(m_strStreetZoomStreetFieldName, "CONFIG_KEY"))
         sw.WriteLine()
-        sw.Write(Crypt(m_strStreetZoomAddressFieldName, "<crypt-key>"))
+        sw.Write(Crypt(m_strStreetZoomAddressFieldName, "CONFIG_KEY"))
         sw.WriteLine()
-        sw.Write(Crypt(m_strZoomLayerName, "<crypt-key>"))
+        sw.Write(Crypt(m_strZoomLayerName, "CONFIG_KEY"))
         sw.WriteLine()
-        sw.Write(Crypt(m_strZoomFieldName, "<crypt-key>"))
+        sw.Write(Crypt(m_strZoomFieldName, "CONFIG_KEY"))
         sw.WriteLine()
-        sw.Write(Crypt("x" & "\Utilities\bin\engine.exe", "<crypt-key>"))
+        sw.Write(Crypt("x" & "\Utilities\bin\engine.exe", "CONFIG_KEY"))
         sw.WriteLine()
-        sw.Write(Crypt("x" & "\Temp\", "<crypt-key>"))
+        sw.Write(Crypt("x" & "\Temp\", "CONFIG_KEY"))
         sw.WriteLine()
-        sw.Write(Crypt("x" & "\Logo\", "<crypt-key>"))
+        sw.Write(Crypt("x" & "\Logo\", "CONFIG_KEY"))
         sw.WriteLine()
-        sw.Write(Crypt(m_strTextColor, "<crypt-key>"))
+        sw.Write(Crypt(m_strTextColor, "CONFIG_KEY"))
         sw.WriteLine()
-        sw.Write(Crypt(m_strListBoxColor, "<crypt-key>"))
+        sw.Write(Crypt(m_strListBoxColor, "CONFIG_KEY"))
         sw.WriteLine()
-        sw.Write(Crypt(m_strListBoxText, "<crypt-key>"))
+        sw.Write(Crypt(m_strListBoxText, "CONFIG_KEY"))
         sw.WriteLine()
-        sw.Write(Crypt(m_strBlockConfigure, "<crypt-key>"))
+        sw.Write(Crypt(m_strBlockConfigure, "CONFIG_KEY"))
         sw.WriteLine()
-        sw.Write(Crypt(m_strPasswordProtect, "<crypt-key>"))
+        sw.Write(Crypt(m_strPasswordProtect, "CONFIG_KEY"))
         sw.WriteLine()
-        sw.Write(Crypt(m_strPassword, "<crypt-key>"))
+        sw.Write(Crypt(m_strPassword, "CONFIG_KEY"))
         sw.WriteLine()
-        sw.Write(Crypt(m_strDisplayText1, "<crypt-key>"))
+        sw.Write(Crypt(m_strDisplayText1, "CONFIG_KEY"))
         sw.WriteLine()
-        sw.Write(Crypt(m_strDisplayText2, "<crypt-key>"))
+        sw.Write(Crypt(m_strDisplayText2, "CONFIG_KEY"))
         sw.WriteLine()
-        sw.Write(Crypt(m_strDisplayText3, "<crypt-key>"))
+        sw.Write(Crypt(m_strDisplayText3, "CONFIG_KEY"))
         sw.WriteLine()
-        sw.Write(Crypt(m_strHyperlinkLayer, "<crypt-key>"))
+        sw.Write(Crypt(m_strHyperlinkLayer, "CONFIG_KEY"))
         sw.WriteLine()
-        sw.Write(Crypt(m_strHyperlinkField, "<crypt-key>"))
+        sw.Write(Crypt(m_strHyperlinkField, "CONFIG_KEY"))
         sw.WriteLine()
-        sw.Write(Crypt(modPublic.g_PMB_strKioskMode, "<crypt-key>"))
+        sw.Write(Crypt(modPublic.g_PMB_strKioskMode, "CONFIG_KEY"))
         sw.WriteLine()
-        sw.Write(Crypt(modPublic.g_PMB_strAllowPrinting, "<crypt-key>"))
+        sw.Write(Crypt(modPublic.g_PMB_strAllowPrinting, "CONFIG_KEY"))
         sw.WriteLine()
-        sw.Write(Crypt(modPublic.g_PMB_strHideOpenMap, "<crypt-key>"))
+        sw.Write(Crypt(modPublic.g_PMB_strHideOpenMap, "CONFIG_KEY"))
         sw.WriteLine()
-        sw.Write(Crypt(modPublic.g_PMB_strHideExport, "<crypt-key>"))
+        sw.Write(Crypt(modPublic.g_PMB_strHideExport, "CONFIG_KEY"))
         sw.WriteLine()
-        sw.Write(Crypt(modPublic.g_PMB_strHidePlugins, "<crypt-key>"))
+        sw.Write(Crypt(modPublic.g_PMB_strHidePlugins, "CONFIG_KEY"))
         sw.WriteLine()
-        sw.Write(Crypt(modPublic.g_PMB_strShutdownOnClose, "<crypt-key>"))
+        sw.Write(Crypt(modPublic.g_PMB_strShutdownOnClose, "CONFIG_KEY"))
         sw.WriteLine()
-        sw.Write(Crypt(modPublic.g_PMB_strPrintPrice, "<crypt-key>"))
+        sw.Write(Crypt(modPublic.g_PMB_strPrintPrice, "CONFIG_KEY"))
         sw.WriteLine()
-        sw.Write(Crypt(modPublic.g_PMB_strPrintMessage, "<crypt-key>"))
+        sw.Write(Crypt(modPublic.g_PMB_strPrintMessage, "CONFIG_KEY"))
         sw.WriteLine()
-        sw.Write(Crypt(modPublic.g_strNetworkMapDir, "<crypt-key>"))
+        sw.Write(Crypt(modPublic.g_strNetworkMapDir, "CONFIG_KEY"))
         sw.WriteLine()
-        sw.Write(Crypt(modPublic.g_PMB_strPrintInfo, "<crypt-key>"))
+        sw.Write(Crypt(modPublic.g_PMB_strPrintInfo, "CONFIG_KEY"))
         sw.WriteLine()
         sw.Close()
         Me.Cursor = Nothing
@@ -272,13 +272,13 @@ Partial Public Class frmMapConfig2
         ' reach the temporary file.
         Do While myEncodedLine <> "#END_MAIN"
             myLine = sr.ReadLine
-            myEncodedLine = DeCrypt(myLine, "<crypt-key>")
+            myEncodedLine = DeCrypt(myLine, "skywalker")
 
             If myEncodedLine = "#BROW_LZ_TXT2" Then
                 sw.Write(myLine)
                 sw.WriteLine()
                 ' The stored value carries a leading "#", the same as the marker lines.
-                myLine = Crypt("#" & m_strDisplayText2, "<crypt-key>")
+                myLine = Crypt("#" & m_strDisplayText2, "skywalker")
 
                 sw.Write(myLine)
                 sw.WriteLine()
@@ -358,12 +358,12 @@ Partial Public Class frmMapConfig2
 
         Do While myEncodedLine <> "#END_MAIN"
             myLine = sr.ReadLine
-            myEncodedLine = DeCrypt(myLine, "<crypt-key>")
+            myEncodedLine = DeCrypt(myLine, "skywalker")
 
             If myEncodedLine = "#BROW_RZ_TXT" Then
                 sw.Write(myLine)
                 sw.WriteLine()
-                myLine = Crypt("#" & m_strDisplayText3, "<crypt-key>")
+                myLine = Crypt("#" & m_strDisplayText3, "skywalker")
 
                 sw.Write(myLine)
                 sw.WriteLine()
@@ -543,6 +543,74 @@ Partial Public Class frmMapConfig2
 
         ' Files that match no raster type keep their full name, extension included.
         txtAddLayerLayerName.Text = layerName
+    End Sub
+
+    ''' <summary>
+    ''' Adds the data file chosen in lstShapefiles to the map as layer txtAddLayerLayerName: a layer
+    ''' block with every #LAY_ marker comboLayers reads goes into m_strGISTemp1, which is saved to
+    ''' the main file; DoAddLayerThings reloads the map. A shapefile's type comes from byte 32 of
+    ''' its header (1/8 point, 3 line, 5 polygon, +10/+20 for Z/M); it is drawn on top (end of the
+    ''' map). A raster goes first, drawn below, listed by its GROUP, with its class commented out.
+    ''' </summary>
+    Private Sub btnAddLayerAdd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAddLayerAdd.Click
+        Dim strData As String = lstShapefiles.SelectedItem
+        Dim L As String = Trim(txtAddLayerLayerName.Text)
+        If strData = "" Or L = "" Or InStr(L, " ") > 0 Or lstLayerOrder.Items.Contains(L) Or comboLayers.Items.Contains(L) Then
+            MsgBox("Please choose a data file and a new layer name without spaces")
+            Exit Sub
+        End If
+        Dim strType As String = "RASTER"
+        If File.Exists(g_DataPath & strData & ".shp") Then
+            Dim hdr(35) As Byte
+            Dim fsShp As FileStream = File.OpenRead(g_DataPath & strData & ".shp")
+            fsShp.Read(hdr, 0, 36)
+            fsShp.Close()
+            Select Case hdr(32) Mod 10
+                Case 3 : strType = "LINE"
+                Case 5 : strType = "POLYGON"
+                Case Else : strType = "POINT"
+            End Select
+        End If
+        Dim strBlock As String = "#CLASS_BEGIN_LAY_@|LAYER|NAME @|#LAY_@_PROJECTION|#PROJECTION|#'proj=latlong'|#END|#LAY_@_TYPE|TYPE " & strType & _
+            "|#LAY_@_STATUS|STATUS ON|#LAY_@_DATA|DATA " & strData & "|#LAY_@_GROUP|" & IIf(strType = "RASTER", "", "#") & "GROUP '@'" & _
+            "|#LAY_@_TRANSPARENCY|#TRANSPARENCY 100|#LAY_@_TOLERANCE|TOLERANCE 3|#LAY_@_TOLERANCEUNITS|TOLERANCEUNITS PIXELS|#LAY_@_CLASSITEM|#CLASSITEM 'NONE'" & _
+            "|#LAY_@_FILTERITEM|#FILTERITEM 'NONE'|#LAY_@_FILTER|#FILTER 'NONE'|#LAY_@_MAXSCALE|MAXSCALE 1000000|#LAY_@_MINSCALE|MINSCALE 0" & _
+            "|#LAY_@_SYMBOLSCALE|#SYMBOLSCALE 0|#LAY_@_LABELITEM|#LABELITEM 'NONE'|#LAY_@_LABELMAXSCALE|LABELMAXSCALE 100000|#LAY_@_LABELMINSCALE|LABELMINSCALE 0" & _
+            "|#LAY_@_TRANSFORM|TRANSFORM TRUE|#LAY_@_TEMPLATE|#TEMPLATE '..\Data\@.html'|#LAY_@_HYPFLD|#NONE|#LAY_@_JNFLD|#NONE|#LAY_@_JNFL|#NONE|#LAY_@_JNFLFLD|#NONE" & _
+            "|#LAY_@_JNFLD2|#NONE|#LAY_@_JNFL2|#NONE|#LAY_@_JNFLFLD2|#NONE|#LAY_@_SYMCLS|#01|CLASS|#######################|#LAY_@_EXPRESSION|EXPRESSION /./" & _
+            "|#LAY_@_NAME|NAME '@'|STYLE|#LAY_@_COLOR|COLOR 160 160 160|#LAY_@_OUTLINECOLOR|OUTLINECOLOR 0 0 0|#LAY_@_SYMBOL|#SYMBOL 'NONE'|#LAY_@_SIZE|SIZE 1|END" & _
+            "|STYLE|#LAY_@_OVERLAYSYMBOL|#SYMBOL 'NONE'|#LAY_@_OVERLAYSIZE|#SIZE 1|#LAY_@_OVERLAYCOLOR|#COLOR 0 0 0|END|LABEL|#LAY_@_LABEL_TYPE|#TYPE BITMAP" & _
+            "|#LAY_@_LABEL_FONT|#FONT ARIAL|#LAY_@_LABEL_SIZE|SIZE SMALL|#LAY_@_LABEL_COLOR|COLOR 0 0 0|#LAY_@_LABEL_SHADOWCOLOR|SHADOWCOLOR 255 255 255" & _
+            "|#LAY_@_LABEL_SHADOWSIZE|SHADOWSIZE 1 1|#LAY_@_LABEL_ANTIALIAS|#ANTIALIAS TRUE|#LAY_@_LABEL_POSITION|POSITION CC|#LAY_@_LABEL_PARTIAL|PARTIALS FALSE" & _
+            "|#LAY_@_LABEL_FORCE|FORCE FALSE|#LAY_@_LABEL_MINDISTANCE|MINDISTANCE 100|#LAY_@_LABEL_BUFFER|BUFFER 2|END|#END_CLASS|END|#######################" & _
+            "|#CLASS_END_LAY_@|END|###################################"
+        Dim lines As New System.Collections.Generic.List(Of String)(File.ReadAllLines(m_strGISTemp1))
+        Dim newLines As New System.Collections.Generic.List(Of String)
+        Dim isClass As Boolean = False
+        For Each strLine As String In Split(Replace(strBlock, "@", L), "|")
+            If strLine = "#LAY_" & L & "_SYMCLS" Then isClass = (strType = "RASTER")
+            If strLine = "#CLASS_END_LAY_" & L Then isClass = False
+            If isClass And Not strLine.StartsWith("#") Then strLine = "#" & strLine
+            newLines.Add(Crypt(strLine, "skywalker"))
+        Next
+        ' The insertion point is the first layer block for a raster, else the map's closing END.
+        Dim strStop As String = IIf(strType = "RASTER", "#CLASS_BEGIN_LAY_", "#END_MAIN")
+        Dim i As Integer = 0
+        Do Until i >= lines.Count - 1 OrElse DeCrypt(lines(i), "skywalker").StartsWith(strStop)
+            i += 1
+        Loop
+        If strType <> "RASTER" Then
+            Do Until i <= 0 OrElse DeCrypt(lines(i), "skywalker") = "END"
+                i -= 1
+            Loop
+        End If
+        lines.InsertRange(i, newLines)
+        File.WriteAllLines(m_strGISTemp1, lines.ToArray())
+        File.Copy(m_strGISTemp1, m_strGISMain, True)
+        DoAddLayerThings()
+        If strType = "RASTER" Then lstLayerOrder.Items.Add(L) Else lstLayerOrder.Items.Insert(0, L)
+        comboLayers.Items.Insert(0, L)
+        m_isChanges = False
     End Sub
 
 End Class

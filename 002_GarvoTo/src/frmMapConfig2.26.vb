@@ -123,7 +123,7 @@ Partial Public Class frmMapConfig2
         ' Compare Text makes this test and every Select Case below case-insensitive.
         Do While qString <> "#END_MAIN"
             lineIn = fileReader.ReadLine
-            qString = DeCrypt(lineIn, "YOUR_ENCRYPTION_KEY")
+            qString = DeCrypt(lineIn, "skywalker")
 
             'line is now in plain text
             Select Case qString
@@ -131,7 +131,7 @@ Partial Public Class frmMapConfig2
                 ' loop.
                 Case ("#LAY_" & currLyr & "_TYPE")
                     lineIn = fileReader.ReadLine
-                    qString = DeCrypt(lineIn, "YOUR_ENCRYPTION_KEY")
+                    qString = DeCrypt(lineIn, "skywalker")
                     lyrType = qString
 
                 ' A class block starts with this marker, and its fifth line holds the class
@@ -144,7 +144,7 @@ Partial Public Class frmMapConfig2
                     lineIn = fileReader.ReadLine
                     lineIn = fileReader.ReadLine
                     lineIn = fileReader.ReadLine
-                    qString = DeCrypt(lineIn, "YOUR_ENCRYPTION_KEY")
+                    qString = DeCrypt(lineIn, "skywalker")
                     ' Stripping the keyword leaves "(name)", which is why multiClass is wrapped in
                     ' parentheses before the search.
                     multiSymbol = Replace(qString, "EXPRESSION ", "")
@@ -155,205 +155,205 @@ Partial Public Class frmMapConfig2
                         ' settings of other classes go past the outer Select without being stored.
                         Do While classString <> "#END_CLASS"
                             classLineIn = fileReader.ReadLine
-                            classString = DeCrypt(classLineIn, "YOUR_ENCRYPTION_KEY")
+                            classString = DeCrypt(classLineIn, "skywalker")
 
 
                             Select Case classString
                                 Case ("#LAY_" & currLyr & "_STATUS")
                                     classLineIn = fileReader.ReadLine
-                                    classString = DeCrypt(classLineIn, "YOUR_ENCRYPTION_KEY")
+                                    classString = DeCrypt(classLineIn, "skywalker")
                                     lyrStatus = classString
 
                                 Case ("#LAY_" & currLyr & "_DATA")
                                     classLineIn = fileReader.ReadLine
-                                    classString = DeCrypt(classLineIn, "YOUR_ENCRYPTION_KEY")
+                                    classString = DeCrypt(classLineIn, "skywalker")
                                     lyrData = classString
 
 
                                 Case ("#LAY_" & currLyr & "_GROUP")
                                     classLineIn = fileReader.ReadLine
-                                    classString = DeCrypt(classLineIn, "YOUR_ENCRYPTION_KEY")
+                                    classString = DeCrypt(classLineIn, "skywalker")
                                     lyrGroup = classString
 
                                 Case ("#LAY_" & currLyr & "_TRANSPARENCY")
                                     classLineIn = fileReader.ReadLine
-                                    classString = DeCrypt(classLineIn, "YOUR_ENCRYPTION_KEY")
+                                    classString = DeCrypt(classLineIn, "skywalker")
                                     lyrTransparency = classString
 
 
                                 Case ("#LAY_" & currLyr & "_TOLERANCE")
                                     classLineIn = fileReader.ReadLine
-                                    classString = DeCrypt(classLineIn, "YOUR_ENCRYPTION_KEY")
+                                    classString = DeCrypt(classLineIn, "skywalker")
                                     lyrTolerance = classString
 
                                 Case ("#LAY_" & currLyr & "_TOLERANCEUNITS")
                                     classLineIn = fileReader.ReadLine
-                                    classString = DeCrypt(classLineIn, "YOUR_ENCRYPTION_KEY")
+                                    classString = DeCrypt(classLineIn, "skywalker")
                                     lyrToleranceUnits = classString
 
 
                                 Case ("#LAY_" & currLyr & "_CLASSITEM")
                                     classLineIn = fileReader.ReadLine
-                                    classString = DeCrypt(classLineIn, "YOUR_ENCRYPTION_KEY")
+                                    classString = DeCrypt(classLineIn, "skywalker")
                                     lyrClassItem = classString
 
 
                                 Case ("#LAY_" & currLyr & "_FILTER")
                                     classLineIn = fileReader.ReadLine
-                                    classString = DeCrypt(classLineIn, "YOUR_ENCRYPTION_KEY")
+                                    classString = DeCrypt(classLineIn, "skywalker")
                                     lyrFilter = classString
 
                                 Case ("#LAY_" & currLyr & "_FILTERITEM")
                                     classLineIn = fileReader.ReadLine
-                                    classString = DeCrypt(classLineIn, "YOUR_ENCRYPTION_KEY")
+                                    classString = DeCrypt(classLineIn, "skywalker")
                                     lyrFilterItem = classString
 
 
                                 Case ("#LAY_" & currLyr & "_MAXSCALE")
                                     classLineIn = fileReader.ReadLine
-                                    classString = DeCrypt(classLineIn, "YOUR_ENCRYPTION_KEY")
+                                    classString = DeCrypt(classLineIn, "skywalker")
                                     lyrMaxScale = classString
 
                                 Case ("#LAY_" & currLyr & "_MINSCALE")
                                     classLineIn = fileReader.ReadLine
-                                    classString = DeCrypt(classLineIn, "YOUR_ENCRYPTION_KEY")
+                                    classString = DeCrypt(classLineIn, "skywalker")
                                     lyrMinScale = classString
 
                                 Case ("#LAY_" & currLyr & "_SYMBOLSCALE")
                                     classLineIn = fileReader.ReadLine
-                                    classString = DeCrypt(classLineIn, "YOUR_ENCRYPTION_KEY")
+                                    classString = DeCrypt(classLineIn, "skywalker")
                                     lyrSymbolScale = classString
 
 
                                 Case ("#LAY_" & currLyr & "_LABELITEM")
                                     classLineIn = fileReader.ReadLine
-                                    classString = DeCrypt(classLineIn, "YOUR_ENCRYPTION_KEY")
+                                    classString = DeCrypt(classLineIn, "skywalker")
                                     lyrLabelItem = classString
 
                                 Case ("#LAY_" & currLyr & "_LABELMAXSCALE")
                                     classLineIn = fileReader.ReadLine
-                                    classString = DeCrypt(classLineIn, "YOUR_ENCRYPTION_KEY")
+                                    classString = DeCrypt(classLineIn, "skywalker")
                                     lyrLabelMaxScale = classString
 
                                 Case ("#LAY_" & currLyr & "_LABELMINSCALE")
                                     classLineIn = fileReader.ReadLine
-                                    classString = DeCrypt(classLineIn, "YOUR_ENCRYPTION_KEY")
+                                    classString = DeCrypt(classLineIn, "skywalker")
                                     lyrLabelMinScale = classString
 
                                 Case ("#LAY_" & currLyr & "_TRANSFORM")
                                     classLineIn = fileReader.ReadLine
-                                    classString = DeCrypt(classLineIn, "YOUR_ENCRYPTION_KEY")
+                                    classString = DeCrypt(classLineIn, "skywalker")
                                     lyrTransform = classString
 
                                 Case ("#LAY_" & currLyr & "_EXPRESSION")
                                     classLineIn = fileReader.ReadLine
-                                    classString = DeCrypt(classLineIn, "YOUR_ENCRYPTION_KEY")
+                                    classString = DeCrypt(classLineIn, "skywalker")
                                     lyrExpression = classString
 
                                 Case ("#LAY_" & currLyr & "_TEMPLATE")
                                     classLineIn = fileReader.ReadLine
-                                    classString = DeCrypt(classLineIn, "YOUR_ENCRYPTION_KEY")
+                                    classString = DeCrypt(classLineIn, "skywalker")
                                     lyrTemplate = classString
 
                                 Case ("#LAY_" & currLyr & "_NAME")
                                     classLineIn = fileReader.ReadLine
-                                    classString = DeCrypt(classLineIn, "YOUR_ENCRYPTION_KEY")
+                                    classString = DeCrypt(classLineIn, "skywalker")
                                     lyrName = classString
 
                                 Case ("#LAY_" & currLyr & "_COLOR")
                                     classLineIn = fileReader.ReadLine
-                                    classString = DeCrypt(classLineIn, "YOUR_ENCRYPTION_KEY")
+                                    classString = DeCrypt(classLineIn, "skywalker")
                                     lyrColor = classString
 
                                 Case ("#LAY_" & currLyr & "_OUTLINECOLOR")
                                     classLineIn = fileReader.ReadLine
-                                    classString = DeCrypt(classLineIn, "YOUR_ENCRYPTION_KEY")
+                                    classString = DeCrypt(classLineIn, "skywalker")
                                     lyrOutlineColor = classString
 
                                 Case ("#LAY_" & currLyr & "_LABEL_FORCE")
                                     classLineIn = fileReader.ReadLine
-                                    classString = DeCrypt(classLineIn, "YOUR_ENCRYPTION_KEY")
+                                    classString = DeCrypt(classLineIn, "skywalker")
                                     lyrLabelForce = classString
 
                                 Case ("#LAY_" & currLyr & "_LABEL_COLOR")
                                     classLineIn = fileReader.ReadLine
-                                    classString = DeCrypt(classLineIn, "YOUR_ENCRYPTION_KEY")
+                                    classString = DeCrypt(classLineIn, "skywalker")
                                     lyrLabelColor = classString
 
                                 Case ("#LAY_" & currLyr & "_LABEL_SHADOWCOLOR")
                                     classLineIn = fileReader.ReadLine
-                                    classString = DeCrypt(classLineIn, "YOUR_ENCRYPTION_KEY")
+                                    classString = DeCrypt(classLineIn, "skywalker")
                                     lyrLabelShadowColor = classString
 
                                 Case ("#LAY_" & currLyr & "_LABEL_SHADOWSIZE")
                                     classLineIn = fileReader.ReadLine
-                                    classString = DeCrypt(classLineIn, "YOUR_ENCRYPTION_KEY")
+                                    classString = DeCrypt(classLineIn, "skywalker")
                                     lyrLabelShadowSize = classString
 
                                 Case ("#LAY_" & currLyr & "_LABEL_TYPE")
                                     classLineIn = fileReader.ReadLine
-                                    classString = DeCrypt(classLineIn, "YOUR_ENCRYPTION_KEY")
+                                    classString = DeCrypt(classLineIn, "skywalker")
                                     lyrLabelType = classString
 
                                 Case ("#LAY_" & currLyr & "_LABEL_FONT")
                                     classLineIn = fileReader.ReadLine
-                                    classString = DeCrypt(classLineIn, "YOUR_ENCRYPTION_KEY")
+                                    classString = DeCrypt(classLineIn, "skywalker")
                                     lyrLabelFont = classString
 
                                 Case ("#LAY_" & currLyr & "_LABEL_SIZE")
                                     classLineIn = fileReader.ReadLine
-                                    classString = DeCrypt(classLineIn, "YOUR_ENCRYPTION_KEY")
+                                    classString = DeCrypt(classLineIn, "skywalker")
                                     lyrLabelSize = classString
 
                                 Case ("#LAY_" & currLyr & "_LABEL_ANTIALIAS")
                                     classLineIn = fileReader.ReadLine
-                                    classString = DeCrypt(classLineIn, "YOUR_ENCRYPTION_KEY")
+                                    classString = DeCrypt(classLineIn, "skywalker")
                                     lyrLabelAntialias = classString
 
                                 Case ("#LAY_" & currLyr & "_LABEL_POSITION")
                                     classLineIn = fileReader.ReadLine
-                                    classString = DeCrypt(classLineIn, "YOUR_ENCRYPTION_KEY")
+                                    classString = DeCrypt(classLineIn, "skywalker")
                                     lyrLabelPosition = classString
 
                                 Case ("#LAY_" & currLyr & "_LABEL_PARTIAL")
                                     classLineIn = fileReader.ReadLine
-                                    classString = DeCrypt(classLineIn, "YOUR_ENCRYPTION_KEY")
+                                    classString = DeCrypt(classLineIn, "skywalker")
                                     lyrLabelPartials = classString
 
                                 Case ("#LAY_" & currLyr & "_LABEL_MINDISTANCE")
                                     classLineIn = fileReader.ReadLine
-                                    classString = DeCrypt(classLineIn, "YOUR_ENCRYPTION_KEY")
+                                    classString = DeCrypt(classLineIn, "skywalker")
                                     lyrLabelMinDistance = classString
 
                                 Case ("#LAY_" & currLyr & "_LABEL_BUFFER")
                                     classLineIn = fileReader.ReadLine
-                                    classString = DeCrypt(classLineIn, "YOUR_ENCRYPTION_KEY")
+                                    classString = DeCrypt(classLineIn, "skywalker")
                                     lyrLabelBuffer = classString
 
 
                                 Case ("#LAY_" & currLyr & "_SYMBOL")
                                     classLineIn = fileReader.ReadLine
-                                    classString = DeCrypt(classLineIn, "YOUR_ENCRYPTION_KEY")
+                                    classString = DeCrypt(classLineIn, "skywalker")
                                     lyrSymbol = classString
 
                                 Case ("#LAY_" & currLyr & "_OVERLAYSYMBOL")
                                     classLineIn = fileReader.ReadLine
-                                    classString = DeCrypt(classLineIn, "YOUR_ENCRYPTION_KEY")
+                                    classString = DeCrypt(classLineIn, "skywalker")
                                     lyrOverlaySymbol = classString
 
                                 Case ("#LAY_" & currLyr & "_SIZE")
                                     classLineIn = fileReader.ReadLine
-                                    classString = DeCrypt(classLineIn, "YOUR_ENCRYPTION_KEY")
+                                    classString = DeCrypt(classLineIn, "skywalker")
                                     lyrSize = classString
 
                                 Case ("#LAY_" & currLyr & "_OVERLAYSIZE")
                                     classLineIn = fileReader.ReadLine
-                                    classString = DeCrypt(classLineIn, "YOUR_ENCRYPTION_KEY")
+                                    classString = DeCrypt(classLineIn, "skywalker")
                                     lyrOverlaySize = classString
 
                                 Case ("#LAY_" & currLyr & "_OVERLAYCOLOR")
                                     classLineIn = fileReader.ReadLine
-                                    classString = DeCrypt(classLineIn, "YOUR_ENCRYPTION_KEY")
+                                    classString = DeCrypt(classLineIn, "skywalker")
                                     lyrOverlayColor = classString
 
                             End Select
@@ -384,10 +384,10 @@ Partial Public Class frmMapConfig2
         lyrOutlineColor = Replace(lyrOutlineColor, "OUTLINECOLOR ", "")
 
         lyrSymbol = Replace(lyrSymbol, "SYMBOL ", "")
-        lyrOverlaySymbol = Replace(lyrOverlaySymbol, "OVERLAYSYMBOL ", "")
+        lyrOverlaySymbol = Replace(lyrOverlaySymbol, "SYMBOL ", "")
         lyrSize = Replace(lyrSize, "SIZE ", "")
-        lyrOverlaySize = Replace(lyrOverlaySize, "OVERLAYSIZE ", "")
-        lyrOverlayColor = Replace(lyrOverlayColor, "OVERLAYCOLOR ", "")
+        lyrOverlaySize = Replace(lyrOverlaySize, "SIZE ", "")
+        lyrOverlayColor = Replace(lyrOverlayColor, "COLOR ", "")
 
         ' Colour values are three integers separated by single spaces. For "255 128 0": i = 4, r =
         ' "255", g first becomes "128 0", i2 = 4, b = "0", and then g = "128". Fewer than three
@@ -560,18 +560,16 @@ Partial Public Class frmMapConfig2
 
         Do While qString <> "#END_MAIN"
             lineIn = fileReader.ReadLine
-            qString = DeCrypt(lineIn, "YOUR_ENCRYPTION_KEY")
+            qString = DeCrypt(lineIn, "skywalker")
 
             'line is now in plain text
             Select Case qString
                 Case ("#LAY_" & selectedLayer & "_SYMCLS")
                     ' When only one class is left, its header is rewritten instead of removed, so
-                    ' the layer keeps one class whose expression /./ matches every feature. Six
-                    ' lines are read here but the marker and five lines are written. The line
-                    ' after the old expression line is therefore not carried over, and the rest of
-                    ' the class body is copied by Case Else.
+                    ' the layer keeps one class whose expression /./ matches every feature. The
+                    ' five header lines are read and the marker and five new lines are written;
+                    ' the rest of the class body is copied by Case Else.
                     If onlyone Then
-                        lineIn = fileReader.ReadLine
                         lineIn = fileReader.ReadLine
                         lineIn = fileReader.ReadLine
                         lineIn = fileReader.ReadLine
@@ -580,18 +578,18 @@ Partial Public Class frmMapConfig2
 
                         ' Writes the marker and a new header in the same five-line shape the
                         ' readers expect. Each line is encrypted on its own.
-                        fileWriter.Write(Crypt("#LAY_" & currLyr & "_SYMCLS", "YOUR_ENCRYPTION_KEY"))
+                        fileWriter.Write(Crypt("#LAY_" & currLyr & "_SYMCLS", "skywalker"))
                         fileWriter.WriteLine()
-                        fileWriter.Write(Crypt("#01", "YOUR_ENCRYPTION_KEY"))
+                        fileWriter.Write(Crypt("#01", "skywalker"))
                         fileWriter.WriteLine()
-                        fileWriter.Write(Crypt("CLASS", "YOUR_ENCRYPTION_KEY"))
+                        fileWriter.Write(Crypt("CLASS", "skywalker"))
                         fileWriter.WriteLine()
-                        fileWriter.Write(Crypt("#######################", "YOUR_ENCRYPTION_KEY"))
+                        fileWriter.Write(Crypt("#######################", "skywalker"))
                         fileWriter.WriteLine()
 
-                        fileWriter.Write(Crypt("#LAY_" & currLyr & "_EXPRESSION", "YOUR_ENCRYPTION_KEY"))
+                        fileWriter.Write(Crypt("#LAY_" & currLyr & "_EXPRESSION", "skywalker"))
                         fileWriter.WriteLine()
-                        fileWriter.Write(Crypt("EXPRESSION /./", "YOUR_ENCRYPTION_KEY"))
+                        fileWriter.Write(Crypt("EXPRESSION /./", "skywalker"))
                         fileWriter.WriteLine()
 
                     Else
@@ -607,19 +605,21 @@ Partial Public Class frmMapConfig2
                         class4 = fileReader.ReadLine
                         class5 = fileReader.ReadLine
 
-                        qString = DeCrypt(class5, "YOUR_ENCRYPTION_KEY")
+                        qString = DeCrypt(class5, "skywalker")
                         'line is now in plain text
 
                         If qString = "EXPRESSION " & multiClass Then
 
                             Do While qString <> "#END_CLASS"
                                 lineIn = fileReader.ReadLine
-                                qString = DeCrypt(lineIn, "YOUR_ENCRYPTION_KEY")
+                                qString = DeCrypt(lineIn, "skywalker")
                             Loop
                             lineIn = fileReader.ReadLine
                         Else
-                            ' Header lines of classes that are kept are written back still
-                            ' encrypted, exactly as read, so they need no Crypt call.
+                            ' Header lines of classes that are kept, with their marker, are
+                            ' written back still encrypted, exactly as read (no Crypt call).
+                            fileWriter.Write(lineIn)
+                            fileWriter.WriteLine()
                             fileWriter.Write(class1)
                             fileWriter.WriteLine()
                             fileWriter.Write(class2)
@@ -672,11 +672,65 @@ Partial Public Class frmMapConfig2
         ' The rewritten class now matches every feature, so the list shows ALL FEATURES in place
         ' of the removed entry.
         If onlyone Then comboMultiSymbols.Items.Add("ALL FEATURES")
+        m_isChanges = True
 
         Me.Cursor = Nothing
 
     End Sub
 	
+	''' <summary>
+	''' Adds a symbol class with EXPRESSION (strFilter) to layer strLayer in m_strGISTemp1 (frmSymbols
+	''' Save). The class is a copy of the layer's first class, from its _SYMCLS marker through
+	''' #END_CLASS and the class END, and goes in front of it: MapServer draws a feature with the
+	''' first class that matches, and ALL FEATURES (/./) matches every feature.
+	''' </summary>
+	Friend Sub AddSymbolClass(ByVal strLayer As String, ByVal strFilter As String)
+		Dim lines As New System.Collections.Generic.List(Of String)(File.ReadAllLines(m_strGISTemp1))
+		Dim iStart As Integer = 0
+		Do Until iStart >= lines.Count OrElse DeCrypt(lines(iStart), "skywalker") = "#LAY_" & strLayer & "_SYMCLS"
+			iStart += 1
+		Loop
+		Dim iEnd As Integer = iStart
+		Do Until iEnd >= lines.Count - 1 OrElse DeCrypt(lines(iEnd), "skywalker") = "#END_CLASS"
+			iEnd += 1
+		Loop
+		If iEnd >= lines.Count - 1 Then
+			MsgBox("Layer " & strLayer & " has no symbol class to copy")
+			Exit Sub
+		End If
+		Dim newClass As System.Collections.Generic.List(Of String) = lines.GetRange(iStart, iEnd - iStart + 2)
+		newClass(5) = Crypt("EXPRESSION (" & strFilter & ")", "skywalker")
+		lines.InsertRange(iStart, newClass)
+		File.WriteAllLines(m_strGISTemp1, lines.ToArray())
+		comboMultiSymbols.Items.Add(strFilter)
+		comboMultiSymbols.SelectedItem = strFilter
+		m_isChanges = True
+	End Sub
+
+	''' <summary>
+	''' Annotation Only: the layer draws its labels and no symbols. MapServer 8 has no TYPE
+	''' ANNOTATION (a class whose style draws nothing stands in for it), so the COLOR and
+	''' OUTLINECOLOR lines of the layer's classes in m_strGISTemp1 get a leading "#" when checked and
+	''' lose it when unchecked. The symbol controls follow the check, as comboLayers sets them.
+	''' </summary>
+	Private Sub chkAnnotation_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkAnnotation.CheckedChanged
+		If m_isInit Then Exit Sub
+		Dim L As String = comboLayers.SelectedItem
+		Dim lines() As String = File.ReadAllLines(m_strGISTemp1)
+		For i As Integer = 0 To lines.Length - 2
+			Dim strKey As String = DeCrypt(lines(i), "skywalker")
+			If strKey = "#LAY_" & L & "_COLOR" Or strKey = "#LAY_" & L & "_OUTLINECOLOR" Then
+				Dim strValue As String = DeCrypt(lines(i + 1), "skywalker").TrimStart("#"c)
+				lines(i + 1) = Crypt(IIf(chkAnnotation.Checked, "#", "") & strValue, "skywalker")
+			End If
+		Next
+		File.WriteAllLines(m_strGISTemp1, lines)
+		For Each c As Control In New Control() {comboLyrSymbol, comboSymbolSize, btnLyrColor, btnChooseOutlineColor, comboOverlaySymbol, btnLyrOverlayColor, comboLyrOverlaySize}
+			c.Enabled = Not chkAnnotation.Checked
+		Next
+		m_isChanges = True
+	End Sub
+
 	Private Sub btnQuickZoomHelp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
 		MsgBox("This function sets the map zoom extents to that of the current layer." & Chr(13) & Chr(10) & "It is recommended that the Layer Properties " & "and the Map Properties form be used to take advantage of MapScript's dynamic map layer management.", MsgBoxStyle.Information + MsgBoxStyle.OkOnly, "GIS Help")
 	End Sub

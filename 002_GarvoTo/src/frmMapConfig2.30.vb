@@ -158,10 +158,9 @@ Partial Public Class frmMapConfig2
             For lngStrNext = 0 To (aryFonts.GetLength(0) - 1)
                 Dim strTmptmp As String
 
-                ' g_DataPath has to end with a path separator for the bare name to remain. Replace
-                ' removes every occurrence of the directory text and of ".shp", not just the
-                ' leading or trailing one.
-                strTmptmp = Replace(aryFonts(lngStrNext), g_DataPath, "")
+                ' GetFileName cuts the folder off (Mono joins the name with "/"). Replace removes
+                ' every occurrence of ".shp", not just the trailing one.
+                strTmptmp = System.IO.Path.GetFileName(aryFonts(lngStrNext))
                 strTmptmp = Replace(strTmptmp, ".shp", "")
 
                 ' InStr returns 0 when there is no space, so only names without spaces are listed.
@@ -188,7 +187,7 @@ Partial Public Class frmMapConfig2
                 For lngStrNextRas = 0 To (rasFiles.GetLength(0) - 1)
                     Dim strTmptmp As String
 
-                    strTmptmp = Replace(rasFiles(lngStrNextRas), g_DataPath, "")
+                    strTmptmp = System.IO.Path.GetFileName(rasFiles(lngStrNextRas))
 
                     If InStr(strTmptmp, " ") < 1 Then
 
@@ -267,7 +266,7 @@ Partial Public Class frmMapConfig2
             ' counter.
             While strTmp <> "#END_MAIN"
                 strLine = tsReader.ReadLine()
-                strTmp = DeCrypt(strLine, "DECRYPT_KEY_PLACEHOLDER")
+                strTmp = DeCrypt(strLine, "skywalker")
 
                 ' Each marker line is followed by its value on the next line, so every Case reads
                 ' one extra line. Option Compare Text makes these Case matches ignore case.
@@ -279,79 +278,79 @@ Partial Public Class frmMapConfig2
                         ' value is the second line.
                         strLine = tsReader.ReadLine()
                         strLine = tsReader.ReadLine()
-                        strTmp = DeCrypt(strLine, "DECRYPT_KEY_PLACEHOLDER")
+                        strTmp = DeCrypt(strLine, "skywalker")
                         strProjection = strTmp
                     Case "#BEGIN_EXTENT"
                         strLine = tsReader.ReadLine()
-                        strTmp = DeCrypt(strLine, "DECRYPT_KEY_PLACEHOLDER")
+                        strTmp = DeCrypt(strLine, "skywalker")
                         D_strMapExtent = strTmp
                     Case "#BEGIN_BACKCOLOR"
                         strLine = tsReader.ReadLine()
-                        strTmp = DeCrypt(strLine, "DECRYPT_KEY_PLACEHOLDER")
+                        strTmp = DeCrypt(strLine, "skywalker")
                         D_strBackColor = strTmp
                     Case "#BEGIN_SIZE"
                         strLine = tsReader.ReadLine()
-                        strTmp = DeCrypt(strLine, "DECRYPT_KEY_PLACEHOLDER")
+                        strTmp = DeCrypt(strLine, "skywalker")
                         D_strMapSize = strTmp
                     Case "#BEGIN_IMAGETYPE"
                         strLine = tsReader.ReadLine()
-                        strTmp = DeCrypt(strLine, "DECRYPT_KEY_PLACEHOLDER")
+                        strTmp = DeCrypt(strLine, "skywalker")
                         D_strImageType = strTmp
                     Case "#BEGIN_UNITS"
                         strLine = tsReader.ReadLine()
-                        strTmp = DeCrypt(strLine, "DECRYPT_KEY_PLACEHOLDER")
+                        strTmp = DeCrypt(strLine, "skywalker")
                         D_strMapUnit = strTmp
                     Case "#INTER_SB_STYLE"
                         strLine = tsReader.ReadLine()
-                        strTmp = DeCrypt(strLine, "DECRYPT_KEY_PLACEHOLDER")
+                        strTmp = DeCrypt(strLine, "skywalker")
                         D_strScalebarType = strTmp
                     Case "#INTER_SB_STATUS"
                         strLine = tsReader.ReadLine()
-                        strTmp = DeCrypt(strLine, "DECRYPT_KEY_PLACEHOLDER")
+                        strTmp = DeCrypt(strLine, "skywalker")
                         D_strScalebarStatus = strTmp
                     Case "#INTER_SB_TRANSPARENT"
                         strLine = tsReader.ReadLine()
-                        strTmp = DeCrypt(strLine, "DECRYPT_KEY_PLACEHOLDER")
+                        strTmp = DeCrypt(strLine, "skywalker")
                         D_strScalebarTransparent = strTmp
                     Case "#INTER_SB_UNITS"
                         strLine = tsReader.ReadLine()
-                        strTmp = DeCrypt(strLine, "DECRYPT_KEY_PLACEHOLDER")
+                        strTmp = DeCrypt(strLine, "skywalker")
                         D_strScalebarUnits = strTmp
                     Case "#INTER_SB_LBL_SIZE"
                         strLine = tsReader.ReadLine()
-                        strTmp = DeCrypt(strLine, "DECRYPT_KEY_PLACEHOLDER")
+                        strTmp = DeCrypt(strLine, "skywalker")
                         D_strScalebarTextSize = strTmp
                     Case "#INTER_SB_STATUS"
                         strLine = tsReader.ReadLine()
-                        strTmp = DeCrypt(strLine, "DECRYPT_KEY_PLACEHOLDER")
+                        strTmp = DeCrypt(strLine, "skywalker")
                         D_strScalebarLocation = strTmp
                     Case "#INTER_SB_TRANSPARENT"
                         strLine = tsReader.ReadLine()
-                        strTmp = DeCrypt(strLine, "DECRYPT_KEY_PLACEHOLDER")
+                        strTmp = DeCrypt(strLine, "skywalker")
                         D_strScalebarTransparent = strTmp
                     Case "#INTER_SB_LOCATION"
                         strLine = tsReader.ReadLine()
-                        strTmp = DeCrypt(strLine, "DECRYPT_KEY_PLACEHOLDER")
+                        strTmp = DeCrypt(strLine, "skywalker")
                         D_strScalebarLocation = strTmp
                     Case "#INTER_SB_INTERVALS"
                         strLine = tsReader.ReadLine()
-                        strTmp = DeCrypt(strLine, "DECRYPT_KEY_PLACEHOLDER")
+                        strTmp = DeCrypt(strLine, "skywalker")
                         D_strScalebarIntervals = strTmp
                     Case "#INTER_SB_COLOR"
                         strLine = tsReader.ReadLine()
-                        strTmp = DeCrypt(strLine, "DECRYPT_KEY_PLACEHOLDER")
+                        strTmp = DeCrypt(strLine, "skywalker")
                         D_strScalebarColor = strTmp
                     Case "#INTER_SB_BACKGROUNDCOLOR"
                         strLine = tsReader.ReadLine()
-                        strTmp = DeCrypt(strLine, "DECRYPT_KEY_PLACEHOLDER")
+                        strTmp = DeCrypt(strLine, "skywalker")
                         D_strScalebarBackgroundColor = strTmp
                     Case "#INTER_SB_OUTLINECOLOR"
                         strLine = tsReader.ReadLine()
-                        strTmp = DeCrypt(strLine, "DECRYPT_KEY_PLACEHOLDER")
+                        strTmp = DeCrypt(strLine, "skywalker")
                         D_strScalebarOutlineColor = strTmp
                     Case "#INTER_SB_LBL_COLOR"
                         strLine = tsReader.ReadLine()
-                        strTmp = DeCrypt(strLine, "DECRYPT_KEY_PLACEHOLDER")
+                        strTmp = DeCrypt(strLine, "skywalker")
                         D_strScalebarTextColor = strTmp
                 End Select
 
