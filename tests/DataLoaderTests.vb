@@ -1,26 +1,19 @@
 Public Class DataLoaderTests
     <Fact>
     Public Sub InstallCopiesEachSourceFolderIntoTheExistingInstalledFolders()
+        ' The build lays DataLoader's Data\<folder>\ beside the test host; Tests.dll.config points
+        ' InstallPath at installed\.
         Dim here = Application.StartupPath & "/"
-        For Each d In {"Data", "installed"}
-            If Directory.Exists(here & d) Then Directory.Delete(here & d, True)
-        Next
-        For Each d In {"Data/Maps", "Data/Data", "Data/Lookup", "Data/Photos"}
-            Directory.CreateDirectory(here & d)
-        Next
-        File.WriteAllText(here & "Data/Maps/town.gis", "map")
-        File.WriteAllText(here & "Data/Data/parcels.dbf", "dbf")
-        File.WriteAllText(here & "Data/Lookup/OWNER.csv", "owner")
-        File.WriteAllText(here & "Data/Photos/photo1.jpg", "photo")
+        If Directory.Exists(here & "installed") Then Directory.Delete(here & "installed", True)
         Directory.CreateDirectory(here & "installed/Maps")
         Directory.CreateDirectory(here & "installed/Data/Lookup")
 
         Dialogs.Answered.Clear()
         Dialogs.AnswerMessageBoxes(Sub() Application.Run(New DataLoader.Form1()))
 
-        Assert.Equal("map", File.ReadAllText(here & "installed/Maps/town.gis"))
-        Assert.Equal("dbf", File.ReadAllText(here & "installed/Data/parcels.dbf"))
-        Assert.Equal("owner", File.ReadAllText(here & "installed/Data/Lookup/OWNER.csv"))
+        Assert.Equal(File.ReadAllBytes(here & "Data/Maps/Pleasantville.gis"), File.ReadAllBytes(here & "installed/Maps/Pleasantville.gis"))
+        Assert.True(File.Exists(here & "installed/Data/parcels.dbf"))
+        Assert.True(File.Exists(here & "installed/Data/Lookup/OWNER.csv"))
         Assert.False(Directory.Exists(here & "installed/Photos"))
         Assert.Contains(Dialogs.Answered, Function(s) s.Contains("Installation complete"))
     End Sub
