@@ -915,7 +915,8 @@ SKIPPER:
         End If
 
         'User wants to close app!
-        Me.Dispose()
+        ' Close, not Dispose, so that Form1_Closed empties Temp and releases the licence seat.
+        Me.Close()
         ' Application.Exit returns to this method, so the shutdown check below still runs.
         System.Windows.Forms.Application.Exit()
 
