@@ -591,6 +591,8 @@ Partial Public Class Form1
     Private Sub Form1_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Closed
         Dim strFileArray() As String
         Dim i As Int32
+        ' A second copy closing at start leaves the running copy's Temp and seat alone.
+        If CheckInstanceOfApp() Then Exit Sub
         Try
             If wasErrorRep = True Then
                 Dim m_PC As New System.ServiceProcess.ServiceController     'start the error reporting service again
