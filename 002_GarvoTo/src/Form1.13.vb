@@ -701,7 +701,7 @@ Partial Public Class Form1
         xresName = " -  www.pelletro.example"
 
         g.DrawString(xresName, drawFont_legend, Brushes.Black, CInt(e.MarginBounds.Left + 96), (e.MarginBounds.Bottom - 18))
-        g.Dispose()
+        ' e.Graphics is left to the print controller, which still ends the page with it (disposing it here crashes Mono's printing).
 
         ' The map is always printed on one page.
         e.HasMorePages = False
