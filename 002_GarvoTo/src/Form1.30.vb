@@ -86,7 +86,7 @@ Partial Public Class Form1
     End Sub
 
     ''' <summary>
-    ''' The feature IDs of a click query (one per output line): identify highlights them and shows
+    ''' The feature IDs of a click query (its GISID lines): identify highlights them and shows
     ''' their info, adding to the highlight when Shift was held (PB1_MouseUp keeps it then);
     ''' hyperlink shows and opens the link field's target of the first one.
     ''' </summary>
@@ -95,7 +95,9 @@ Partial Public Class Form1
         Dim strLine As String
         Try
             For Each strLine In Split(GetOutText(GIS.IG88_Output), vbLf)
-                If IsNumeric(Trim(strLine)) Then colIDs.Add(CInt(Trim(strLine)))
+                ' the query template gives a "GISID: n" line per feature
+                strLine = Trim(Replace(strLine, "GISID:", ""))
+                If IsNumeric(strLine) Then colIDs.Add(CInt(strLine))
             Next
         Catch ex As Exception
         End Try
@@ -110,7 +112,16 @@ Partial Public Class Form1
                 If strLink <> "" Then
                     If File.Exists(g_DocumentsPath & strLink) Then strLink = g_DocumentsPath & strLink
                     Try
-                        Process.Start(strLink)
+                        If Environment.OSVersion.Platform = PlatformID.Unix Then
+                            ' Mono opens no URL or document itself: the desktop's opener does. Its
+                            ' input is a pipe, so a text browser it may pick takes no terminal.
+                            Dim psi As New ProcessStartInfo("xdg-open", """" & Replace(strLink, "\", "/") & """")
+                            psi.UseShellExecute = False
+                            psi.RedirectStandardInput = True
+                            Process.Start(psi).StandardInput.Close()
+                        Else
+                            Process.Start(strLink)
+                        End If
                         m_strHyperText3 = "Opening..."
                     Catch ex As Exception
                         m_strHyperText3 = "Could not open the link"
@@ -447,6 +458,66 @@ Partial Public Class Form1
             isDontSelect = False
             HLorSELbyGISID(tblFound.Rows(0)("GISID"))
         End If
+    End Sub
+
+    ''' <summary>
+    ''' Zooms to and highlights the parcels of tblFound's GISID column (several: the first, then
+    ''' the others added to the highlight and the view widened to all of them).
+    ''' </summary>
+    Private Sub ZoomToFoundParcels(ByVal tblFound As DataTable)
+        Dim ids As New ArrayList
+        Dim row As DataRow
+        For Each row In tblFound.Rows
+            If Not ids.Contains(row("GISID")) Then ids.Add(row("GISID"))
+        Next
+        If ids.Count = 0 Then Exit Sub
+        isDontSelect = False
+        HLorSELbyGISID(ids(0))
+        If ids.Count = 1 Then Exit Sub
+        HLFeatures(m_ParcelLayerName, ids.ToArray(GetType(Integer)))
+        AddSelectionText()
+        ZoomToHighlighted()
+    End Sub
+
+    ''' <summary>
+    ''' The list modes of the parcel ID, owner and address searches: the parcels whose field
+    ''' strField holds the chosen item. The type-ahead raises m_isInitializingMainfromList to skip.
+    ''' </summary>
+    Private Sub ZoomToListChoice(ByVal lst As ListBox, ByVal strField As String)
+        If m_isInitializingMainfromList Or m_isConfiguring Or lst.SelectedIndex < 0 Then Exit Sub
+        Dim theCursor As Cursor = Me.Cursor
+        Me.Cursor = Cursors.WaitCursor
+        ZoomToFoundParcels(FindParcels(strField, Trim(lst.GetItemText(lst.SelectedItem)), False))
+        Me.Cursor = theCursor
+    End Sub
+
+    Private Sub lstZoom2_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles lstZoom2.SelectedIndexChanged
+        ZoomToListChoice(lstZoom2, m_strZoomFieldName)
+    End Sub
+
+    Private Sub lstZoom4_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles lstZoom4.SelectedIndexChanged
+        ZoomToListChoice(lstZoom4, m_strZoomFieldName4)
+    End Sub
+
+    Private Sub lstAddress_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles lstAddress.SelectedIndexChanged
+        If g_isClickStreet Then Exit Sub
+        ZoomToListChoice(lstAddress, m_strStreetZoomAddressFieldName)
+    End Sub
+
+    ''' <summary>
+    ''' A result of the owner box (lstboxMultiOwner and DG_MULTIFEAT list the same rows).
+    ''' </summary>
+    Private Sub lstboxMultiOwner_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles lstboxMultiOwner.SelectedIndexChanged
+        If lstboxMultiOwner.SelectedIndex < 0 Or DG_MULTIFEAT.DataSource Is Nothing Then Exit Sub
+        isDontSelect = False
+        HLorSELbyGISID(DG_MULTIFEAT.DataSource.Rows(lstboxMultiOwner.SelectedIndex)("GISID"))
+    End Sub
+
+    Private Sub DG_MULTIFEAT_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles DG_MULTIFEAT.MouseUp
+        Dim hit As DataGrid.HitTestInfo = DG_MULTIFEAT.HitTest(e.X, e.Y)
+        If hit.Row < 0 Or DG_MULTIFEAT.DataSource Is Nothing Then Exit Sub
+        isDontSelect = False
+        HLorSELbyGISID(DG_MULTIFEAT.DataSource.Rows(hit.Row)("GISID"))
     End Sub
 
 #End Region
