@@ -72,7 +72,7 @@ Partial Public Class Form1
         Me.btnRemoveFromSelection.Visible = False
         Me.btnClearSelection.Visible = False
 
-        Me.lstSelGISIDs.Items.Remove(Me.lstSelParcelIDs.SelectedIndex)
+        If Me.lstSelParcelIDs.SelectedIndex > -1 Then Me.lstSelGISIDs.Items.RemoveAt(Me.lstSelParcelIDs.SelectedIndex)
         Me.lstSelParcelIDs.Items.Remove(Me.lstSelParcelIDs.SelectedItem)
         ' Selects the last remaining entry. When the list is empty this becomes -1, which leaves
         ' nothing selected.
