@@ -1,0 +1,170 @@
+' Identify, hyperlink, the searches, the highlight and selection lists and the buffer (jobs G6-G13),
+' driven on the sample town through the main window's own handlers.
+Public Class SelectionTests
+    <Fact>
+    Public Sub IdentifyShowsAndHighlightsTheClickedParcelAndShiftClickAdds()
+        MainWindow.Use(Sub(f)
+                           f.btnToolIdentify.PerformClick()
+                           ClickParcel(f, 1)
+                           Assert.Equal({1}, GarvoTo.modPublic.g_SELECTION_IDs)
+                           Assert.Contains("PARCELID: 01-001", GarvoTo.modPublic.g_frmInfo.TextBox1.Text)
+                           HoldShift(True)
+                           Try
+                               ClickParcel(f, 7)
+                           Finally
+                               HoldShift(False)
+                           End Try
+                           Assert.Equal({1, 7}, GarvoTo.modPublic.g_SELECTION_IDs)
+                           Assert.Contains("OWNER: FISHER LINDA", GarvoTo.modPublic.g_frmInfo.TextBox1.Text)
+                       End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub HyperlinkHandsTheParcelsLinkToTheDesktop()
+        MainWindow.Use(Sub(f)
+                           f.btnToolHyper.PerformClick()
+                           ClickParcel(f, 3)
+                           Assert.Equal("LINK: https://www.example.com/pleasantville/01-003", Field(f, "m_strHyperText2"))
+                           Assert.Equal("Opening...", Field(f, "m_strHyperText3"))
+                       End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ChoosingAnAddressOfAStreetZoomsToItsParcel()
+        MainWindow.Use(Sub(f)
+                           f.lstStreet.SelectedIndex = f.lstStreet.FindStringExact("MAIN ST")
+                           f.lstAddress.SelectedIndex = f.lstAddress.FindStringExact("21 MAIN ST")
+                           Assert.Equal({6}, GarvoTo.modPublic.g_SELECTION_IDs)
+                           AssertShows(f, 6)
+                       End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ParcelIDSearchZoomsToTheParcelFromTheListOrTheBox()
+        MainWindow.Use(Sub(f)
+                           f.lstZoom2.SelectedIndex = f.lstZoom2.FindStringExact("01-003")
+                           Assert.Equal({3}, GarvoTo.modPublic.g_SELECTION_IDs)
+                           AssertShows(f, 3)
+                           f.GroupPS.Visible = True
+                           f.txtPSParcelID.Text = "99-999"
+                           f.btnPSSearch.PerformClick()
+                           Assert.Contains(Dialogs.Answered, Function(s) s.Contains("99-999 was not found"))
+                           Assert.Equal({3}, GarvoTo.modPublic.g_SELECTION_IDs)
+                           f.txtPSParcelID.Text = "02-007"
+                           f.btnPSSearch.PerformClick()
+                           Assert.Equal({7}, GarvoTo.modPublic.g_SELECTION_IDs)
+                           AssertShows(f, 7)
+                       End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub OwnerSearchZoomsToAllTheOwnersParcelsFromTheListOrTheBox()
+        MainWindow.Use(Sub(f)
+                           f.lstZoom4.SelectedIndex = f.lstZoom4.FindStringExact("BAKER SUSAN")
+                           Assert.Equal({2, 10}, GarvoTo.modPublic.g_SELECTION_IDs)
+                           AssertShows(f, 2) : AssertShows(f, 10)
+                           f.GroupOS.Visible = True
+                           f.txtOSName.Text = "ma"
+                           f.btnOSSearch.PerformClick()
+                           Assert.Equal({"ADAMS JOHN & MARY", "EVANS MARK"}, f.lstboxMultiOwner.Items.Cast(Of String)())
+                           f.lstboxMultiOwner.SelectedIndex = 1
+                           Assert.Equal({6}, GarvoTo.modPublic.g_SELECTION_IDs)
+                           AssertShows(f, 6)
+                       End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub HighlightActionsZoomToAndClearTheHighlight()
+        MainWindow.Use(Sub(f)
+                           f.lstZoom2.SelectedIndex = f.lstZoom2.FindStringExact("01-010")
+                           f.btnZoomFull.PerformClick()
+                           Dim fullWidth = GarvoTo.modPublic.m_EXT_width
+                           f.cboHLDo.SelectedItem = "Zoom To Highlighted"
+                           Assert.True(GarvoTo.modPublic.m_EXT_width < fullWidth / 2)
+                           AssertShows(f, 10)
+                           f.cboHLDo.SelectedItem = "Clear Highlighted"
+                           Assert.Null(GarvoTo.modPublic.g_SELECTION_IDs)
+                           Assert.Equal("Highlighted: 0", f.txtHL.Text.Trim())
+                       End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub SelectionListShowsTheParcelsRecordPicturesAndLookupNamesAndLocatesIt()
+        MainWindow.Use(Sub(f)
+                           For Each id In {"01-004", "01-001"}
+                               f.lstZoom2.SelectedIndex = f.lstZoom2.FindStringExact(id)
+                               f.btnAddToSelection.PerformClick()
+                           Next
+                           f.TabControl1.SelectedTab = f.Info
+                           f.lstSelParcelIDs.SelectedIndex = 0
+                           Assert.Contains("ADDRESS: 40 MAIN ST", f.txtSelCurAll.Text)
+                           Assert.Contains("Mailing Address: 1 TOWN HALL SQ", f.txtOWNER.Text)
+                           Assert.Contains("Year Built: 1901", f.txtBUILDING.Text)
+                           Assert.Contains("Zoning: P", f.txtLOT.Text)
+                           Assert.NotNull(f.pbHousePhoto.Image)
+                           Assert.NotNull(f.pbSelectionLocation.Image)
+                           ' Removing the first listed parcel keeps the two lists in step.
+                           f.btnRemoveSelection2.PerformClick()
+                           Assert.Equal({"01-001"}, f.lstSelParcelIDs.Items.Cast(Of String)())
+                           Assert.Equal({1}, f.lstSelGISIDs.Items.Cast(Of Integer)())
+                           f.lstSelParcelIDs.SelectedIndex = 0
+                           f.btnSelectionFindOnMap.PerformClick()
+                           Assert.Equal({1}, GarvoTo.modPublic.g_SELECTION_IDs)
+                       End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub BufferSelectsTheAbuttersOfTheHighlightedParcel()
+        MainWindow.Use(Sub(f)
+                           f.btnBufferAndSelect.PerformClick()
+                           Assert.Contains(Dialogs.Answered, Function(s) s.Contains("Please select a parcel"))
+                           f.lstZoom2.SelectedIndex = f.lstZoom2.FindStringExact("01-001")
+                           f.cboBufferDist.Text = "100"
+                           f.chkBuffSel.Checked = True
+                           f.btnBufferAndSelect.PerformClick()
+                           Assert.True(GarvoTo.modPublic.g_HaveBuffer)
+                           Assert.Equal({"01-001", "01-002", "02-005", "02-006"}, f.lstSelParcelIDs.Items.Cast(Of String)().OrderBy(Function(s) s))
+                           f.btnClearBuffer.PerformClick()
+                           Assert.False(GarvoTo.modPublic.g_HaveBuffer)
+                       End Sub)
+    End Sub
+
+    ' A left click of the current map tool on parcel gisId's box centre, as PB1 reports it.
+    Private Sub ClickParcel(f As GarvoTo.Form1, gisId As Integer)
+        Dim part = CType(GarvoTo.modGetShapeAndPoints.GetShape(f.LayerDataPath(GarvoTo.modPublic.m_ParcelLayerName) & ".shp", gisId), ms1138.CPolygon).Item(1)
+        Dim x = ((part.Left + part.Right) / 2 - GarvoTo.modPublic.m_EXT_xMin) / GarvoTo.modPublic.m_EXT_width * f.PB1.Width
+        Dim y = (GarvoTo.modPublic.m_EXT_yMax - (part.Top + part.Bottom) / 2) / GarvoTo.modPublic.m_EXT_height * f.PB1.Height
+        GetType(GarvoTo.Form1).GetMethod("PB1_MouseUp", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {f.PB1, New MouseEventArgs(MouseButtons.Left, 1, CInt(x), CInt(y), 0)})
+    End Sub
+
+    ' The map extent holds parcel gisId's box and is no wider than a few parcels.
+    Private Sub AssertShows(f As GarvoTo.Form1, gisId As Integer)
+        Dim part = CType(GarvoTo.modGetShapeAndPoints.GetShape(f.LayerDataPath(GarvoTo.modPublic.m_ParcelLayerName) & ".shp", gisId), ms1138.CPolygon).Item(1)
+        Assert.InRange(part.Left, GarvoTo.modPublic.m_EXT_xMin, GarvoTo.modPublic.m_EXT_xMin + GarvoTo.modPublic.m_EXT_width)
+        Assert.InRange(part.Top, GarvoTo.modPublic.m_EXT_yMax - GarvoTo.modPublic.m_EXT_height, GarvoTo.modPublic.m_EXT_yMax)
+        Assert.True(GarvoTo.modPublic.m_EXT_width < GarvoTo.modPublic.m_ORIG_EXT_width)
+    End Sub
+
+    Private Function Field(f As GarvoTo.Form1, name As String) As Object
+        Return GetType(GarvoTo.Form1).GetField(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)
+    End Function
+
+    ' Presses or releases the left Shift key on the test's X display (GetAsyncKeyState reads it there).
+    Private Sub HoldShift(down As Boolean)
+        Dim display = XOpenDisplay(Nothing)
+        XTestFakeKeyEvent(display, XKeysymToKeycode(display, New IntPtr(&HFFE1)), down, 0)
+        XSync(display, False)
+        XCloseDisplay(display)
+    End Sub
+
+    <Runtime.InteropServices.DllImport("libX11.so.6")> Private Shared Function XOpenDisplay(name As String) As IntPtr
+    End Function
+    <Runtime.InteropServices.DllImport("libX11.so.6")> Private Shared Function XKeysymToKeycode(display As IntPtr, keysym As IntPtr) As Byte
+    End Function
+    <Runtime.InteropServices.DllImport("libX11.so.6")> Private Shared Function XSync(display As IntPtr, discard As Boolean) As Integer
+    End Function
+    <Runtime.InteropServices.DllImport("libX11.so.6")> Private Shared Function XCloseDisplay(display As IntPtr) As Integer
+    End Function
+    <Runtime.InteropServices.DllImport("libXtst.so.6")> Private Shared Function XTestFakeKeyEvent(display As IntPtr, keycode As UInteger, isPress As Boolean, delay As UIntPtr) As Integer
+    End Function
+End Class
