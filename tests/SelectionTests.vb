@@ -129,6 +129,23 @@ Public Class SelectionTests
                        End Sub)
     End Sub
 
+    <Fact>
+    Public Sub EnterInTheOwnerAndStreetSearchOfLongListsFindsTheTypedName()
+        MainWindow.Use(Sub(f)
+                           GarvoTo.modPublic.g_TooManyRecordsToSearchListsOnEachCharClick = "1"
+                           f.txtSearchOwner.Text = "car"
+                           PressEnter(f, "txtSearchOwner_KeyPress")
+                           Assert.Equal("CARTER ROBERT", f.lstZoom4.Text)
+                           f.txtSearchStreet.Text = "mai"
+                           PressEnter(f, "txtSearchStreet_KeyPress")
+                           Assert.Equal("MAIN ST", f.lstStreet.Text)
+                       End Sub)
+    End Sub
+
+    Private Sub PressEnter(f As GarvoTo.Form1, handler As String)
+        GetType(GarvoTo.Form1).GetMethod(handler, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {Nothing, New KeyPressEventArgs(ChrW(13))})
+    End Sub
+
     ' A left click of the current map tool on parcel gisId's box centre, as PB1 reports it.
     Private Sub ClickParcel(f As GarvoTo.Form1, gisId As Integer)
         Dim part = CType(GarvoTo.modGetShapeAndPoints.GetShape(f.LayerDataPath(GarvoTo.modPublic.m_ParcelLayerName) & ".shp", gisId), ms1138.CPolygon).Item(1)

@@ -30,14 +30,14 @@ Partial Public Class Form1
         'If we optimized the searching for large # of records then use another technique
         If lstZoom4.Items.Count > g_TooManyRecordsToSearchListsOnEachCharClick Then
             If Asc(e.KeyChar) = 13 Then
-                If txtSearchParcel.SelectedText <> "" Then txtSearchParcel.Text = ""
+                If txtSearchOwner.SelectedText <> "" Then txtSearchOwner.Text = ""
 
                 Dim rowview As DataRowView
                 Dim j As Integer
                 Dim strS As String
                 Dim tempx As String
 
-                strS = UCase(txtSearchParcel.Text)
+                strS = UCase(txtSearchOwner.Text)
 
                 For j = 0 To lstZoom4.Items.Count - 1
                     rowview = lstZoom4.Items(j)
@@ -116,14 +116,14 @@ Partial Public Class Form1
         'If we optimized the searching for large # of records then use another technique
         If lstStreet.Items.Count > g_TooManyRecordsToSearchListsOnEachCharClick Then
             If Asc(e.KeyChar) = 13 Then
-                If txtSearchParcel.SelectedText <> "" Then txtSearchParcel.Text = ""
+                If txtSearchStreet.SelectedText <> "" Then txtSearchStreet.Text = ""
 
                 Dim rowview As DataRowView
                 Dim j As Integer
                 Dim strS As String
                 Dim tempx As String
 
-                strS = UCase(txtSearchParcel.Text)
+                strS = UCase(txtSearchStreet.Text)
 
                 For j = 0 To lstStreet.Items.Count - 1
                     rowview = lstStreet.Items(j)
