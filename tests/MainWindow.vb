@@ -3,6 +3,11 @@ Public Module MainWindow
     ''' <summary>Runs GarvoTo.Form1 in its own message loop, answering its message boxes. Once the
     ''' window is shown, use(form) runs on the UI thread; then the window closes.</summary>
     Public Sub Use(use As Action(Of GarvoTo.Form1))
+        ' Each test is a fresh start of the program: the end of the last message loop disposed
+        ' the shared windows that modPublic creates once per process.
+        If GarvoTo.modPublic.g_frmInfo.IsDisposed Then GarvoTo.modPublic.g_frmInfo = New GarvoTo.frmInfo
+        If GarvoTo.modPublic.g_frmMultiAdd.IsDisposed Then GarvoTo.modPublic.g_frmMultiAdd = New GarvoTo.frmMultiAdd
+        If GarvoTo.modPublic.g_frmHelp.IsDisposed Then GarvoTo.modPublic.g_frmHelp = New GarvoTo.frmHelpPic
         Dim form As New GarvoTo.Form1()
         Dim failure As Exception = Nothing
         AddHandler form.Shown, Sub()
