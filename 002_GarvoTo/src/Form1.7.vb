@@ -629,6 +629,8 @@ Partial Public Class Form1
         ' Runs only after every folder global is final, per-user or install.
         ReadAdvancedConfigFile()
         GIS = New IG88()
+        ' Mono's anchoring leaves the map panel larger than its tab page; the map is drawn at PB1's size.
+        panelPB1.Size = Map.ClientSize
 
         m_SplashForm.ProgressBar1.Value = 20
 
