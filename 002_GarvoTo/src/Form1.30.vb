@@ -56,6 +56,9 @@ Partial Public Class Form1
                 If Not g_isHereFromNEXTorPREV Then
                     lstboxAllExtents.Items.Add(GIS.IG88_Extent)
                     lstboxAllExtents.SelectedIndex = -1
+                    ' PREV (disabled on the first extent) can step back from the new one.
+                    btnPREV.Enabled = True
+                    lblLast.Enabled = True
                 End If
                 DrawOverlays()
                 DrawLocus()

@@ -640,6 +640,8 @@ Partial Public Class Form1
 
 
         lstboxAllExtents.Items.Clear()
+        ' The start view is the first extent that btnPREV returns to.
+        If m_isMapLoaded Then lstboxAllExtents.Items.Add(GIS.IG88_Extent)
         m_SplashForm.ProgressBar1.Value = 90
 
         ' Each map is backed up into Temp after the wipe above, so the backups survive this start.
