@@ -10,10 +10,12 @@ Public Module MainWindow
         If GarvoTo.modPublic.g_frmHelp.IsDisposed Then GarvoTo.modPublic.g_frmHelp = New GarvoTo.frmHelpPic
         Dim form As New GarvoTo.Form1()
         Dim failure As Exception = Nothing
+        Dim ran As Boolean = False
         AddHandler form.Shown, Sub()
                                    Dim t As New Timer With {.Interval = 50}
                                    AddHandler t.Tick, Sub()
                                                           t.Stop()
+                                                          ran = True
                                                           Try
                                                               use(form)
                                                           Catch ex As Exception
@@ -26,5 +28,6 @@ Public Module MainWindow
         Dialogs.Answered.Clear()
         Dialogs.AnswerMessageBoxes(Sub() Application.Run(form))
         If failure IsNot Nothing Then Throw New Exception(failure.ToString(), failure)
+        Assert.True(ran, "The main window never came up")
     End Sub
 End Module
