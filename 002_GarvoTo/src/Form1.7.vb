@@ -629,6 +629,8 @@ Partial Public Class Form1
         ' Runs only after every folder global is final, per-user or install.
         ReadAdvancedConfigFile()
         GIS = New IG88()
+        ' Mono's anchoring leaves the map panel larger than its tab page; the map is drawn at PB1's size.
+        panelPB1.Size = Map.ClientSize
 
         m_SplashForm.ProgressBar1.Value = 20
 
@@ -638,6 +640,8 @@ Partial Public Class Form1
 
 
         lstboxAllExtents.Items.Clear()
+        ' The start view is the first extent that btnPREV returns to.
+        If m_isMapLoaded Then lstboxAllExtents.Items.Add(GIS.IG88_Extent)
         m_SplashForm.ProgressBar1.Value = 90
 
         ' Each map is backed up into Temp after the wipe above, so the backups survive this start.
