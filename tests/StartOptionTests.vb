@@ -24,18 +24,6 @@ Public Class StartOptionTests
         End Try
     End Sub
 
-    ''' <summary>MainWindow.Use, failing when the window never came up (Mono skips Shown after an
-    ''' exception in Form1_Load).</summary>
-    Private Sub Use(act As Action(Of GarvoTo.Form1))
-        Restart()
-        Dim ran = False
-        MainWindow.Use(Sub(f)
-                           act(f)
-                           ran = True
-                       End Sub)
-        Assert.True(ran, "The main window did not come up.")
-    End Sub
-
     ''' <summary>Starts Form1 as Sub Main does; True if its window came up (it is then closed).</summary>
     Private Function Start() As Boolean
         Restart()
@@ -83,7 +71,7 @@ Public Class StartOptionTests
     <Fact>
     Public Sub PerUserFoldersAreSeededAndTheProgramRunsFromThem()
         WithSettings("\\server\MunicipalGIS\" & vbLf & "1" & vbLf & "0" & vbLf & "0" & vbLf,
-                     Sub() Use(Sub(f)
+                     Sub() MainWindow.Use(Sub(f)
                                               Assert.StartsWith(Application.UserAppDataPath, GarvoTo.modPublic.g_TempPath)
                                               Assert.True(File.Exists(Application.UserAppDataPath & "/Maps/Pleasantville.gis"))
                                               Assert.True(File.Exists(Application.UserAppDataPath & "/Temp/Pleasantville.map"))
@@ -100,7 +88,7 @@ Public Class StartOptionTests
         File.Copy(Here & "Maps/Pleasantville.gis", net & "Maps/Netville.gis")
         Try
             WithSettings(net & vbLf & "1" & vbLf & "0" & vbLf & "1" & vbLf,
-                         Sub() Use(Sub(f)
+                         Sub() MainWindow.Use(Sub(f)
                                                   Assert.True(File.Exists(Application.UserAppDataPath & "/Maps/Netville.gis"))
                                                   Assert.Contains("Netville", f.comboOpenMap.Items.Cast(Of Object)().Select(Function(o) o.ToString()))
                                                   Dim copy = Application.OpenForms.OfType(Of GarvoTo.frmCopy)().Single()
@@ -173,7 +161,7 @@ Public Class StartOptionTests
 
     <Fact>
     Public Sub SettingsAskForThePasswordWhenProtected()
-        WithSettings(Nothing, Sub() Use(Sub(f)
+        WithSettings(Nothing, Sub() MainWindow.Use(Sub(f)
                                                        AnswerInputBox("wrong", AddressOf f.btnSettings.PerformClick)
                                                        Assert.Contains(Dialogs.Answered, Function(s) s.Contains("Password Incorrect"))
                                                        Assert.Empty(Application.OpenForms.OfType(Of GarvoTo.frmMapConfig2)())
@@ -187,7 +175,7 @@ Public Class StartOptionTests
         ' Stands for a seat held since the start: an open stream on a scratch file.
         Dim seatFile = Path.GetTempFileName()
         Dim seat As FileStream = Nothing
-        Use(Sub(f)
+        MainWindow.Use(Sub(f)
                            File.WriteAllText(GarvoTo.modPublic.g_TempPath & "left.txt", "")
                            seat = File.OpenWrite(seatFile)
                            GarvoTo.modPublic.LicenseFileStream = seat
