@@ -1,12 +1,60 @@
 Public Class MapConfigTests
+    Private Shared ReadOnly Gis As String = Path.Combine(Application.StartupPath, "Maps", "Pleasantville.gis")
+    Private Shared ReadOnly Cfg As String = Path.Combine(Application.StartupPath, "Config", "config.cfg")
+
+    ''' <summary>Runs the main window with the editor open; the map project and config.cfg are put back afterwards.</summary>
+    Private Shared Sub UseEditor(use As Action(Of GarvoTo.Form1, GarvoTo.frmMapConfig2))
+        Dim keptGis = File.ReadAllBytes(Gis), keptCfg = File.ReadAllBytes(Cfg)
+        Try
+            MainWindow.Use(Sub(f)
+                               f.btnSettings.PerformClick()
+                               Dim ed = Application.OpenForms.OfType(Of GarvoTo.frmMapConfig2)().Single()
+                               Try
+                                   use(f, ed)
+                               Finally
+                                   ed.Close()
+                               End Try
+                           End Sub)
+        Finally
+            File.WriteAllBytes(Gis, keptGis)
+            File.WriteAllBytes(Cfg, keptCfg)
+        End Try
+    End Sub
+
+    ''' <summary>Runs a private handler of the form; the evaluation build disables some of their controls.</summary>
+    Private Shared Sub Handle(form As Object, handler As String)
+        form.GetType().GetMethod(handler, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(form, {Nothing, EventArgs.Empty})
+    End Sub
+
     <Fact>
     Public Sub SettingsOpensTheEditorOnTheOpenMap()
-        MainWindow.Use(Sub(f)
-                           f.btnSettings.PerformClick()
-                           Dim cfg = Application.OpenForms.OfType(Of GarvoTo.frmMapConfig2)().Single()
-                           Assert.Equal("Pleasantville", cfg.cboMaps.Text)
-                           Assert.Contains("parcels", cfg.comboLayers.Items.Cast(Of Object)().Select(Function(o) o.ToString()))
-                           cfg.Close()
-                       End Sub)
+        UseEditor(Sub(f, ed)
+                      Assert.Equal("Pleasantville", ed.cboMaps.Text)
+                      Assert.Contains("parcels", ed.comboLayers.Items.Cast(Of Object)().Select(Function(o) o.ToString()))
+                  End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub MapUnitsAreSavedAndTheMapRedraws()
+        UseEditor(Sub(f, ed)
+                      Dim before = f.PB1.Image
+                      ed.comboMapUnits.SelectedItem = "METERS"
+                      Assert.Equal("UNITS METERS", f.readGis(Gis, "#BEGIN_UNITS"))
+                      Assert.NotSame(before, f.PB1.Image)
+                  End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub AddLayerPutsTheDataFileOnTheMap()
+        UseEditor(Sub(f, ed)
+                      Dim before = f.PB1.Image
+                      ed.lstShapefiles.SelectedItem = "streets"
+                      ed.txtAddLayerLayerName.Text = "roads"
+                      Handle(ed, "btnAddLayerAdd_Click")
+                      Assert.Equal("DATA streets", f.readGis(Gis, "#LAY_roads_DATA"))
+                      Assert.Contains("roads", f.lstLayers.Items.Cast(Of Object)().Select(Function(o) o.ToString()))
+                      Assert.Contains("roads", GarvoTo.modPublic.myLayers.Cast(Of Object)().Select(Function(o) o.ToString()))
+                      Assert.NotSame(before, f.PB1.Image)
+                  End Sub)
     End Sub
 End Class
