@@ -57,4 +57,17 @@ Public Class MapConfigTests
                       Assert.NotSame(before, f.PB1.Image)
                   End Sub)
     End Sub
+
+    <Fact>
+    Public Sub LayerLabelPositionIsSavedAndTheMapRedraws()
+        UseEditor(Sub(f, ed)
+                      ed.comboLayers.SelectedItem = "streets"
+                      ed.comboLyrLabelPosition.SelectedItem = "TopLeft"
+                      Dim before = f.PB1.Image
+                      Handle(ed, "btnLayerSave_Click")
+                      Assert.Equal("POSITION UL", f.readGis(Gis, "#LAY_streets_LABEL_POSITION"))
+                      Assert.Equal("LABELITEM 'ST_NAME'", f.readGis(Gis, "#LAY_streets_LABELITEM"))
+                      Assert.NotSame(before, f.PB1.Image)
+                  End Sub)
+    End Sub
 End Class
