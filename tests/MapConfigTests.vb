@@ -70,4 +70,24 @@ Public Class MapConfigTests
                       Assert.NotSame(before, f.PB1.Image)
                   End Sub)
     End Sub
+
+    <Fact>
+    Public Sub SymbolsSaveAddsAClassOfAllValues()
+        UseEditor(Sub(f, ed)
+                      ed.comboLayers.SelectedItem = "streets"
+                      Handle(ed, "btnAddSymbol_Click")
+                      Dim sy = Application.OpenForms.OfType(Of GarvoTo.frmSymbols)().Single()
+                      sy.comboField.SelectedItem = "ST_NAME"
+                      Dim values = sy.lstValues.Items.Count
+                      sy.btnAddAll.PerformClick()
+                      sy.btnSave.PerformClick()
+                      Dim before = f.PB1.Image
+                      Handle(ed, "btnLayerSave_Click")
+                      Dim classes = File.ReadAllLines(Gis).Select(Function(l) GarvoTo.modEncrypt.DeCrypt(l, "skywalker")).Where(Function(l) l.StartsWith("EXPRESSION ('[ST_NAME]' = ")).ToList()
+                      Assert.Single(classes)
+                      Assert.Equal(values, classes(0).Split({" OR "}, StringSplitOptions.None).Length)
+                      Assert.Contains(classes(0).Substring(11), ed.comboMultiSymbols.Items.Cast(Of Object)().Select(Function(o) "(" & o.ToString() & ")"))
+                      Assert.NotSame(before, f.PB1.Image)
+                  End Sub)
+    End Sub
 End Class
