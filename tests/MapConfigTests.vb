@@ -3,7 +3,7 @@ Public Class MapConfigTests
     Private Shared ReadOnly Cfg As String = Path.Combine(Application.StartupPath, "Config", "config.cfg")
 
     ''' <summary>Runs the main window with the editor open; the map project and config.cfg are put back afterwards.</summary>
-    Private Shared Sub UseEditor(use As Action(Of GarvoTo.Form1, GarvoTo.frmMapConfig2))
+    Private Shared Sub UseEditor(use As Action(Of GarvoTo.Form1, GarvoTo.frmMapConfig2), Optional restarted As Action(Of GarvoTo.Form1) = Nothing)
         Dim keptGis = File.ReadAllBytes(Gis), keptCfg = File.ReadAllBytes(Cfg)
         Try
             MainWindow.Use(Sub(f)
@@ -15,6 +15,7 @@ Public Class MapConfigTests
                                    ed.Close()
                                End Try
                            End Sub)
+            If restarted IsNot Nothing Then MainWindow.Use(restarted)
         Finally
             File.WriteAllBytes(Gis, keptGis)
             File.WriteAllBytes(Cfg, keptCfg)
@@ -88,6 +89,22 @@ Public Class MapConfigTests
                       Assert.Equal(values, classes(0).Split({" OR "}, StringSplitOptions.None).Length)
                       Assert.Contains(classes(0).Substring(11), ed.comboMultiSymbols.Items.Cast(Of Object)().Select(Function(o) "(" & o.ToString() & ")"))
                       Assert.NotSame(before, f.PB1.Image)
+                  End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub TitleAndSelectionFillAreKeptInTheConfigAcrossARestart()
+        UseEditor(Sub(f, ed)
+                      ed.C_txtBrowserTitle.Text = "Test Town"
+                      Handle(ed, "Button4_Click")
+                      Assert.Equal("Test Town", f.txtTitle.Text)
+                      ed.hatchSEL.SelectedItem = "Cross"
+                      GarvoTo.modPublic.g_FILL_Selection = "NONE"
+                  End Sub,
+                  Sub(f)
+                      ' The evaluation build shows its own title, so the stored one is read from its line.
+                      Assert.Equal("Test Town", GarvoTo.modEncrypt.DeCrypt(File.ReadAllLines(Cfg)(10), "CONFIG_KEY"))
+                      Assert.Equal(Drawing.Drawing2D.HatchStyle.Cross, CType(GarvoTo.modPublic.g_Brush_Selection, Drawing.Drawing2D.HatchBrush).HatchStyle)
                   End Sub)
     End Sub
 End Class
