@@ -27,6 +27,23 @@ Public Class MapConfigTests
         form.GetType().GetMethod(handler, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(form, {Nothing, EventArgs.Empty})
     End Sub
 
+    ''' <summary>Runs action, typing text into the input boxes it opens and pressing OK.</summary>
+    Private Shared Sub TypeIntoInputBoxes(text As String, action As Action)
+        Dim t As New Timer With {.Interval = 100}
+        AddHandler t.Tick, Sub()
+                               For Each box In Application.OpenForms.Cast(Of Form)().Where(Function(b) b.GetType() Is GetType(Form) AndAlso b.AcceptButton IsNot Nothing).ToList()
+                                   box.Controls.OfType(Of TextBox)().Single().Text = text
+                                   box.AcceptButton.PerformClick()
+                               Next
+                           End Sub
+        t.Start()
+        Try
+            action()
+        Finally
+            t.Stop()
+        End Try
+    End Sub
+
     <Fact>
     Public Sub SettingsOpensTheEditorOnTheOpenMap()
         UseEditor(Sub(f, ed)
@@ -106,5 +123,31 @@ Public Class MapConfigTests
                       Assert.Equal("Test Town", GarvoTo.modEncrypt.DeCrypt(File.ReadAllLines(Cfg)(10), "CONFIG_KEY"))
                       Assert.Equal(Drawing.Drawing2D.HatchStyle.Cross, CType(GarvoTo.modPublic.g_Brush_Selection, Drawing.Drawing2D.HatchBrush).HatchStyle)
                   End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub MapsAreCreatedRenamedAndDeleted()
+        Dim maps = Path.GetDirectoryName(Gis)
+        Try
+            UseEditor(Sub(f, ed)
+                          TypeIntoInputBoxes("Parks", Sub() Handle(ed, "Button2_Click_1"))
+                          Assert.True(File.Exists(Path.Combine(maps, "Parks.gis")))
+                          Assert.Equal("Parks", f.comboOpenMap.SelectedItem)
+                          ed.lstMaps.SelectedItem = "Parks"
+                          TypeIntoInputBoxes("Gardens", Sub() Handle(ed, "btnRename_Click"))
+                          Assert.False(File.Exists(Path.Combine(maps, "Parks.gis")))
+                          Assert.Equal("NAME Gardens", f.readGis(Path.Combine(maps, "Gardens.gis"), "#BEGIN_NAME"))
+                          Assert.Contains("Gardens", f.comboOpenMap.Items.Cast(Of Object)().Select(Function(o) o.ToString()))
+                          ed.lstMaps.SelectedItem = "Gardens"
+                          Handle(ed, "btnDeleteMap_Click")
+                          Assert.False(File.Exists(Path.Combine(maps, "Gardens.gis")))
+                          Assert.DoesNotContain("Gardens", f.comboOpenMap.Items.Cast(Of Object)().Select(Function(o) o.ToString()))
+                          Assert.Contains("Pleasantville", f.comboOpenMap.Items.Cast(Of Object)().Select(Function(o) o.ToString()))
+                      End Sub)
+        Finally
+            For Each m In {"Parks", "Gardens"}
+                File.Delete(Path.Combine(maps, m & ".gis"))
+            Next
+        End Try
     End Sub
 End Class

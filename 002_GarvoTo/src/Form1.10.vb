@@ -654,8 +654,8 @@ Partial Public Class Form1
         Next
 
         ' A last list item named AerialPhoto takes its state from #PHOTOSTATUS, not from a layer
-        ' STATUS key. Items(Count - 1) throws when the list is empty.
-        If lstLayers.Items(lstLayers.Items.Count - 1) = "AerialPhoto" Then
+        ' STATUS key. A new map has no layers yet.
+        If lstLayers.Items.Count > 0 AndAlso lstLayers.Items(lstLayers.Items.Count - 1) = "AerialPhoto" Then
             strNextLayerStatus = readGis(g_ProjectPath & g_CurrentMapName & ".gis", "#PHOTOSTATUS")
             If strNextLayerStatus = "#PHOTO OFF" Then
                 lstLayers.SetSelected(lstLayers.Items.Count - 1, False)

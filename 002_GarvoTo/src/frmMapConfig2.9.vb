@@ -140,7 +140,7 @@ Partial Public Class frmMapConfig2
             Dim sFiles() As String = Directory.GetFiles(g_ProjectPath, "*.gis")
             Dim nFile As Long = 0
             For nFile = 0 To sFiles.GetLength(0) - 1
-                Dim s As String = Replace(sFiles(nFile), g_ProjectPath, "")
+                Dim s As String = Path.GetFileName(sFiles(nFile))
                 s = Replace(s, ".gis", "")
                 callingForm.comboOpenMap.Items.Add(s)
                 lstMaps.Items.Add(s)
