@@ -138,6 +138,9 @@ Public Class MapConfigTests
                           Assert.False(File.Exists(Path.Combine(maps, "Parks.gis")))
                           Assert.Equal("NAME Gardens", f.readGis(Path.Combine(maps, "Gardens.gis"), "#BEGIN_NAME"))
                           Assert.Contains("Gardens", f.comboOpenMap.Items.Cast(Of Object)().Select(Function(o) o.ToString()))
+                          ed.comboMapUnits.SelectedItem = "METERS"
+                          Assert.Equal("UNITS METERS", f.readGis(Path.Combine(maps, "Gardens.gis"), "#BEGIN_UNITS"))
+                          Assert.False(File.Exists(Path.Combine(maps, "Parks.gis")))
                           ed.lstMaps.SelectedItem = "Gardens"
                           Handle(ed, "btnDeleteMap_Click")
                           Assert.False(File.Exists(Path.Combine(maps, "Gardens.gis")))

@@ -125,6 +125,10 @@ Partial Public Class frmMapConfig2
         ' because IndexOf returns -1 when it is missing and Items(-1) throws.
         If ismain Then
             m_Map = strNewMapName
+            ' The editor's files follow the new name, so later edits go to the renamed map.
+            m_strGISMain = g_ProjectPath & m_Map & ".gis"
+            m_strGISTemp1 = g_TempPath & m_Map & "_tmp1.gis"
+            m_strGISTemp2 = g_TempPath & m_Map & "_tmp2.gis"
 
             Label41.Text = m_Map
             Label43.Text = m_Map
@@ -150,6 +154,7 @@ Partial Public Class frmMapConfig2
             callingForm.comboOpenMap.Text = strNewMapName
             callingForm.comboOpenMap.Refresh()
             callingForm.comboOpenMap.SelectedItem = strNewMapName
+            BuildTempFiles()
 
 
         Else
