@@ -153,4 +153,42 @@ Public Class MapConfigTests
             Next
         End Try
     End Sub
+
+    <Fact>
+    Public Sub CurrentViewIsSavedAsTheFullExtent()
+        UseEditor(Sub(f, ed)
+                      ed.GoBackToExtent("200000+900600+200600+901100")
+                      Dim view = GarvoTo.modPublic.m_EXT_xMin & " " & GarvoTo.modPublic.m_EXT_yMin & " " & GarvoTo.modPublic.m_EXT_xMax & " " & GarvoTo.modPublic.m_EXT_yMax
+                      Assert.NotEqual("EXTENT " & view, f.readGis(Gis, "#BEGIN_EXTENT"))
+                      Dim before = f.PB1.Image
+                      Handle(ed, "btnSetExtent_Click")
+                      Assert.Equal("EXTENT " & view, f.readGis(Gis, "#BEGIN_EXTENT"))
+                      Assert.NotSame(before, f.PB1.Image)
+                      Assert.Equal(GarvoTo.modPublic.m_EXT_xMin, GarvoTo.modPublic.m_ORIG_EXT_xMin, 0)
+                  End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ScaleBarSettingsAreSavedAndTheMapRedraws()
+        UseEditor(Sub(f, ed)
+                      Dim before = f.PB1.Image
+                      ed.comboScaleType.SelectedItem = "LINE"
+                      ed.comboScaleBarUnits.SelectedItem = "MILES"
+                      ed.comboScaleBarLocation.SelectedItem = "TopRight"
+                      ed.comboScaleBarIntervals.SelectedItem = "2"
+                      ed.comboScalebarTextSize.SelectedItem = "3"
+                      ed.chkScaleBarTransparent.Checked = Not ed.chkScaleBarTransparent.Checked
+                      Assert.Equal("STYLE 1", f.readGis(Gis, "#INTER_SB_STYLE"))
+                      Assert.Equal("UNITS MILES", f.readGis(Gis, "#INTER_SB_UNITS"))
+                      Assert.Equal("POSITION UR", f.readGis(Gis, "#INTER_SB_LOCATION"))
+                      Assert.Equal("INTERVALS 2", f.readGis(Gis, "#INTER_SB_INTERVALS"))
+                      Assert.Equal("SIZE MEDIUM", f.readGis(Gis, "#INTER_SB_LBL_SIZE"))
+                      Assert.Equal("TRANSPARENT OFF", f.readGis(Gis, "#INTER_SB_TRANSPARENT"))
+                      Assert.NotSame(before, f.PB1.Image)
+                      before = f.PB1.Image
+                      ed.chkScaleBarVisible.Checked = False
+                      Assert.Equal("STATUS OFF", f.readGis(Gis, "#INTER_SB_STATUS"))
+                      Assert.NotSame(before, f.PB1.Image)
+                  End Sub)
+    End Sub
 End Class
