@@ -4,9 +4,10 @@ Public Class MapConfigTests
 
     ''' <summary>Runs the main window with the editor open; the map project and config.cfg are put back afterwards.</summary>
     Private Shared Sub UseEditor(use As Action(Of GarvoTo.Form1, GarvoTo.frmMapConfig2), Optional restarted As Action(Of GarvoTo.Form1) = Nothing)
-        Dim keptGis = File.ReadAllBytes(Gis), keptCfg = File.ReadAllBytes(Cfg)
+        Dim keptGis = File.ReadAllBytes(Gis), keptCfg = File.ReadAllBytes(Cfg), ran = False
         Try
             MainWindow.Use(Sub(f)
+                               ran = True
                                f.btnSettings.PerformClick()
                                Dim ed = Application.OpenForms.OfType(Of GarvoTo.frmMapConfig2)().Single()
                                Try
@@ -15,7 +16,15 @@ Public Class MapConfigTests
                                    ed.Close()
                                End Try
                            End Sub)
-            If restarted IsNot Nothing Then MainWindow.Use(restarted)
+            Assert.True(ran, "The main window closed at once: another GarvoTo is running")
+            If restarted IsNot Nothing Then
+                ran = False
+                MainWindow.Use(Sub(f)
+                                   ran = True
+                                   restarted(f)
+                               End Sub)
+                Assert.True(ran, "The main window closed at once: another GarvoTo is running")
+            End If
         Finally
             File.WriteAllBytes(Gis, keptGis)
             File.WriteAllBytes(Cfg, keptCfg)
@@ -35,6 +44,25 @@ Public Class MapConfigTests
                                    box.Controls.OfType(Of TextBox)().Single().Text = text
                                    box.AcceptButton.PerformClick()
                                Next
+                           End Sub
+        t.Start()
+        Try
+            action()
+        Finally
+            t.Stop()
+        End Try
+    End Sub
+
+    ''' <summary>Runs action, choosing colour and OK in the colour dialog it opens.</summary>
+    Private Shared Sub PickColour(dialog As ColorDialog, colour As Drawing.Color, action As Action)
+        Dim flags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+        Dim t As New Timer With {.Interval = 100}
+        AddHandler t.Tick, Sub()
+                               Dim box As Form = GetType(CommonDialog).GetField("form", flags).GetValue(dialog)
+                               If box IsNot Nothing AndAlso box.Visible Then
+                                   dialog.Color = colour
+                                   CType(GetType(ColorDialog).GetField("okButton", flags).GetValue(dialog), Button).PerformClick()
+                               End If
                            End Sub
         t.Start()
         Try
@@ -85,6 +113,30 @@ Public Class MapConfigTests
                       Handle(ed, "btnLayerSave_Click")
                       Assert.Equal("POSITION UL", f.readGis(Gis, "#LAY_streets_LABEL_POSITION"))
                       Assert.Equal("LABELITEM 'ST_NAME'", f.readGis(Gis, "#LAY_streets_LABELITEM"))
+                      Assert.NotSame(before, f.PB1.Image)
+                  End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub LayerSymbolColoursAreSavedAndDrawn()
+        UseEditor(Sub(f, ed)
+                      ed.comboLayers.SelectedItem = "streets"
+                      PickColour(ed.ColorDialog1, Drawing.Color.FromArgb(1, 2, 3), Sub() Handle(ed, "btnLyrColor_Click"))
+                      PickColour(ed.ColorDialog1, Drawing.Color.FromArgb(4, 5, 6), Sub() Handle(ed, "btnChooseOutlineColor_Click"))
+                      ed.comboLyrSymbol.SelectedItem = "dashed"
+                      ed.comboSymbolSize.SelectedItem = 5
+                      ed.comboOverlaySymbol.SelectedItem = "line1"
+                      ed.comboLyrOverlaySize.SelectedItem = "2"
+                      PickColour(ed.ColorDialog1, Drawing.Color.FromArgb(7, 8, 9), Sub() Handle(ed, "btnLyrOverlayColor_Click"))
+                      Dim before = f.PB1.Image
+                      Handle(ed, "btnLayerSave_Click")
+                      Assert.Equal("COLOR 1 2 3", f.readGis(Gis, "#LAY_streets_COLOR"))
+                      Assert.Equal("OUTLINECOLOR 4 5 6", f.readGis(Gis, "#LAY_streets_OUTLINECOLOR"))
+                      Assert.Equal("SYMBOL 'dashed'", f.readGis(Gis, "#LAY_streets_SYMBOL"))
+                      Assert.Equal("SIZE 5", f.readGis(Gis, "#LAY_streets_SIZE"))
+                      Assert.Equal("SYMBOL 'line1'", f.readGis(Gis, "#LAY_streets_OVERLAYSYMBOL"))
+                      Assert.Equal("SIZE 2", f.readGis(Gis, "#LAY_streets_OVERLAYSIZE"))
+                      Assert.Equal("COLOR 7 8 9", f.readGis(Gis, "#LAY_streets_OVERLAYCOLOR"))
                       Assert.NotSame(before, f.PB1.Image)
                   End Sub)
     End Sub
@@ -152,6 +204,15 @@ Public Class MapConfigTests
                 File.Delete(Path.Combine(maps, m & ".gis"))
             Next
         End Try
+    End Sub
+
+    <Fact>
+    Public Sub BackgroundColourIsSavedAndDrawn()
+        UseEditor(Sub(f, ed)
+                      PickColour(ed.ColorDialog1, Drawing.Color.FromArgb(10, 20, 30), Sub() Handle(ed, "btnBackgroundColor_Click"))
+                      Assert.Equal("IMAGECOLOR 10 20 30", f.readGis(Gis, "#BEGIN_BACKCOLOR"))
+                      Assert.Equal(Drawing.Color.FromArgb(10, 20, 30).ToArgb(), CType(f.PB1.Image, Drawing.Bitmap).GetPixel(1, 1).ToArgb())
+                  End Sub)
     End Sub
 
     <Fact>
