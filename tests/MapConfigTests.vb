@@ -118,6 +118,75 @@ Public Class MapConfigTests
     End Sub
 
     <Fact>
+    Public Sub LayerGeneralSettingsAreSavedAndDrawn()
+        UseEditor(Sub(f, ed)
+                      ed.comboLayers.SelectedItem = "parcels"
+                      ed.txtLyrTransparency.Text = "50"
+                      Handle(ed, "btnLyrSetTransparency_Click")
+                      ed.txtLyrMaxScale.Text = "50000"
+                      Handle(ed, "btnLyrSetMaxScale_Click")
+                      ed.txtLyrMinScale.Text = "10"
+                      Handle(ed, "btnLyrSetMinScale_Click")
+                      Dim before = f.PB1.Image
+                      Handle(ed, "btnLayerSave_Click")
+                      Assert.Equal("COMPOSITE OPACITY 50 END", f.readGis(Gis, "#LAY_parcels_TRANSPARENCY"))
+                      Assert.Equal("MAXSCALE 50000", f.readGis(Gis, "#LAY_parcels_MAXSCALE"))
+                      Assert.Equal("MINSCALE 10", f.readGis(Gis, "#LAY_parcels_MINSCALE"))
+                      Assert.NotSame(before, f.PB1.Image)
+                      ed.comboLayers.SelectedItem = "streets"
+                      ed.chkLayerOn.Checked = False
+                      Handle(ed, "btnLayerSave_Click")
+                      Assert.Equal("STATUS OFF", f.readGis(Gis, "#LAY_streets_STATUS"))
+                      Assert.DoesNotContain("streets", f.lstLayers.SelectedItems.Cast(Of Object)().Select(Function(o) o.ToString()))
+                  End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub LayersAreMovedUpAndRemoved()
+        UseEditor(Sub(f, ed)
+                      Dim names = Function(items As IEnumerable) items.Cast(Of Object)().Select(Function(o) o.ToString()).ToList()
+                      Dim blocks = Function() File.ReadAllLines(Gis).Select(Function(l) GarvoTo.modEncrypt.DeCrypt(l, "skywalker")).Where(Function(l) l.StartsWith("#CLASS_BEGIN_LAY_")).ToList()
+                      Dim moved = ed.lstLayerOrder.Items(1).ToString(), above = ed.lstLayerOrder.Items(0).ToString()
+                      Dim wasBefore = blocks().IndexOf("#CLASS_BEGIN_LAY_" & moved) < blocks().IndexOf("#CLASS_BEGIN_LAY_" & above)
+                      ed.lstLayerOrder.SelectedIndex = 1
+                      Handle(ed, "btnUp_Click")
+                      Handle(ed, "btnLayersApply_Click")
+                      Assert.Equal(wasBefore, blocks().IndexOf("#CLASS_BEGIN_LAY_" & moved) > blocks().IndexOf("#CLASS_BEGIN_LAY_" & above))
+                      Assert.True(names(f.lstLayers.Items).IndexOf(moved) < names(f.lstLayers.Items).IndexOf(above))
+                      ed.lstLayerOrder.SelectedIndex = 0
+                      Handle(ed, "btnDown_Click")
+                      Handle(ed, "btnLayersApply_Click")
+                      Assert.Equal(wasBefore, blocks().IndexOf("#CLASS_BEGIN_LAY_" & moved) < blocks().IndexOf("#CLASS_BEGIN_LAY_" & above))
+                      Assert.True(names(f.lstLayers.Items).IndexOf(moved) > names(f.lstLayers.Items).IndexOf(above))
+                      ed.lstLayerOrder.SelectedItem = "streets"
+                      Dim before = f.PB1.Image
+                      Handle(ed, "btnRemoveLayer_Click")
+                      Handle(ed, "btnLayersApply_Click")
+                      Assert.DoesNotContain("#CLASS_BEGIN_LAY_streets", blocks())
+                      Assert.DoesNotContain("streets", names(f.lstLayers.Items))
+                      Assert.DoesNotContain("streets", names(ed.comboLayers.Items))
+                      Assert.NotSame(before, f.PB1.Image)
+                  End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub AnnotationOnlyDrawsNoSymbolsAndIsUndone()
+        UseEditor(Sub(f, ed)
+                      ed.comboLayers.SelectedItem = "streets"
+                      ed.chkAnnotation.Checked = True
+                      Dim before = f.PB1.Image
+                      Handle(ed, "btnLayerSave_Click")
+                      Assert.Equal("#COLOR 200 60 40", f.readGis(Gis, "#LAY_streets_COLOR"))
+                      Assert.Equal("#OUTLINECOLOR 200 60 40", f.readGis(Gis, "#LAY_streets_OUTLINECOLOR"))
+                      Assert.False(ed.btnLyrColor.Enabled)
+                      Assert.NotSame(before, f.PB1.Image)
+                      ed.chkAnnotation.Checked = False
+                      Handle(ed, "btnLayerSave_Click")
+                      Assert.Equal("COLOR 200 60 40", f.readGis(Gis, "#LAY_streets_COLOR"))
+                  End Sub)
+    End Sub
+
+    <Fact>
     Public Sub LayerSymbolColoursAreSavedAndDrawn()
         UseEditor(Sub(f, ed)
                       ed.comboLayers.SelectedItem = "streets"
