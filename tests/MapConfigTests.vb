@@ -55,13 +55,28 @@ Public Class MapConfigTests
 
     ''' <summary>Runs action, choosing colour and OK in the colour dialog it opens.</summary>
     Private Shared Sub PickColour(dialog As ColorDialog, colour As Drawing.Color, action As Action)
-        Dim flags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+        Answer(dialog, "okButton", Sub() dialog.Color = colour, action)
+    End Sub
+
+    ''' <summary>Runs action, choosing the file and Open in the file dialog it opens.</summary>
+    Private Shared Sub PickFile(dialog As FileDialog, file As String, action As Action)
+        Answer(dialog, "openSaveButton", Sub() CType(GetType(FileDialog).GetField("fileNameComboBox", Flags).GetValue(dialog), ComboBox).Text = file, action)
+    End Sub
+
+    Private Const Flags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+
+    ''' <summary>Runs action; when its dialog shows, fill runs and the dialog's okButton (a private field) is pressed.</summary>
+    Private Shared Sub Answer(dialog As CommonDialog, okButton As String, fill As Action, action As Action)
         Dim t As New Timer With {.Interval = 100}
         AddHandler t.Tick, Sub()
-                               Dim box As Form = GetType(CommonDialog).GetField("form", flags).GetValue(dialog)
+                               Dim box As Form = GetType(CommonDialog).GetField("form", Flags).GetValue(dialog)
                                If box IsNot Nothing AndAlso box.Visible Then
-                                   dialog.Color = colour
-                                   CType(GetType(ColorDialog).GetField("okButton", flags).GetValue(dialog), Button).PerformClick()
+                                   fill()
+                                   Dim type = dialog.GetType()
+                                   Do While type.GetField(okButton, Flags) Is Nothing
+                                       type = type.BaseType
+                                   Loop
+                                   CType(type.GetField(okButton, Flags).GetValue(dialog), Button).PerformClick()
                                End If
                            End Sub
         t.Start()
@@ -183,6 +198,22 @@ Public Class MapConfigTests
                       ed.chkAnnotation.Checked = False
                       Handle(ed, "btnLayerSave_Click")
                       Assert.Equal("COLOR 200 60 40", f.readGis(Gis, "#LAY_streets_COLOR"))
+                  End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub LayerJoinAndHyperlinkAreSaved()
+        UseEditor(Sub(f, ed)
+                      ed.comboLayers.SelectedItem = "streets"
+                      PickFile(ed.OpenFileDialog2, Path.Combine(Application.StartupPath, "Data", "Tables", "assess.dbf"), Sub() Handle(ed, "btnOpenTable_Click"))
+                      ed.comboLyrJoin.SelectedItem = "GISID"
+                      ed.comboTableJoinField.SelectedItem = "PARCELID"
+                      ed.comboLyrHyp.SelectedItem = "ST_NAME"
+                      Handle(ed, "btnLayerSave_Click")
+                      Assert.Equal("#..\Data\Tables\assess.dbf", f.readGis(Gis, "#LAY_streets_JNFL"))
+                      Assert.Equal("#GISID", f.readGis(Gis, "#LAY_streets_JNFLD"))
+                      Assert.Equal("#PARCELID", f.readGis(Gis, "#LAY_streets_JNFLFLD"))
+                      Assert.Equal("#ST_NAME", f.readGis(Gis, "#LAY_streets_HYPFLD"))
                   End Sub)
     End Sub
 

@@ -259,8 +259,8 @@ Partial Public Class frmMapConfig2
 
             ' A table under the startup Data\Tables folder is saved as a relative
             ' "..\Data\Tables\" path.
-            If sNewfName.StartsWith(Application.StartupPath & "\Data\Tables\") Then
-                sNewfName = sNewfName.Replace(Application.StartupPath & "\Data\Tables\", "..\Data\Tables\")
+            If sNewfName.StartsWith(Path.Combine(Application.StartupPath, "Data", "Tables") & Path.DirectorySeparatorChar) Then
+                sNewfName = sNewfName.Replace(Path.Combine(Application.StartupPath, "Data", "Tables") & Path.DirectorySeparatorChar, "..\Data\Tables\")
             End If
 
             ' Saved values carry a leading "#", as LyrReadBack does below.
