@@ -218,6 +218,64 @@ Public Class MapConfigTests
     End Sub
 
     <Fact>
+    Public Sub ZoomListFieldIsSavedAndListedInTheMainWindow()
+        UseEditor(Sub(f, ed)
+                      ed.C_comboRZfield.SelectedItem = "OWNER"
+                      Handle(ed, "btnApplyZooms_Click")
+                      Assert.Equal("#OWNER", f.readGis(Gis, "#BROW_RZ_FLD"))
+                      Assert.Equal("#parcels", f.readGis(Gis, "#BROW_RZ_LAY"))
+                      Assert.Equal("#..\Data\Tables\assess.dbf", f.readGis(Gis, "#LAY_parcels_JNFL"))
+                      Dim owner = GarvoTo.modShapeFile.ReadDbfValue(Path.Combine(Application.StartupPath, "Data", "parcels.dbf"), 1, "OWNER")
+                      Assert.Contains(owner, f.lstZoom2.Items.Cast(Of Object)().Select(Function(o) f.lstZoom2.GetItemText(o)))
+                  End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub PasswordIsAskedForSettingsAfterARestart()
+        UseEditor(Sub(f, ed)
+                      TypeIntoInputBoxes("secret", Sub() ed.C_chkPasswordProtect.Checked = True)
+                      TypeIntoInputBoxes("opensesame", Sub() Handle(ed, "C_btnSetPassword_Click"))
+                      GarvoTo.modPublic.m_strPasswordProtect = "0"
+                  End Sub,
+                  Sub(f)
+                      TypeIntoInputBoxes("secret", Sub() f.btnSettings.PerformClick())
+                      Assert.Contains("Password Incorrect", Dialogs.Answered)
+                      Assert.Empty(Application.OpenForms.OfType(Of GarvoTo.frmMapConfig2)())
+                      TypeIntoInputBoxes("opensesame", Sub() f.btnSettings.PerformClick())
+                      Application.OpenForms.OfType(Of GarvoTo.frmMapConfig2)().Single().Close()
+                  End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub KioskAndPrintOptionsTakeEffectAfterARestart()
+        UseEditor(Sub(f, ed)
+                      ed.radioKioskOn.Checked = True
+                      ' Each check box is set twice so that its handler runs for the final value whatever it was.
+                      ed.chkPMBAllowPrinting.Checked = True
+                      ed.chkPMBAllowPrinting.Checked = False
+                      ed.chkPMBHidePlugins.Checked = False
+                      ed.chkPMBHidePlugins.Checked = True
+                      ed.chkPMBHideOpenMap.Checked = False
+                      ed.chkPMBHideOpenMap.Checked = True
+                      ed.txtPMBprice.Text = "0.25"
+                      Handle(ed, "Button14_Click")
+                      ed.txtPMBmessage.Text = "Please collect your map"
+                      Handle(ed, "Button15_Click")
+                      GarvoTo.modPublic.g_PMB_strPrintPrice = "NONE"
+                      GarvoTo.modPublic.g_PMB_strPrintMessage = "NONE"
+                  End Sub,
+                  Sub(f)
+                      Assert.True(GarvoTo.modPublic.g_PMB_isKioskMode)
+                      Assert.False(f.btnPrint.Visible)
+                      Assert.False(f.comboPlugins.Visible)
+                      Assert.False(f.comboOpenMap.Enabled)
+                      Assert.True(f.Button9.Visible)
+                      Assert.Equal("0.25", GarvoTo.modPublic.g_PMB_strPrintPrice)
+                      Assert.Equal("Please collect your map", GarvoTo.modPublic.g_PMB_strPrintMessage)
+                  End Sub)
+    End Sub
+
+    <Fact>
     Public Sub LayerSymbolColoursAreSavedAndDrawn()
         UseEditor(Sub(f, ed)
                       ed.comboLayers.SelectedItem = "streets"
@@ -262,18 +320,36 @@ Public Class MapConfigTests
     End Sub
 
     <Fact>
-    Public Sub TitleAndSelectionFillAreKeptInTheConfigAcrossARestart()
+    Public Sub TitleHighlightColoursAndFillsAreKeptInTheConfigAcrossARestart()
+        Dim colours = {Drawing.Color.FromArgb(255, 11, 12, 13), Drawing.Color.FromArgb(255, 21, 22, 23), Drawing.Color.FromArgb(255, 31, 32, 33), Drawing.Color.FromArgb(255, 41, 42, 43)}
         UseEditor(Sub(f, ed)
                       ed.C_txtBrowserTitle.Text = "Test Town"
                       Handle(ed, "Button4_Click")
                       Assert.Equal("Test Town", f.txtTitle.Text)
+                      PickColour(ed.ColorDialog1, colours(0), Sub() Handle(ed, "Button17_Click"))
+                      PickColour(ed.ColorDialog1, colours(1), Sub() Handle(ed, "Button18_Click"))
+                      PickColour(ed.ColorDialog1, colours(2), Sub() Handle(ed, "Button19_Click"))
+                      PickColour(ed.ColorDialog1, colours(3), Sub() Handle(ed, "Button20_Click"))
+                      ed.hatchGI.SelectedItem = "DiagonalCross"
                       ed.hatchSEL.SelectedItem = "Cross"
+                      ed.hatchB.SelectedItem = "SOLID"
+                      ed.hatchBF.SelectedItem = "Horizontal"
                       GarvoTo.modPublic.g_FILL_Selection = "NONE"
+                      GarvoTo.modPublic.g_isFILL_Buffer = "FALSE"
                   End Sub,
                   Sub(f)
                       ' The evaluation build shows its own title, so the stored one is read from its line.
                       Assert.Equal("Test Town", GarvoTo.modEncrypt.DeCrypt(File.ReadAllLines(Cfg)(10), "CONFIG_KEY"))
-                      Assert.Equal(Drawing.Drawing2D.HatchStyle.Cross, CType(GarvoTo.modPublic.g_Brush_Selection, Drawing.Drawing2D.HatchBrush).HatchStyle)
+                      Assert.Equal(colours(0), f.panelHL.BackColor)
+                      Assert.Equal(colours(1), f.panelSEL.BackColor)
+                      Assert.Equal(colours(2).ToArgb(), GarvoTo.modPublic.g_PEN_Buffer.Color.ToArgb())
+                      Assert.Equal(colours(3).ToArgb(), GarvoTo.modPublic.g_PEN_BufferFeature.Color.ToArgb())
+                      Dim hatch = Function(b As Object) CType(b, Drawing.Drawing2D.HatchBrush)
+                      Assert.Equal(Drawing.Drawing2D.HatchStyle.DiagonalCross, hatch(GarvoTo.modPublic.g_Brush_GetInfo).HatchStyle)
+                      Assert.Equal(Drawing.Drawing2D.HatchStyle.Cross, hatch(GarvoTo.modPublic.g_Brush_Selection).HatchStyle)
+                      Assert.Equal(colours(2).ToArgb(), hatch(GarvoTo.modPublic.g_Brush_Buffer).BackgroundColor.ToArgb())
+                      Assert.Equal("TRUE", GarvoTo.modPublic.g_isFILL_Buffer)
+                      Assert.Equal(Drawing.Drawing2D.HatchStyle.Horizontal, hatch(GarvoTo.modPublic.g_Brush_BufferFeature).HatchStyle)
                   End Sub)
     End Sub
 
