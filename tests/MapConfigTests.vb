@@ -120,14 +120,42 @@ Public Class MapConfigTests
     End Sub
 
     <Fact>
-    Public Sub LayerLabelPositionIsSavedAndTheMapRedraws()
+    Public Sub LayerLabelSettingsAreSavedAndDrawn()
         UseEditor(Sub(f, ed)
-                      ed.comboLayers.SelectedItem = "streets"
+                      Dim lines = File.ReadAllLines(Gis).Length
+                      ed.comboLayers.SelectedItem = "parcels"
+                      ed.comboLyrLabelField.SelectedItem = "ST_NUM"
                       ed.comboLyrLabelPosition.SelectedItem = "TopLeft"
+                      ed.comboLyrLabelSize.SelectedItem = 9
+                      PickColour(ed.ColorDialog1, Drawing.Color.FromArgb(51, 52, 53), Sub() Handle(ed, "btnLyrLabelColor_Click"))
+                      PickColour(ed.ColorDialog1, Drawing.Color.FromArgb(61, 62, 63), Sub() Handle(ed, "Button1_Click"))
+                      ed.comboShadowSize.SelectedItem = "2"
+                      ed.txtLyrLabelMaxScale.Text = "20000"
+                      Handle(ed, "btnLyrLabelSetMaxScale_Click")
+                      ed.txtLyrLabelMinScale.Text = "5"
+                      Handle(ed, "btnLyrLabelSetMinScale_Click")
+                      ed.txtBufferAll.Text = "4"
+                      Handle(ed, "Button11_Click")
+                      ed.txtBufferSame.Text = "50"
+                      Handle(ed, "Button12_Click")
+                      ed.chkForceLabels.Checked = Not ed.chkForceLabels.Checked
+                      ed.chkLaySelect.Checked = Not ed.chkLaySelect.Checked
                       Dim before = f.PB1.Image
                       Handle(ed, "btnLayerSave_Click")
-                      Assert.Equal("POSITION UL", f.readGis(Gis, "#LAY_streets_LABEL_POSITION"))
-                      Assert.Equal("LABELITEM 'ST_NAME'", f.readGis(Gis, "#LAY_streets_LABELITEM"))
+                      Dim value = Function(key As String) f.readGis(Gis, "#LAY_parcels_" & key)
+                      Assert.Equal("LABELITEM 'ST_NUM'", value("LABELITEM"))
+                      Assert.Equal("POSITION UL", value("LABEL_POSITION"))
+                      Assert.Equal("SIZE 9", value("LABEL_SIZE"))
+                      Assert.Equal("COLOR 51 52 53", value("LABEL_COLOR"))
+                      Assert.Equal("SHADOWCOLOR 61 62 63", value("LABEL_SHADOWCOLOR"))
+                      Assert.Equal("SHADOWSIZE 2 2", value("LABEL_SHADOWSIZE"))
+                      Assert.Equal("LABELMAXSCALE 20000", value("LABELMAXSCALE"))
+                      Assert.Equal("LABELMINSCALE 5", value("LABELMINSCALE"))
+                      Assert.Equal("BUFFER 4", value("LABEL_BUFFER"))
+                      Assert.Equal("MINDISTANCE 50", value("LABEL_MINDISTANCE"))
+                      Assert.Equal("FORCE " & UCase(ed.chkForceLabels.Checked), value("LABEL_FORCE"))
+                      Assert.Equal(Not ed.chkLaySelect.Checked, value("TEMPLATE").StartsWith("#"))
+                      Assert.Equal(lines, File.ReadAllLines(Gis).Length)
                       Assert.NotSame(before, f.PB1.Image)
                   End Sub)
     End Sub
@@ -300,8 +328,10 @@ Public Class MapConfigTests
     End Sub
 
     <Fact>
-    Public Sub SymbolsSaveAddsAClassOfAllValues()
+    Public Sub SymbolClassIsAddedColouredAndDeleted()
         UseEditor(Sub(f, ed)
+                      Dim plain = Function() File.ReadAllLines(Gis).Select(Function(l) GarvoTo.modEncrypt.DeCrypt(l, "skywalker")).ToList()
+                      Dim lines = plain()
                       ed.comboLayers.SelectedItem = "streets"
                       Handle(ed, "btnAddSymbol_Click")
                       Dim sy = Application.OpenForms.OfType(Of GarvoTo.frmSymbols)().Single()
@@ -309,13 +339,32 @@ Public Class MapConfigTests
                       Dim values = sy.lstValues.Items.Count
                       sy.btnAddAll.PerformClick()
                       sy.btnSave.PerformClick()
+                      PickColour(ed.ColorDialog1, Drawing.Color.FromArgb(71, 72, 73), Sub() Handle(ed, "btnLyrColor_Click"))
+                      ed.comboSymbolSize.SelectedItem = 5
+                      ed.comboLyrOverlaySize.SelectedItem = "2"
+                      Dim filter = ed.comboMultiSymbols.SelectedItem
+                      ed.comboMultiSymbols.SelectedItem = "ALL FEATURES"
+                      ed.comboMultiSymbols.SelectedItem = filter
+                      Assert.Equal(5, ed.comboSymbolSize.SelectedItem)
+                      Assert.Equal("2", ed.comboLyrOverlaySize.SelectedItem)
                       Dim before = f.PB1.Image
                       Handle(ed, "btnLayerSave_Click")
-                      Dim classes = File.ReadAllLines(Gis).Select(Function(l) GarvoTo.modEncrypt.DeCrypt(l, "skywalker")).Where(Function(l) l.StartsWith("EXPRESSION ('[ST_NAME]' = ")).ToList()
+                      Dim saved = plain()
+                      Dim classes = saved.Where(Function(l) l.StartsWith("EXPRESSION ('[ST_NAME]' = ")).ToList()
                       Assert.Single(classes)
                       Assert.Equal(values, classes(0).Split({" OR "}, StringSplitOptions.None).Length)
-                      Assert.Contains(classes(0).Substring(11), ed.comboMultiSymbols.Items.Cast(Of Object)().Select(Function(o) "(" & o.ToString() & ")"))
+                      Assert.Equal("(" & ed.comboMultiSymbols.SelectedItem.ToString() & ")", classes(0).Substring(11))
+                      ' Each class's colour follows its own expression: the new class is coloured, ALL FEATURES keeps its colour.
+                      Dim colourOf = Function(l As List(Of String), expression As String) l(l.IndexOf("#LAY_streets_COLOR", l.IndexOf(expression, l.IndexOf("#CLASS_BEGIN_LAY_streets"))) + 1)
+                      Assert.Equal("COLOR 71 72 73", colourOf(saved, classes(0)))
+                      Dim valueOf = Function(key As String) saved(saved.IndexOf("#LAY_streets_" & key, saved.IndexOf(classes(0))) + 1)
+                      Assert.Equal("SIZE 5", valueOf("SIZE"))
+                      Assert.Equal("SIZE 2", valueOf("OVERLAYSIZE"))
+                      Assert.Equal("COLOR 200 60 40", colourOf(saved, "EXPRESSION /./"))
                       Assert.NotSame(before, f.PB1.Image)
+                      Handle(ed, "btnDeleteSymbol_Click")
+                      Handle(ed, "btnLayerSave_Click")
+                      Assert.Equal(lines, plain())
                   End Sub)
     End Sub
 

@@ -84,8 +84,8 @@ Partial Public Class frmMapConfig2
         ' While m_isInit is True, selection changes are ignored and the map file is not read.
         If m_isInit Then Exit Sub
 
-        ' Nothing is looked up for the ALL FEATURES entry.
-        If comboMultiSymbols.SelectedItem = "ALL FEATURES" Then Exit Sub
+        ' Nothing is looked up for the ALL FEATURES entry or when the selection is cleared (a class deleted).
+        If comboMultiSymbols.SelectedItem Is Nothing OrElse comboMultiSymbols.SelectedItem = "ALL FEATURES" Then Exit Sub
 
         Me.Cursor = Cursors.WaitCursor
 
@@ -430,8 +430,8 @@ Partial Public Class frmMapConfig2
 
 
         ' A size starting with "#" counts as not set and leaves the combo selection unchanged.
-        If Not lyrSize.StartsWith("#") Then Me.comboSymbolSize.SelectedItem = lyrOverlaySize
-        If Not lyrOverlaySize.StartsWith("#") Then Me.comboLyrOverlaySize.SelectedItem = lyrSize
+        If Not lyrSize.StartsWith("#") Then Me.comboSymbolSize.SelectedItem = CInt(lyrSize)
+        If Not lyrOverlaySize.StartsWith("#") Then Me.comboLyrOverlaySize.SelectedItem = lyrOverlaySize
 
         If Not lyrOverlaySymbol.StartsWith("#") Then
             ' Symbol names are stored in single quotes. Trimming turns "'circle'" into "circle" so
