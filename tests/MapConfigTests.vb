@@ -414,6 +414,7 @@ Public Class MapConfigTests
                           TypeIntoInputBoxes("Gardens", Sub() Handle(ed, "btnRename_Click"))
                           Assert.False(File.Exists(Path.Combine(maps, "Parks.gis")))
                           Assert.Equal("NAME Gardens", f.readGis(Path.Combine(maps, "Gardens.gis"), "#BEGIN_NAME"))
+                          Assert.Equal("Gardens", ed.Label41.Text)
                           Assert.Contains("Gardens", f.comboOpenMap.Items.Cast(Of Object)().Select(Function(o) o.ToString()))
                           ed.comboMapUnits.SelectedItem = "METERS"
                           Assert.Equal("UNITS METERS", f.readGis(Path.Combine(maps, "Gardens.gis"), "#BEGIN_UNITS"))
@@ -422,6 +423,8 @@ Public Class MapConfigTests
                           Handle(ed, "btnDeleteMap_Click")
                           Assert.False(File.Exists(Path.Combine(maps, "Gardens.gis")))
                           Assert.DoesNotContain("Gardens", f.comboOpenMap.Items.Cast(Of Object)().Select(Function(o) o.ToString()))
+                          Assert.Equal("map not loaded", ed.Label41.Text)
+                          Assert.Equal("Message to user after printing is complete:", ed.Label47.Text)
                           Assert.Contains("Pleasantville", f.comboOpenMap.Items.Cast(Of Object)().Select(Function(o) o.ToString()))
                       End Sub)
         Finally

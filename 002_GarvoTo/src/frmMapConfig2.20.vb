@@ -457,7 +457,6 @@ Partial Public Class frmMapConfig2
                 Me.Label41.Text = m_Map
                 Me.Label43.Text = m_Map
                 Me.Label45.Text = m_Map
-                Me.Label47.Text = m_Map
                 Me.Label49.Text = m_Map
                 Me.TabPage8.Enabled = False
                 Me.TabPage2.Enabled = False

@@ -133,7 +133,6 @@ Partial Public Class frmMapConfig2
             Label41.Text = m_Map
             Label43.Text = m_Map
             Label45.Text = m_Map
-            Label47.Text = m_Map
             Label49.Text = m_Map
 
             'need to update the combo and lst
