@@ -223,6 +223,11 @@ Public Class MapConfigTests
                       Assert.Equal("#OUTLINECOLOR 200 60 40", f.readGis(Gis, "#LAY_streets_OUTLINECOLOR"))
                       Assert.False(ed.btnLyrColor.Enabled)
                       Assert.NotSame(before, f.PB1.Image)
+                      ed.comboLayers.SelectedItem = "parcels"
+                      Assert.False(ed.chkAnnotation.Checked)
+                      ed.comboLayers.SelectedItem = "streets"
+                      Assert.True(ed.chkAnnotation.Checked)
+                      Assert.False(ed.btnLyrColor.Enabled)
                       ed.chkAnnotation.Checked = False
                       Handle(ed, "btnLayerSave_Click")
                       Assert.Equal("COLOR 200 60 40", f.readGis(Gis, "#LAY_streets_COLOR"))

@@ -432,8 +432,11 @@ Partial Public Class frmMapConfig2
         strLayerExpression = Replace(strLayerExpression, "EXPRESSION ", "")
         strTemplate = Replace(strTemplate, "TEMPLATE ", "")
         strLayerName = Replace(strLayerName, "NAME ", "")
-        strLayerColor = Replace(strLayerColor, "COLOR ", "")
-        strLayerOutlineColor = Replace(strLayerOutlineColor, "OUTLINECOLOR ", "")
+        ' Annotation Only keeps both colour lines commented out (chkAnnotation_CheckedChanged); a
+        ' layer drawn as outline only (selparcels) has just its COLOR commented out.
+        Dim isAnnotationOnly As Boolean = strLayerColor.StartsWith("#") And strLayerOutlineColor.StartsWith("#")
+        strLayerColor = Replace(strLayerColor, "COLOR ", "").TrimStart("#"c)
+        strLayerOutlineColor = Replace(strLayerOutlineColor, "OUTLINECOLOR ", "").TrimStart("#"c)
         strLayerLabelForce = Replace(strLayerLabelForce, "FORCE ", "")
         strLayerLabelColor = Replace(strLayerLabelColor, "COLOR ", "")
         strLayerLabelShadowColor = Replace(strLayerLabelShadowColor, "SHADOWCOLOR ", "")
@@ -997,6 +1000,7 @@ Partial Public Class frmMapConfig2
         ' anywhere above, m_isInit stays True and the wait cursor stays on, and every later layer
         ' pick returns at the guard.
         m_isInit = False
+        If isAnnotationOnly Then chkAnnotation.Checked = True
 
         Me.Cursor = Nothing
 
