@@ -13,7 +13,7 @@ Public Class MapConfigTests
                                Try
                                    use(f, ed)
                                Finally
-                                   ed.Close()
+                                   If Not ed.IsDisposed Then ed.Close()
                                End Try
                            End Sub)
             Assert.True(ran, "The main window closed at once: another GarvoTo is running")
@@ -92,6 +92,12 @@ Public Class MapConfigTests
         UseEditor(Sub(f, ed)
                       Assert.Equal("Pleasantville", ed.cboMaps.Text)
                       Assert.Contains("parcels", ed.comboLayers.Items.Cast(Of Object)().Select(Function(o) o.ToString()))
+                      Assert.False(f.btnSettings.Enabled)
+                      Dim temp1 = Path.Combine(Application.StartupPath, "Temp", "Pleasantville_tmp1.gis")
+                      Assert.True(File.Exists(temp1))
+                      ed.Close()
+                      Assert.True(f.btnSettings.Enabled)
+                      Assert.False(File.Exists(temp1))
                   End Sub)
     End Sub
 
@@ -410,27 +416,36 @@ Public Class MapConfigTests
     <Fact>
     Public Sub MapsAreCreatedRenamedAndDeleted()
         Dim maps = Path.GetDirectoryName(Gis)
+        Dim names = Function(f As GarvoTo.Form1) f.comboOpenMap.Items.Cast(Of Object)().Select(Function(o) o.ToString())
         Try
             UseEditor(Sub(f, ed)
                           TypeIntoInputBoxes("Parks", Sub() Handle(ed, "Button2_Click_1"))
                           Assert.True(File.Exists(Path.Combine(maps, "Parks.gis")))
                           Assert.Equal("Parks", f.comboOpenMap.SelectedItem)
+                          ed.C_comboDefaultMap.SelectedItem = "Parks"
+                      End Sub,
+                      Sub(f)
+                          ' The new map is the default map, so it opens at the start.
+                          Assert.Equal("Parks", f.comboOpenMap.SelectedItem)
+                          f.btnSettings.PerformClick()
+                          Dim ed = Application.OpenForms.OfType(Of GarvoTo.frmMapConfig2)().Single()
                           ed.lstMaps.SelectedItem = "Parks"
                           TypeIntoInputBoxes("Gardens", Sub() Handle(ed, "btnRename_Click"))
                           Assert.False(File.Exists(Path.Combine(maps, "Parks.gis")))
                           Assert.Equal("NAME Gardens", f.readGis(Path.Combine(maps, "Gardens.gis"), "#BEGIN_NAME"))
                           Assert.Equal("Gardens", ed.Label41.Text)
-                          Assert.Contains("Gardens", f.comboOpenMap.Items.Cast(Of Object)().Select(Function(o) o.ToString()))
+                          Assert.Contains("Gardens", names(f))
                           ed.comboMapUnits.SelectedItem = "METERS"
                           Assert.Equal("UNITS METERS", f.readGis(Path.Combine(maps, "Gardens.gis"), "#BEGIN_UNITS"))
                           Assert.False(File.Exists(Path.Combine(maps, "Parks.gis")))
                           ed.lstMaps.SelectedItem = "Gardens"
                           Handle(ed, "btnDeleteMap_Click")
                           Assert.False(File.Exists(Path.Combine(maps, "Gardens.gis")))
-                          Assert.DoesNotContain("Gardens", f.comboOpenMap.Items.Cast(Of Object)().Select(Function(o) o.ToString()))
+                          Assert.DoesNotContain("Gardens", names(f))
                           Assert.Equal("map not loaded", ed.Label41.Text)
                           Assert.Equal("Message to user after printing is complete:", ed.Label47.Text)
-                          Assert.Contains("Pleasantville", f.comboOpenMap.Items.Cast(Of Object)().Select(Function(o) o.ToString()))
+                          Assert.Contains("Pleasantville", names(f))
+                          ed.Close()
                       End Sub)
         Finally
             For Each m In {"Parks", "Gardens"}
