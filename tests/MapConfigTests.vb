@@ -163,6 +163,16 @@ Public Class MapConfigTests
                       Assert.Equal(Not ed.chkLaySelect.Checked, value("TEMPLATE").StartsWith("#"))
                       Assert.Equal(lines, File.ReadAllLines(Gis).Length)
                       Assert.NotSame(before, f.PB1.Image)
+                      ed.comboLayers.SelectedItem = "streets"
+                      ed.comboLayers.SelectedItem = "parcels"
+                      Assert.Equal("ST_NUM", ed.comboLyrLabelField.SelectedItem)
+                      Assert.Equal("TopLeft", ed.comboLyrLabelPosition.SelectedItem)
+                      Assert.Equal(9, ed.comboLyrLabelSize.SelectedItem)
+                      Assert.Equal(Drawing.Color.FromArgb(51, 52, 53).ToArgb(), ed.panelLyrLabelColor.BackColor.ToArgb())
+                      Assert.Equal("2", ed.comboShadowSize.SelectedItem)
+                      Assert.Equal("20000", ed.txtLyrLabelMaxScale.Text)
+                      Assert.Equal("4", ed.txtBufferAll.Text)
+                      Assert.Equal("50", ed.txtBufferSame.Text)
                   End Sub)
     End Sub
 
@@ -170,6 +180,8 @@ Public Class MapConfigTests
     Public Sub LayerGeneralSettingsAreSavedAndDrawn()
         UseEditor(Sub(f, ed)
                       ed.comboLayers.SelectedItem = "parcels"
+                      Assert.Equal("1000000", ed.txtLyrMaxScale.Text)
+                      Assert.Equal("100000", ed.txtLyrLabelMaxScale.Text)
                       ed.txtLyrTransparency.Text = "50"
                       Handle(ed, "btnLyrSetTransparency_Click")
                       ed.txtLyrMaxScale.Text = "50000"
@@ -182,6 +194,11 @@ Public Class MapConfigTests
                       Assert.Equal("MAXSCALE 50000", f.readGis(Gis, "#LAY_parcels_MAXSCALE"))
                       Assert.Equal("MINSCALE 10", f.readGis(Gis, "#LAY_parcels_MINSCALE"))
                       Assert.NotSame(before, f.PB1.Image)
+                      ed.comboLayers.SelectedItem = "streets"
+                      ed.comboLayers.SelectedItem = "parcels"
+                      Assert.Equal("50", ed.txtLyrTransparency.Text)
+                      Assert.Equal("50000", ed.txtLyrMaxScale.Text)
+                      Assert.Equal("10", ed.txtLyrMinScale.Text)
                       ed.comboLayers.SelectedItem = "streets"
                       ed.chkLayerOn.Checked = False
                       Handle(ed, "btnLayerSave_Click")
@@ -335,6 +352,13 @@ Public Class MapConfigTests
                       Assert.Equal("SIZE 2", f.readGis(Gis, "#LAY_streets_OVERLAYSIZE"))
                       Assert.Equal("COLOR 7 8 9", f.readGis(Gis, "#LAY_streets_OVERLAYCOLOR"))
                       Assert.NotSame(before, f.PB1.Image)
+                      ed.comboLayers.SelectedItem = "parcels"
+                      ed.comboLayers.SelectedItem = "streets"
+                      Assert.Equal(Drawing.Color.FromArgb(1, 2, 3).ToArgb(), ed.panelLyrColor.BackColor.ToArgb())
+                      Assert.Equal("dashed", ed.comboLyrSymbol.SelectedItem)
+                      Assert.Equal(5, ed.comboSymbolSize.SelectedItem)
+                      Assert.Equal("line1", ed.comboOverlaySymbol.SelectedItem)
+                      Assert.Equal("2", ed.comboLyrOverlaySize.SelectedItem)
                   End Sub)
     End Sub
 
