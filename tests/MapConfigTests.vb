@@ -276,8 +276,15 @@ Public Class MapConfigTests
     <Fact>
     Public Sub ZoomListFieldIsSavedAndListedInTheMainWindow()
         UseEditor(Sub(f, ed)
+                      PickFile(ed.OpenFileDialog2, Path.Combine(Application.StartupPath, "Data", "Tables", "assess.dbf"), Sub() Handle(ed, "btnOTB_Click"))
+                      ed.cboLJF.SelectedItem = "PARCELID"
+                      ed.cboTJF.SelectedItem = "PARCELID"
                       ed.C_comboRZfield.SelectedItem = "OWNER"
+                      ed.C_comboRZfield2.SelectedItem = "*ZONING"
                       Handle(ed, "btnApplyZooms_Click")
+                      Assert.Equal("#*ZONING", f.readGis(Gis, "#BROW_RZ2_FLD"))
+                      Dim zoning = GarvoTo.modShapeFile.ReadDbfValue(Path.Combine(Application.StartupPath, "Data", "Tables", "assess.dbf"), 1, "ZONING")
+                      Assert.Contains(zoning, f.lstZoom4.Items.Cast(Of Object)().Select(Function(o) f.lstZoom4.GetItemText(o)))
                       Assert.Equal("#OWNER", f.readGis(Gis, "#BROW_RZ_FLD"))
                       Assert.Equal("#parcels", f.readGis(Gis, "#BROW_RZ_LAY"))
                       Assert.Equal("#..\Data\Tables\assess.dbf", f.readGis(Gis, "#LAY_parcels_JNFL"))

@@ -78,8 +78,8 @@ Partial Public Class frmMapConfig2
 
             ' A table under the application's Data\Tables folder is stored as a "..\Data\Tables\"
             ' relative path.
-            If strFilename.StartsWith(Application.StartupPath + "\Data\Tables\") Then
-                strFilename = strFilename.Replace(Application.StartupPath + "\Data\Tables\", "..\Data\Tables\")
+            If strFilename.StartsWith(Path.Combine(Application.StartupPath, "Data", "Tables") & Path.DirectorySeparatorChar) Then
+                strFilename = strFilename.Replace(Path.Combine(Application.StartupPath, "Data", "Tables") & Path.DirectorySeparatorChar, "..\Data\Tables\")
             End If
 
             strFile = "#" & strFilename
