@@ -270,6 +270,11 @@ Public Class MapConfigTests
                       Assert.Equal("#GISID", f.readGis(Gis, "#LAY_streets_JNFLD"))
                       Assert.Equal("#PARCELID", f.readGis(Gis, "#LAY_streets_JNFLFLD"))
                       Assert.Equal("#ST_NAME", f.readGis(Gis, "#LAY_streets_HYPFLD"))
+                      ed.comboLayers.SelectedItem = "parcels"
+                      ed.comboLayers.SelectedItem = "streets"
+                      Assert.Equal("GISID", ed.comboLyrJoin.SelectedItem)
+                      Assert.Equal("PARCELID", ed.comboTableJoinField.SelectedItem)
+                      Assert.Equal("ST_NAME", ed.comboLyrHyp.SelectedItem)
                   End Sub)
     End Sub
 
