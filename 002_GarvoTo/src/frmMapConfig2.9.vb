@@ -125,11 +125,14 @@ Partial Public Class frmMapConfig2
         ' because IndexOf returns -1 when it is missing and Items(-1) throws.
         If ismain Then
             m_Map = strNewMapName
+            ' The editor's files follow the new name, so later edits go to the renamed map.
+            m_strGISMain = g_ProjectPath & m_Map & ".gis"
+            m_strGISTemp1 = g_TempPath & m_Map & "_tmp1.gis"
+            m_strGISTemp2 = g_TempPath & m_Map & "_tmp2.gis"
 
             Label41.Text = m_Map
             Label43.Text = m_Map
             Label45.Text = m_Map
-            Label47.Text = m_Map
             Label49.Text = m_Map
 
             'need to update the combo and lst
@@ -140,7 +143,7 @@ Partial Public Class frmMapConfig2
             Dim sFiles() As String = Directory.GetFiles(g_ProjectPath, "*.gis")
             Dim nFile As Long = 0
             For nFile = 0 To sFiles.GetLength(0) - 1
-                Dim s As String = Replace(sFiles(nFile), g_ProjectPath, "")
+                Dim s As String = Path.GetFileName(sFiles(nFile))
                 s = Replace(s, ".gis", "")
                 callingForm.comboOpenMap.Items.Add(s)
                 lstMaps.Items.Add(s)
@@ -150,6 +153,7 @@ Partial Public Class frmMapConfig2
             callingForm.comboOpenMap.Text = strNewMapName
             callingForm.comboOpenMap.Refresh()
             callingForm.comboOpenMap.SelectedItem = strNewMapName
+            BuildTempFiles()
 
 
         Else
