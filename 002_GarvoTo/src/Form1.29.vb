@@ -182,7 +182,8 @@ Partial Public Class Form1
 #Region "Event to go to the web site"
 
     Private Sub LinkLabel1_LinkClicked(ByVal sender As Object, ByVal e As LinkLabelLinkClickedEventArgs) Handles LinkLabel1.LinkClicked
-        System.Diagnostics.Process.Start("http://www.gis-vendor.example")
+        ' Mono's Process.Start does not hand a web address to the desktop, xdg-open does.
+        System.Diagnostics.Process.Start("xdg-open", "http://www.gis-vendor.example")
     End Sub
 
 

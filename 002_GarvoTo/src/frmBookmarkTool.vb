@@ -169,6 +169,7 @@ Public Class frmBookmarkTool
                                 contentToRestore = GIS.IG88_Mode
                                 strMapCurrentCursor = GIS.IG88_Zoom
                                 GIS.IG88_Mode = "browse"
+                                GIS.IG88_Zoom = "0" ' the stored extent itself, whatever zoom tool is chosen
                                 ' This is the centre of PB1 as "x+y". Since / is floating
                                 ' division, an 800 by 601 box gives "400+300.5".
                                 GIS.IG88_XY = CStr(callingForm.PB1.Width / 2) & "+" & CStr(callingForm.PB1.Height / 2)
@@ -431,6 +432,8 @@ Public Class frmBookmarkTool
         Dim strPathAndFile As String
 
         strAddBkm = InputBox("Please name the new bookmark:")
+        ' An empty name (or Cancel) would leave a line parseName cannot read, as in Button1_Click.
+        If strAddBkm.Trim(" "c) = "" Then Me.TopMost = True : Exit Sub
         If lstNames.Items.Contains(strAddBkm) = True Then
             MsgBox("Name already exists")
             Me.TopMost = True

@@ -1,0 +1,168 @@
+Imports System.Drawing
+Imports System.Reflection
+Imports GarvoTo
+
+' The tools of comboPlugins, opened as the user opens them, on the sample town.
+Public Class ToolTests
+    Private Shared ReadOnly here As String = Application.StartupPath & "/"
+
+    ''' <summary>Chooses a tool in comboPlugins and returns its window.</summary>
+    Private Shared Function Open(f As Form1, name As String, formType As String) As Form
+        f.comboPlugins.SelectedItem = name
+        Return Application.OpenForms.Cast(Of Form)().First(Function(x) x.GetType().Name = formType AndAlso x.Visible)
+    End Function
+
+    ''' <summary>Runs action while a UI timer hands each new window (a modal dialog) to answer.</summary>
+    Private Shared Sub Answering(answer As Action(Of Form), action As Action)
+        Dim before = Application.OpenForms.Cast(Of Form)().ToList()
+        Dim t As New Timer With {.Interval = 100}
+        AddHandler t.Tick, Sub()
+                               For Each d In Application.OpenForms.Cast(Of Form)().ToList()
+                                   If Not before.Contains(d) AndAlso d.Visible AndAlso Not d.GetType().Name.Contains("MessageBox") Then
+                                       t.Stop()
+                                       answer(d)
+                                       Exit For
+                                   End If
+                               Next
+                           End Sub
+        t.Start()
+        Try
+            action()
+        Finally
+            t.Stop()
+        End Try
+    End Sub
+
+    ''' <summary>Answers an InputBox or a file dialog with text, pressing its OK/Save button.</summary>
+    Private Shared Sub Typing(text As String, action As Action)
+        Answering(Sub(d)
+                      Dim owner = d.GetType().GetField("owner", BindingFlags.NonPublic Or BindingFlags.Instance)
+                      If owner IsNot Nothing AndAlso TypeOf owner.GetValue(d) Is FileDialog Then
+                          Dim fd = owner.GetValue(d)
+                          Dim field = Function(n As String) fd.GetType().BaseType.GetField(n, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(fd)
+                          CType(field("fileNameComboBox"), Control).Text = text
+                          CType(field("openSaveButton"), Button).PerformClick()
+                          Return
+                      End If
+                      For Each c In All(d).OfType(Of TextBox)()
+                          c.Text = text
+                      Next
+                      All(d).OfType(Of Button)().First(Function(b) b.Text.Replace("&", "") = "OK").PerformClick()
+                  End Sub, action)
+    End Sub
+
+    Private Shared Function All(c As Control) As IEnumerable(Of Control)
+        Return c.Controls.Cast(Of Control)().SelectMany(Function(x) {x}.Concat(All(x)))
+    End Function
+
+    Private Shared Sub Click(c As Control, x As Integer, y As Integer, Optional down As Boolean = True, Optional up As Boolean = True)
+        Dim e As New MouseEventArgs(MouseButtons.Left, 1, x, y, 0)
+        If down Then GetType(Control).GetMethod("OnMouseDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, {e})
+        If up Then GetType(Control).GetMethod("OnMouseUp", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, {e})
+    End Sub
+
+    Private Shared Sub Move(c As Control, x As Integer, y As Integer)
+        GetType(Control).GetMethod("OnMouseMove", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, {New MouseEventArgs(MouseButtons.Left, 0, x, y, 0)})
+    End Sub
+
+    Private Shared Function Pixel(f As Form1, x As Integer, y As Integer) As Color
+        Return CType(f.PB1.Image, Bitmap).GetPixel(x, y)
+    End Function
+
+    <Fact>
+    Public Sub InfoWindowShowsTheChosenParcelsText()
+        MainWindow.Use(Sub(f)
+                           f.HLorSELbyGISID(2)
+                           Dim info = Open(f, "Info Window", "frmInfo")
+                           Assert.Contains("01-002", g_frmInfo.TextBox1.Text)
+                           f.comboPlugins.SelectedItem = "Info Window"
+                           Assert.Contains(Dialogs.Answered, Function(m) m.Contains("Info Window is already open"))
+                       End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub HelpShowsItsPictureAndTheVendorLinkGoesToTheDesktop()
+        MainWindow.Use(Sub(f)
+                           f.btnHelp.PerformClick()
+                           Assert.True(g_frmHelp.Visible)
+                           GetType(LinkLabel).GetMethod("OnLinkClicked", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f.LinkLabel1, {New LinkLabelLinkClickedEventArgs(f.LinkLabel1.Links(0))})
+                       End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub WebPublisherCancelCloses()
+        MainWindow.Use(Sub(f)
+                           Dim wp = CType(Open(f, "Web Publisher", "frmWebPublish"), frmWebPublish)
+                           wp.btnCancel.PerformClick()
+                           Assert.False(g_isWebPublisherOpen)
+                           Assert.True(wp.IsDisposed)
+                       End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub BookmarksKeepGroupsAndShowTheStoredExtent()
+        If Directory.Exists(here & "Plugins/Bookmarks") Then Directory.Delete(here & "Plugins/Bookmarks", True)
+        MainWindow.Use(Sub(f)
+                           Dim bm = CType(Open(f, "Bookmarks", "frmBookmarkTool"), frmBookmarkTool)
+                           Typing("Town", Sub() bm.Button1.PerformClick())
+                           Typing("Scratch", Sub() bm.Button1.PerformClick())
+                           bm.lstGroups.SelectedItem = "Town"
+                           f.btnZoomIn.PerformClick()
+                           Dim stored = GIS.IG88_Extent
+                           Typing("Corner", Sub() bm.btnAdd.PerformClick())
+                           Typing("", Sub() bm.btnAdd.PerformClick())
+                           Assert.Equal({"Corner"}, bm.lstNames.Items.Cast(Of String)())
+                           f.btnZoomFull.PerformClick()
+                           Assert.NotEqual(stored, GIS.IG88_Extent)
+                           f.btnToolZoomIn.PerformClick()
+                           bm.lstNames.SelectedItem = "Corner"
+                           ' mapserv fits the extent to the picture again, within a small fraction of a foot
+                           Dim a = stored.Split("+"c), b = GIS.IG88_Extent.Split("+"c)
+                           For i = 0 To 3
+                               Assert.InRange(CDbl(b(i)), CDbl(a(i)) - 1, CDbl(a(i)) + 1)
+                           Next
+                           bm.lstGroups.SelectedItem = "Scratch"
+                           bm.btnRemoveGroup7.PerformClick()
+                           bm.Close()
+                           bm = CType(Open(f, "Bookmarks", "frmBookmarkTool"), frmBookmarkTool)
+                           Assert.Equal({"Town"}, bm.lstGroups.Items.Cast(Of String)())
+                           bm.lstGroups.SelectedItem = "Town"
+                           bm.lstNames.SelectedItem = "Corner"
+                           bm.btnRemove.PerformClick()
+                           Assert.Empty(bm.lstNames.Items)
+                           bm.btnClear.PerformClick()
+                           Assert.Empty(bm.lstGroups.Items)
+                       End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub AddressViewerExportsTheIdentifiedParcelsJoinedRecords()
+        Dim csv = here & "addresses.csv"
+        File.Delete(csv)
+        MainWindow.Use(Sub(f)
+                           ' What identifying parcel 01-003 leaves (identify itself is the main window's job).
+                           AddJoinedDataToOutput("parcels", "x", "PARCELID", "01-003", g_DataPath & "Tables\assess.dbf", "PARCELID", Nothing, New TextBox, True)
+                           Dim ma = CType(Open(f, "Address Viewer", "frmMultiAdd"), frmMultiAdd)
+                           Assert.Equal(1, CType(ma.DG_ATTRIBUTES.DataSource, DataTable).Rows.Count)
+                           Typing(csv, Sub() ma.Button1.PerformClick())
+                           ma.Close()
+                       End Sub)
+        Assert.Contains("01-003", File.ReadAllText(csv))
+    End Sub
+
+    <Fact>
+    Public Sub DrawingPaletteDrawsAndUndoesAndClosingRestoresTheMap()
+        MainWindow.Use(Sub(f)
+                           Dim before = Pixel(f, 20, 20)
+                           Dim pal = CType(Open(f, "Drawing", "frmDrawing"), frmDrawing)
+                           Assert.False(f.btnZoomIn.Enabled)
+                           pal.RadioButton1.Checked = True
+                           Click(f.PB1, 20, 20)
+                           Assert.Equal(Color.Blue.ToArgb(), Pixel(f, 20, 20).ToArgb())
+                           pal.Button2.PerformClick()
+                           Assert.Equal(before.ToArgb(), Pixel(f, 20, 20).ToArgb())
+                           pal.Close()
+                           Assert.True(f.btnZoomIn.Enabled)
+                       End Sub)
+    End Sub
+End Class
