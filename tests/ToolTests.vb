@@ -165,4 +165,58 @@ Public Class ToolTests
                            Assert.True(f.btnZoomIn.Enabled)
                        End Sub)
     End Sub
+    <Fact>
+    Public Sub DataViewerShowsTablesAndZoomsToTheChosenRowsFeature()
+        MainWindow.Use(Sub(f)
+                           Dim dv = CType(Open(f, "Data Viewer", "frmAttributes"), frmAttributes)
+                           dv.ListBox1.SelectedItem = "streets"
+                           Assert.Equal("2 total features", dv.lblCount.Text)
+                           dv.ListBox1.SelectedItem = "parcels"
+                           Dim tbl = CType(dv.DG_ATTRIBUTES.DataSource, DataTable)
+                           Assert.Contains("MAIL_ADDR", tbl.Columns.Cast(Of DataColumn)().Select(Function(c) c.ColumnName))
+                           Dim full = GIS.IG88_Extent
+                           dv.DG_ATTRIBUTES.CurrentRowIndex = 2
+                           dv.btnZoomOut.PerformClick()
+                           Assert.NotEqual(full, GIS.IG88_Extent)
+                           Assert.Equal(Color.Cyan.ToArgb(), Pixel(f, f.PB1.Width \ 2, 10 + Enumerable.Range(0, f.PB1.Height - 20).First(Function(y) Pixel(f, f.PB1.Width \ 2, 10 + y).ToArgb() = Color.Cyan.ToArgb())).ToArgb())
+                       End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub QueryBuilderBuildsAppliesExportsSavesAndZooms()
+        Dim csv = here & "query.csv", shp = here & "query_out"
+        For Each x In {csv, shp & ".shp", shp & ".shx", shp & ".dbf"}
+            File.Delete(x)
+        Next
+        MainWindow.Use(Sub(f)
+                           Dim qb = CType(Open(f, "Query Builder", "frmQueryTool"), frmQueryTool)
+                           qb.comboLayer.SelectedItem = "parcels"
+                           qb.comboField.SelectedItem = qb.comboField.Items.Cast(Of Object)().First(Function(o) CStr(o).EndsWith("STYLE"))
+                           qb.btnAddToQuery.PerformClick()
+                           Assert.Contains(Dialogs.Answered, Function(m) m.Contains("Please select values"))
+                           qb.lstValues.SelectedIndex = Enumerable.Range(0, qb.lstValues.Items.Count).First(Function(i) qb.lstValues.GetItemText(qb.lstValues.Items(i)).Trim() = "CAPE")
+                           qb.radioEquals.Checked = True
+                           qb.btnAddToQuery.PerformClick()
+                           qb.btnApplyQuery.PerformClick()
+                           Dim out = CType(qb.DG_QUERYOUT.DataSource, DataTable)
+                           Assert.True(out.Rows.Count > 0 AndAlso out.Rows.Count < 12)
+                           Typing(csv, Sub() qb.btnExportTable.PerformClick())
+                           Assert.Contains("CAPE", File.ReadAllText(csv))
+                           Typing("capes", Sub() qb.Button1.PerformClick())
+                           qb.btnNewQuery.PerformClick()
+                           Assert.Empty(qb.lstQuery.Items)
+                           qb.comboLayer.SelectedItem = "parcels"
+                           qb.comboPrev.SelectedItem = "capes"
+                           Assert.Equal(1, qb.lstQuery.Items.Count)
+                           qb.btnApplyQuery.PerformClick()
+                           Dim full = GIS.IG88_Extent
+                           qb.btnZoomTo.PerformClick()
+                           Assert.NotEqual(full, GIS.IG88_Extent)
+                           Typing(shp & ".shp", Sub() qb.btnExportShape.PerformClick())
+                           qb.btnClearPrev.PerformClick()
+                           Assert.Empty(qb.comboPrev.Items)
+                       End Sub)
+        Assert.NotNull(GetShape(shp & ".shp", 2)) ' the two CAPE parcels, read back as a layer
+    End Sub
+
 End Class

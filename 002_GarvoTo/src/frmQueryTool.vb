@@ -22,6 +22,7 @@ Public Class frmQueryTool
     Private m_OneRandColor As Color
     Private m_lngOutCount As Long
     Private m_curSQL As String
+    Private m_curPath As String ' the folder whose table m_curSQL reads (Temp, or the join table's own)
     Private m_rs As New ADODB.Recordset
     Private m_cn As New ADODB.Connection
     Private m_strFile As String
@@ -189,6 +190,7 @@ errorHandler:
 
         '--- save current query for processing in exporting
         m_curSQL = strSQL
+        m_curPath = againDBPath
 
         '---open connection/recordset to be filled, then fill, then bind ---
         cn = New ADODB.Connection
@@ -259,7 +261,7 @@ errorHandler:
 
                     If s = comboLayer.SelectedItem Then
                         fileWithExtension = files(lngIndex)
-                        fileWithExtension = fileWithExtension.Replace(queryPath, "")
+                        fileWithExtension = IO.Path.GetFileName(fileWithExtension) ' Mono returns "folder\/name"
                         fileWithExtension = fileWithExtension.Replace(".qry", "")
 
                         comboPrev.Items.Add(fileWithExtension)
@@ -692,6 +694,7 @@ errorhandler:
 
         '--- save current query for processing in exporting its data
         m_curSQL = strSQL
+        m_curPath = againDBPath
 
         '--- open connection, retrieve recordset and fill/bind data adapter
         cn.Open("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & againDBPath & _
@@ -798,7 +801,7 @@ errorhandler:
             Dim strSQL As String = m_curSQL
 
             cn.Open("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & _
-                           g_TempPath & _
+                           m_curPath & _
                             ";Extended Properties=DBASE IV", _
                             "", "", -1)
             rs.Open(strSQL, cn, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly, -1)
