@@ -77,6 +77,7 @@ Public Class ToolTests
                            Assert.Contains("01-002", g_frmInfo.TextBox1.Text)
                            f.comboPlugins.SelectedItem = "Info Window"
                            Assert.Contains(Dialogs.Answered, Function(m) m.Contains("Info Window is already open"))
+                           g_frmInfo.Visible = False
                        End Sub)
     End Sub
 
@@ -85,6 +86,8 @@ Public Class ToolTests
         MainWindow.Use(Sub(f)
                            f.btnHelp.PerformClick()
                            Assert.True(g_frmHelp.Visible)
+                           g_frmHelp.Visible = False ' a shared window: the next tests start without it
+                           Environment.SetEnvironmentVariable("BROWSER", "true") ' the desktop's browser, here one that opens nothing
                            GetType(LinkLabel).GetMethod("OnLinkClicked", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f.LinkLabel1, {New LinkLabelLinkClickedEventArgs(f.LinkLabel1.Links(0))})
                        End Sub)
     End Sub
@@ -161,6 +164,30 @@ Public Class ToolTests
                            Assert.Equal(Color.Blue.ToArgb(), Pixel(f, 20, 20).ToArgb())
                            pal.Button2.PerformClick()
                            Assert.Equal(before.ToArgb(), Pixel(f, 20, 20).ToArgb())
+                           Answering(Sub(d)
+                                         CType(d.GetType().GetField("owner", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(d), ColorDialog).Color = Color.Red
+                                         All(d).OfType(Of Button)().First(Function(b) b.Text = "OK").PerformClick()
+                                     End Sub, Sub() pal.btnBackgroundColor.PerformClick())
+                           pal.comboLineWidth.SelectedItem = 8
+                           Click(f.PB1, 30, 60, up:=False)
+                           Move(f.PB1, 130, 60)
+                           Click(f.PB1, 130, 60, down:=False)
+                           Assert.Equal(Color.Red.ToArgb(), Pixel(f, 80, 62).ToArgb())
+                           pal.comboPaintBrush.SelectedItem = 10
+                           Click(f.PB1, 30, 100, up:=False)
+                           Move(f.PB1, 32, 100)
+                           Click(f.PB1, 32, 100, down:=False)
+                           Assert.Equal(Color.Red.ToArgb(), Pixel(f, 31, 103).ToArgb())
+                           pal.comboFonts.SelectedItem = "DejaVu Sans"
+                           pal.chkBold.Checked = True
+                           pal.comboFontSize.SelectedItem = 40
+                           Assert.True(g_DrawingFont.Bold AndAlso g_DrawingFont.Size = 40)
+                           Click(f.PB1, 30, 150)
+                           f.txtDrawingText.Text = "WWWW"
+                           GetType(Control).GetMethod("OnKeyPress", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f.txtDrawingText, {New KeyPressEventArgs(ChrW(13))})
+                           Assert.True(Enumerable.Range(150, 60).Any(Function(y) Pixel(f, 45, y).ToArgb() = Color.Red.ToArgb()))
+                           pal.Button1.PerformClick()
+                           Assert.Equal(before.ToArgb(), Pixel(f, 80, 62).ToArgb())
                            pal.Close()
                            Assert.True(f.btnZoomIn.Enabled)
                        End Sub)
@@ -179,6 +206,7 @@ Public Class ToolTests
                            dv.btnZoomOut.PerformClick()
                            Assert.NotEqual(full, GIS.IG88_Extent)
                            Assert.Equal(Color.Cyan.ToArgb(), Pixel(f, f.PB1.Width \ 2, 10 + Enumerable.Range(0, f.PB1.Height - 20).First(Function(y) Pixel(f, f.PB1.Width \ 2, 10 + y).ToArgb() = Color.Cyan.ToArgb())).ToArgb())
+                           dv.Close()
                        End Sub)
     End Sub
 
@@ -215,8 +243,47 @@ Public Class ToolTests
                            Typing(shp & ".shp", Sub() qb.btnExportShape.PerformClick())
                            qb.btnClearPrev.PerformClick()
                            Assert.Empty(qb.comboPrev.Items)
+                           qb.Close()
                        End Sub)
         Assert.NotNull(GetShape(shp & ".shp", 2)) ' the two CAPE parcels, read back as a layer
+    End Sub
+
+    <Fact>
+    Public Sub AbuttersToolWritesTheAbuttingOwnersMailingLabels()
+        Dim dir = here & "Plugins/AbuttersTool"
+        If Directory.Exists(dir) Then Directory.Delete(dir, True)
+        MainWindow.Use(Sub(f)
+                           Dim tool = CType(Open(f, "Abutters Tool", "frmAbuttersTool"), frmAbuttersTool)
+                           Assert.False(tool.GroupBox1.Enabled)
+                           tool.btnConfig.PerformClick()
+                           Dim cfg = Application.OpenForms.OfType(Of frmAbuttersConfig)().Single()
+                           Dim chosen = {"OWNER", "NONE", "NONE", "*MAIL_ADDR", "*MAIL_CITY", "*MAIL_STATE", "*MAIL_ZIP", "NONE"}
+                           For i = 0 To 7
+                               CType(cfg.Controls.Find("ComboBox" & (i + 1), True)(0), ComboBox).SelectedItem = chosen(i)
+                           Next
+                           cfg.btnContinue.PerformClick()
+                           Assert.Equal({"OWNER", "NONE", "NONE", "*MAIL_ADDR", "NONE", "*MAIL_CITY", "*MAIL_STATE", "*MAIL_ZIP"}, File.ReadAllLines(dir & "/fields"))
+                           Assert.Equal("parcels", File.ReadAllLines(dir & "/config")(2))
+                           Assert.True(tool.GroupBox1.Enabled)
+                           tool.btnLabels.PerformClick()
+                           ' What buffering parcel 01-002 and selecting around it leaves (the buffer is the main window's job).
+                           g_HaveBuffer = True
+                           g_BUFFERED_IDs = {2}
+                           g_SELECTION_IDs = {1, 2, 3}
+                           Try
+                               tool.btnLabels.PerformClick()
+                           Finally
+                               g_HaveBuffer = False
+                               g_BUFFERED_IDs = Nothing
+                               g_SELECTION_IDs = Nothing
+                               tool.Close()
+                           End Try
+                       End Sub)
+        Assert.Contains(Dialogs.Answered, Function(m) m.Contains("Please buffer and select"))
+        Dim labels = File.ReadAllLines(dir & "/Labels/Labels.txt")
+        Assert.Equal(3, labels.Length)
+        Assert.Equal("ADAMS JOHN & MARY" & vbTab & vbTab & vbTab & "10 MAIN ST" & vbTab & vbTab & "PLEASANTVILLE" & vbTab & "ST" & vbTab & "00000", labels(1))
+        Assert.StartsWith("CARTER ROBERT", labels(2))
     End Sub
 
 End Class
