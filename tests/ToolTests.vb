@@ -280,6 +280,7 @@ Public Class ToolTests
                            End Try
                        End Sub)
         Assert.Contains(Dialogs.Answered, Function(m) m.Contains("Please buffer and select"))
+        Assert.DoesNotContain("Error loading lists.", Dialogs.Answered)
         Dim labels = File.ReadAllLines(dir & "/Labels/Labels.txt")
         Assert.Equal(3, labels.Length)
         Assert.Equal("ADAMS JOHN & MARY" & vbTab & vbTab & vbTab & "10 MAIN ST" & vbTab & vbTab & "PLEASANTVILLE" & vbTab & "ST" & vbTab & "00000", labels(1))

@@ -410,6 +410,7 @@ LocalErr:
         On Error GoTo LocalErr2
         lNew = g_PluginPath & "AbuttersTool\" & "fields"
         lNew2 = g_PluginPath & "AbuttersTool\" & "config"
+        If Not File.Exists(lNew) Then Me.Cursor = Nothing : Exit Sub ' not configured yet: not an error
 
         InFile2 = File.OpenRead(lNew)
         aReader2 = New StreamReader(InFile2)
