@@ -143,8 +143,7 @@ Public Class ToolTests
         Dim csv = here & "addresses.csv"
         File.Delete(csv)
         MainWindow.Use(Sub(f)
-                           ' What identifying parcel 01-003 leaves (identify itself is the main window's job).
-                           AddJoinedDataToOutput("parcels", "x", "PARCELID", "01-003", g_DataPath & "Tables\assess.dbf", "PARCELID", Nothing, New TextBox, True)
+                           f.lstZoom2.SelectedItem = f.lstZoom2.Items.Cast(Of Object)().First(Function(o) f.lstZoom2.GetItemText(o) = "01-003")
                            Dim ma = CType(Open(f, "Address Viewer", "frmMultiAdd"), frmMultiAdd)
                            Assert.Equal(1, CType(ma.DG_ATTRIBUTES.DataSource, DataTable).Rows.Count)
                            Typing(csv, Sub() ma.Button1.PerformClick())

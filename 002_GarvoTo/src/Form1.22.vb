@@ -390,6 +390,8 @@ Partial Public Class Form1
                     Next
                     'clean up object
                     Coll1 = Nothing
+                    ' The Address Viewer shows the joined records of the last parcel.
+                    AddJoinedDataToOutput(ParcelLayer, "moose", strTableValue, join1temp, strTableLayerName, strTableLayerJoinField, DG_GETINFO, New TextBox, True)
                 End If
                 ' Cleared after each feature, so a blank join column on the next feature
                 ' cannot reuse this value.
