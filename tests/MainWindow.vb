@@ -8,6 +8,10 @@ Public Module MainWindow
         If GarvoTo.modPublic.g_frmInfo.IsDisposed Then GarvoTo.modPublic.g_frmInfo = New GarvoTo.frmInfo
         If GarvoTo.modPublic.g_frmMultiAdd.IsDisposed Then GarvoTo.modPublic.g_frmMultiAdd = New GarvoTo.frmMultiAdd
         If GarvoTo.modPublic.g_frmHelp.IsDisposed Then GarvoTo.modPublic.g_frmHelp = New GarvoTo.frmHelpPic
+        ' Nor is any tool open in a new process; a tool left open when the last loop ended kept its flag.
+        GarvoTo.modPublic.g_isDrawingToolOpen = False : GarvoTo.modPublic.g_isBookmarkToolOpen = False
+        GarvoTo.modPublic.g_isAttributeViewerOpen = False : GarvoTo.modPublic.g_isQueryToolOpen = False
+        GarvoTo.modPublic.g_isAbuttersToolOpen = False : GarvoTo.modPublic.g_isWebPublisherOpen = False
         Dim form As New GarvoTo.Form1()
         Dim failure As Exception = Nothing
         Dim ran As Boolean = False
