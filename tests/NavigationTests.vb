@@ -8,18 +8,6 @@ Public Class NavigationTests
             .Invoke(f.PB1, {New MouseEventArgs(MouseButtons.Left, 1, x, y, 0)})
     End Sub
 
-    ' MainWindow.Use returns without running use when Form1_Load fails. g_frmInfo outlives a program
-    ' closed by Application.Exit in this test process (DataLoader's test); a new process builds it anew.
-    Private Shared Sub Run(use As Action(Of GarvoTo.Form1))
-        If g_frmInfo.IsDisposed Then g_frmInfo = New GarvoTo.frmInfo()
-        Dim ran = False
-        MainWindow.Use(Sub(f)
-                           use(f)
-                           ran = True
-                       End Sub)
-        Assert.True(ran, "The main window did not come up")
-    End Sub
-
     Private Shared Function CentreX() As Double
         Return (m_EXT_xMin + m_EXT_xMax) / 2
     End Function
@@ -39,7 +27,7 @@ Public Class NavigationTests
     ' Each redraw about the picture centre drifts by half a pixel (about 1 ft here), hence the margins.
     <Fact>
     Public Sub ButtonsZoomPanGoFullAndRefresh()
-        Run(Sub(f)
+        MainWindow.Use(Sub(f)
             ' The buttons zoom and pan about PB1's centre: the whole picture must be in view.
             Assert.Equal(f.Map.ClientSize, f.panelPB1.Size)
             Dim w = m_EXT_width, x = m_EXT_xMin, y = m_EXT_yMin
@@ -70,7 +58,7 @@ Public Class NavigationTests
 
     <Fact>
     Public Sub ScaleBoxThenPrevAndNextStepThroughTheExtents()
-        Run(Sub(f)
+        MainWindow.Use(Sub(f)
             Dim w = m_EXT_width
             f.cboSetScale.SelectedIndex = f.cboSetScale.Items.IndexOf("100")
             Assert.InRange(Math.Max(m_EXT_width, m_EXT_height) * 0.130548302870630181111, 99.5, 100.5)
@@ -87,7 +75,7 @@ Public Class NavigationTests
 
     <Fact>
     Public Sub MouseToolsZoomBoxClickZoomOutHandPanAndCoordinates()
-        Run(Sub(f)
+        MainWindow.Use(Sub(f)
             Mouse(f, "Move", 0, 0)
             Assert.Equal(CStr(Math.Round(m_EXT_xMin, 4)), f.lblXY.Text)
             Dim w = m_EXT_width, px = w / f.PB1.Width
@@ -113,7 +101,7 @@ Public Class NavigationTests
 
     <Fact>
     Public Sub LayerListTurnsStreetsOffAndOnWithARedraw()
-        Run(Sub(f)
+        MainWindow.Use(Sub(f)
             Dim i = f.lstLayers.Items.IndexOf("streets")
             Assert.True(StreetPixels(f.PB1.Image) > 0)
             f.lstLayers.SetSelected(i, False)
@@ -125,7 +113,7 @@ Public Class NavigationTests
 
     <Fact>
     Public Sub MeasureShowsTheDistanceAndStampsTheLine()
-        Run(Sub(f)
+        MainWindow.Use(Sub(f)
             f.btnToolMeasure.PerformClick()
             Mouse(f, "Down", 100, 100) : Mouse(f, "Move", 400, 300)
             Assert.True(f.txtMeasure.Visible)
