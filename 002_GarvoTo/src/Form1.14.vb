@@ -66,17 +66,22 @@ Partial Public Class Form1
         Dim dialog As New System.Windows.Forms.PrintPreviewDialog
         dialog.Document = MyPrintDocument
         dialog.Text = "Print Preview"
-        ' These indexes depend on the order of the toolbar controls inside PrintPreviewDialog. If
-        ' that order differs, the wrong buttons are hidden or the lookup goes out of range.
-        dialog.Controls(1).Controls(1).Visible = False  'Gets rid of Zoom
-        dialog.Controls(1).Controls(0).Visible = False  'Gets rid of up/down/left/right arrows
-        dialog.Controls(1).Controls(2).Visible = False  'Gets rid of Printer Icon
+        ' These indexes follow Mono's PrintPreviewDialog: Controls(0) is its ToolBar (buttons Print,
+        ' Zoom, ...; child controls Page label, page NumericUpDown, Close).
+        CType(dialog.Controls(0), ToolBar).Buttons(1).Visible = False  'Gets rid of Zoom
+        dialog.Controls(0).Controls(1).Visible = False  'Gets rid of up/down/left/right arrows
+        CType(dialog.Controls(0), ToolBar).Buttons(0).Visible = False  'Gets rid of Printer Icon
 
         dialog.Size = Me.Size
 
         ' Kiosk mode sends the page straight to the printer with no preview.
         If g_PMB_strKioskMode <> "1" Then
+            ' Mono's preview draws each page on an unturned sheet of PaperSize, so for the preview the
+            ' landscape sheet is given as the paper itself, and the page settings are put back after.
+            Dim paper As PaperSize = obj.PageSettings.PaperSize
+            obj.PageSettings.PaperSize = New PaperSize(paper.PaperName, paper.Height, paper.Width) : obj.PageSettings.Landscape = False
             dialog.ShowDialog()
+            obj.PageSettings.PaperSize = paper : obj.PageSettings.Landscape = True
         Else
             obj.Document.Print()
         End If
