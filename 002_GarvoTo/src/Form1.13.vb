@@ -403,8 +403,11 @@ Partial Public Class Form1
         rect7.Height = pbLogo.Height
 
         ' The logo is redrawn 3 px narrower and 2 px shorter than its box.
+        ' A town without a logo file leaves pbLogo empty; its place stays blank.
+        If Not pbLogo.Image Is Nothing Then
         Dim thisBMPCropped = New Bitmap(pbLogo.Image, pbLogo.Width - 3, pbLogo.Height - 2)
         g.DrawImage(thisBMPCropped, rect7.X, rect7.Y)
+        End If
 
         Dim recLeft As Integer
         recLeft = e.MarginBounds.Left

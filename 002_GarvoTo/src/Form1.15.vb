@@ -70,6 +70,8 @@ Partial Public Class Form1
         ' Landscape must be set before Bounds is read so that width and height come back in
         ' landscape order.
         PrintMargins.PageSettings.Landscape = True
+        ' Mono's Bounds leaves out the margins; without margins it is the whole page, as here.
+        PrintMargins.PageSettings.Margins = New System.Drawing.Printing.Margins(0, 0, 0, 0)
 
         'have to ref each individually in order to capture
         'the width and height as integers.  integer size is required
@@ -191,8 +193,11 @@ Partial Public Class Form1
             rect_Logo.Width = pbLogo.Width
             rect_Logo.Height = pbLogo.Height
 
+            ' A town without a logo file leaves pbLogo empty; its place stays blank.
+            If Not pbLogo.Image Is Nothing Then
             i_logo_ref = New Bitmap(pbLogo.Image, pbLogo.Width, pbLogo.Height)
             mapGraphics.DrawImage(i_logo_ref, rect_Logo.X, rect_Logo.Y)
+            End If
 
             'Draw the locus footprint into the rect_locus space
             'in a sloppy manner with blank space to the left
