@@ -39,6 +39,9 @@ Partial Public Class Form1
 
         gra.SmoothingMode = SmoothingMode.AntiAlias
         gra.InterpolationMode = InterpolationMode.HighQualityBicubic
+        ' On a printer page libgdiplus places text in points but shapes in hundredths of an inch; in
+        ' points scaled by 0.72 both are in hundredths of an inch. The preview draws on a bitmap.
+        If Not MyPrintDocument2.PrintController.IsPreview Then gra.PageUnit = GraphicsUnit.Point : gra.ScaleTransform(0.72, 0.72)
 
         'The border
         gra.DrawRectangle(mypenDimGray, e.MarginBounds)
@@ -216,7 +219,8 @@ Partial Public Class Form1
         ' The centring is likewise estimated from character count rather than measured.
         gra.DrawString(sPrepText, fontLegendPrint, Brushes.Black, e.MarginBounds.Left + (e.MarginBounds.Width / 2) - (sPrepText.Length / 2) - 20, e.MarginBounds.Bottom - 20)
 
-        gra.Dispose()
+        ' e.Graphics belongs to the print controller, which disposes it after the page (Mono's printing
+        ' loses the page when it is disposed here).
 
         ' Each record is always a single page.
         e.HasMorePages = False
@@ -245,6 +249,10 @@ Partial Public Class Form1
 
         PrintPREVIEWPage.Document = MyPrintDocument2      'associate this (me control object) with printing object.
         PrintPREVIEWPage.Text = "Print Preview"
+        ' Mono's preview leaves its own controller on the document and its Print button unwired, so the
+        ' document is sent to the printer again here, and the Print button (first) prints the record.
+        MyPrintDocument2.PrintController = New StandardPrintController
+        AddHandler CType(PrintPREVIEWPage.Controls(0), ToolBar).ButtonClick, Sub(s As Object, a As ToolBarButtonClickEventArgs) If a.Button Is CType(s, ToolBar).Buttons(0) Then MyPrintDocument2.PrintController = New StandardPrintController : MyPrintDocument2.Print()
 
         PrintPREVIEWPage.Size = Me.Size
         ' A preview is shown only outside kiosk mode when printing one record. Kiosk mode and
