@@ -819,8 +819,9 @@ bType:
         FillTextTableFromRecordSet(csvstr, rs, TextFilePath, vbTab, "")
 
         Try
-            ' Process.Start on a .txt path opens it in the program associated with that extension.
-            System.Diagnostics.Process.Start(TextFilePath)
+            ' Mono's Process.Start does not hand a document to the desktop (it reports "Access denied"),
+            ' so xdg-open gets it and opens it in the program associated with its type.
+            System.Diagnostics.Process.Start("xdg-open", """" & Replace(TextFilePath, "\", "/") & """")
         Catch ex As Exception
             Me.Cursor = Nothing
             MsgBox("There was an error viewing the table")

@@ -140,7 +140,8 @@ Partial Public Class Form1
         myPath = CStr(myDocPath & Me.comboLabelType.SelectedItem)
         ' Errors from opening the document are ignored, so the wait cursor is still reset below.
         Try
-            Process.Start(myPath)
+            ' Mono's Process.Start does not hand a document to the desktop, xdg-open does.
+            Process.Start("xdg-open", """" & Replace(myPath, "\", "/") & """")
         Catch ex As Exception
 
         End Try
