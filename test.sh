@@ -3,4 +3,5 @@
 set -euo pipefail
 cd "$(dirname "$0")"
 dotnet build MunicipalGIS.slnx -nologo -v q
-MONO_IOMAP=all xvfb-run -a mono build/tests/xunit.console.exe build/tests/Tests.dll -noshadow -parallel none
+# Links go to the desktop's browser; under the tests it is one that opens nothing.
+BROWSER=true MONO_IOMAP=all xvfb-run -a mono build/tests/xunit.console.exe build/tests/Tests.dll -noshadow -parallel none

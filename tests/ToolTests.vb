@@ -87,7 +87,6 @@ Public Class ToolTests
                            f.btnHelp.PerformClick()
                            Assert.True(g_frmHelp.Visible)
                            g_frmHelp.Visible = False ' a shared window: the next tests start without it
-                           Environment.SetEnvironmentVariable("BROWSER", "true") ' the desktop's browser, here one that opens nothing
                            GetType(LinkLabel).GetMethod("OnLinkClicked", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f.LinkLabel1, {New LinkLabelLinkClickedEventArgs(f.LinkLabel1.Links(0))})
                        End Sub)
     End Sub
