@@ -14,11 +14,18 @@ Public Module Dialogs
                                    End If
                                Next
                            End Sub
+        ' An exception that an event handler lets out fails the test. Without a handler Mono prints it
+        ' and ends every message loop, and the tests after it hang.
+        Dim fault As Exception = Nothing
+        Dim onFault As Threading.ThreadExceptionEventHandler = Sub(s, e) If fault Is Nothing Then fault = e.Exception
+        AddHandler Application.ThreadException, onFault
         t.Start()
         Try
             action()
         Finally
             t.Stop()
+            RemoveHandler Application.ThreadException, onFault
         End Try
+        If fault IsNot Nothing Then Throw New Exception("An event handler failed: " & fault.ToString(), fault)
     End Sub
 End Module
