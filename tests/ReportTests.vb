@@ -213,7 +213,9 @@ Public Class ReportTests
     End Function
 
     Private Shared Function PdfCount() As Integer
-        Dim folder = Path.Combine(Environment.GetEnvironmentVariable("HOME"), "PDF")
+        ' cups-pdf writes into PDF in the home that /etc/passwd gives the job's user, whatever $HOME says.
+        Dim home = File.ReadAllLines("/etc/passwd").Select(Function(l) l.Split(":"c)).First(Function(p) p(0) = Environment.UserName)(5)
+        Dim folder = Path.Combine(home, "PDF")
         Return If(Directory.Exists(folder), Directory.GetFiles(folder, "*.pdf").Length, 0)
     End Function
 
