@@ -38,19 +38,12 @@ Public Class MapConfigTests
 
     ''' <summary>Runs action, typing text into the input boxes it opens and pressing OK.</summary>
     Private Shared Sub TypeIntoInputBoxes(text As String, action As Action)
-        Dim t As New Timer With {.Interval = 100}
-        AddHandler t.Tick, Sub()
-                               For Each box In Application.OpenForms.Cast(Of Form)().Where(Function(b) b.GetType() Is GetType(Form) AndAlso b.AcceptButton IsNot Nothing).ToList()
-                                   box.Controls.OfType(Of TextBox)().Single().Text = text
-                                   box.AcceptButton.PerformClick()
-                               Next
-                           End Sub
-        t.Start()
-        Try
-            action()
-        Finally
-            t.Stop()
-        End Try
+        Dialogs.WhileTicking(100, Sub(t)
+                                      For Each box In Application.OpenForms.Cast(Of Form)().Where(Function(b) b.GetType() Is GetType(Form) AndAlso b.AcceptButton IsNot Nothing).ToList()
+                                          box.Controls.OfType(Of TextBox)().Single().Text = text
+                                          box.AcceptButton.PerformClick()
+                                      Next
+                                  End Sub, action)
     End Sub
 
     ''' <summary>Runs action, choosing colour and OK in the colour dialog it opens.</summary>
@@ -67,24 +60,17 @@ Public Class MapConfigTests
 
     ''' <summary>Runs action; when its dialog shows, fill runs and the dialog's okButton (a private field) is pressed.</summary>
     Private Shared Sub Answer(dialog As CommonDialog, okButton As String, fill As Action, action As Action)
-        Dim t As New Timer With {.Interval = 100}
-        AddHandler t.Tick, Sub()
-                               Dim box As Form = GetType(CommonDialog).GetField("form", Flags).GetValue(dialog)
-                               If box IsNot Nothing AndAlso box.Visible Then
-                                   fill()
-                                   Dim type = dialog.GetType()
-                                   Do While type.GetField(okButton, Flags) Is Nothing
-                                       type = type.BaseType
-                                   Loop
-                                   CType(type.GetField(okButton, Flags).GetValue(dialog), Button).PerformClick()
-                               End If
-                           End Sub
-        t.Start()
-        Try
-            action()
-        Finally
-            t.Stop()
-        End Try
+        Dialogs.WhileTicking(100, Sub(t)
+                                      Dim box As Form = GetType(CommonDialog).GetField("form", Flags).GetValue(dialog)
+                                      If box IsNot Nothing AndAlso box.Visible Then
+                                          fill()
+                                          Dim type = dialog.GetType()
+                                          Do While type.GetField(okButton, Flags) Is Nothing
+                                              type = type.BaseType
+                                          Loop
+                                          CType(type.GetField(okButton, Flags).GetValue(dialog), Button).PerformClick()
+                                      End If
+                                  End Sub, action)
     End Sub
 
     <Fact>

@@ -155,18 +155,11 @@ Public Class ReportTests
     ''' <summary>Runs action while a UI timer offers each shown form to answer; answer returns True
     ''' once it has dealt with the form.</summary>
     Private Shared Sub Answering(answer As Func(Of Form, Boolean), action As Action)
-        Dim t As New Timer With {.Interval = 300}
-        AddHandler t.Tick, Sub()
-                               For Each o As Form In Application.OpenForms.Cast(Of Form)().ToList()
-                                   If o.Visible AndAlso answer(o) Then Exit For
-                               Next
-                           End Sub
-        t.Start()
-        Try
-            action()
-        Finally
-            t.Stop()
-        End Try
+        Dialogs.WhileTicking(300, Sub(t)
+                                      For Each o As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                                          If o.Visible AndAlso answer(o) Then Exit For
+                                      Next
+                                  End Sub, action)
     End Sub
 
     Private Shared Function Answer(box As GarvoTo.frmInputBox, text As String) As Boolean

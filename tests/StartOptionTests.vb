@@ -48,24 +48,17 @@ Public Class StartOptionTests
 
     ''' <summary>Runs act while a UI timer types text into the next input box and presses its OK.</summary>
     Private Sub AnswerInputBox(text As String, act As Action)
-        Dim t As New Timer With {.Interval = 100}
-        AddHandler t.Tick, Sub()
-                               For Each f In Application.OpenForms.Cast(Of Form)().Where(Function(x) Not TypeOf x Is GarvoTo.Form1).ToList()
-                                   Dim box = f.Controls.OfType(Of TextBox)().FirstOrDefault()
-                                   Dim ok = f.Controls.OfType(Of Button)().FirstOrDefault(Function(b) b.Text = "OK")
-                                   If box IsNot Nothing AndAlso ok IsNot Nothing Then
-                                       t.Stop()
-                                       box.Text = text
-                                       ok.PerformClick()
-                                   End If
-                               Next
-                           End Sub
-        t.Start()
-        Try
-            act()
-        Finally
-            t.Stop()
-        End Try
+        Dialogs.WhileTicking(100, Sub(t)
+                                      For Each f In Application.OpenForms.Cast(Of Form)().Where(Function(x) Not TypeOf x Is GarvoTo.Form1).ToList()
+                                          Dim box = f.Controls.OfType(Of TextBox)().FirstOrDefault()
+                                          Dim ok = f.Controls.OfType(Of Button)().FirstOrDefault(Function(b) b.Text = "OK")
+                                          If box IsNot Nothing AndAlso ok IsNot Nothing Then
+                                              t.Stop()
+                                              box.Text = text
+                                              ok.PerformClick()
+                                          End If
+                                      Next
+                                  End Sub, act)
     End Sub
 
     <Fact>

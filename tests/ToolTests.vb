@@ -15,22 +15,15 @@ Public Class ToolTests
     ''' <summary>Runs action while a UI timer hands each new window (a modal dialog) to answer.</summary>
     Private Shared Sub Answering(answer As Action(Of Form), action As Action)
         Dim before = Application.OpenForms.Cast(Of Form)().ToList()
-        Dim t As New Timer With {.Interval = 100}
-        AddHandler t.Tick, Sub()
-                               For Each d In Application.OpenForms.Cast(Of Form)().ToList()
-                                   If Not before.Contains(d) AndAlso d.Visible AndAlso Not d.GetType().Name.Contains("MessageBox") Then
-                                       t.Stop()
-                                       answer(d)
-                                       Exit For
-                                   End If
-                               Next
-                           End Sub
-        t.Start()
-        Try
-            action()
-        Finally
-            t.Stop()
-        End Try
+        Dialogs.WhileTicking(100, Sub(t)
+                                      For Each d In Application.OpenForms.Cast(Of Form)().ToList()
+                                          If Not before.Contains(d) AndAlso d.Visible AndAlso Not d.GetType().Name.Contains("MessageBox") Then
+                                              t.Stop()
+                                              answer(d)
+                                              Exit For
+                                          End If
+                                      Next
+                                  End Sub, action)
     End Sub
 
     ''' <summary>Answers an InputBox or a file dialog with text, pressing its OK/Save button.</summary>
