@@ -227,6 +227,16 @@ Partial Public Class Form1
 
     End Sub
 
+    ''' <summary>
+    ''' The record preview's Print button (the first on its tool bar) prints the record.
+    ''' </summary>
+    Private Sub PrintPREVIEWPage_ButtonClick(ByVal sender As Object, ByVal e As ToolBarButtonClickEventArgs)
+        If e.Button Is CType(sender, ToolBar).Buttons(0) Then
+            MyPrintDocument2.PrintController = New StandardPrintController
+            MyPrintDocument2.Print()
+        End If
+    End Sub
+
     Private Sub btnPrintRecord_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPrintRecord.Click
         Me.Cursor = Cursors.WaitCursor
         ' The form stays disabled while the preview or print runs, so the selection cannot change
@@ -252,7 +262,7 @@ Partial Public Class Form1
         ' Mono's preview leaves its own controller on the document and its Print button unwired, so the
         ' document is sent to the printer again here, and the Print button (first) prints the record.
         MyPrintDocument2.PrintController = New StandardPrintController
-        AddHandler CType(PrintPREVIEWPage.Controls(0), ToolBar).ButtonClick, Sub(s As Object, a As ToolBarButtonClickEventArgs) If a.Button Is CType(s, ToolBar).Buttons(0) Then MyPrintDocument2.PrintController = New StandardPrintController : MyPrintDocument2.Print()
+        AddHandler CType(PrintPREVIEWPage.Controls(0), ToolBar).ButtonClick, AddressOf PrintPREVIEWPage_ButtonClick
 
         PrintPREVIEWPage.Size = Me.Size
         ' A preview is shown only outside kiosk mode when printing one record. Kiosk mode and
