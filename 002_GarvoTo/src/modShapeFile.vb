@@ -8,16 +8,11 @@ Imports System.IO
 ''' </summary>
 Module modShapeFile
 
-    Private m_strCachedShp As String
-    Private m_dtCachedShp As Date
-    Private m_CachedRecords As ArrayList
-
     ''' <summary>
     ''' All record contents of the .shp (shape type and geometry, without the 8-byte record header),
-    ''' in record order. The last file read is kept until it changes on disk.
+    ''' in record order.
     ''' </summary>
     Public Function ReadShapeRecords(ByVal shpPath As String) As ArrayList
-        If shpPath = m_strCachedShp AndAlso File.GetLastWriteTime(shpPath) = m_dtCachedShp Then Return m_CachedRecords
         Dim br As New BinaryReader(File.OpenRead(shpPath))
         Dim colRecords As New ArrayList
         br.BaseStream.Seek(100, SeekOrigin.Begin)
@@ -28,9 +23,6 @@ Module modShapeFile
             colRecords.Add(br.ReadBytes(BigEndian(br.ReadInt32()) * 2))
         Loop
         br.Close()
-        m_strCachedShp = shpPath
-        m_dtCachedShp = File.GetLastWriteTime(shpPath)
-        m_CachedRecords = colRecords
         Return colRecords
     End Function
 
