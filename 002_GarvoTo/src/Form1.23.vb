@@ -352,8 +352,6 @@ Partial Public Class Form1
         g_SELECTION_LINES = Nothing
         g_SELECTION_POLYS = Nothing
 
-        DrawOverlays()
-
         'set selection in list to last one
         lstSelParcelIDs.SelectedIndex = lstSelParcelIDs.Items.Count - 1
 
