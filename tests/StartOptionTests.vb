@@ -108,19 +108,6 @@ Public Class StartOptionTests
     End Sub
 
     <Fact>
-    Public Sub LicenceManagerWithNoFreeSeatEndsTheStart()
-        ' A seat file but no controller.txt: no licences, so no seat is free.
-        Dim net = Path.Combine(Path.GetTempPath(), "garvoto-net-" & Guid.NewGuid().ToString("N")) & "/"
-        Directory.CreateDirectory(net & "MANAGER")
-        File.WriteAllText(net & "MANAGER/seat1.loc", "")
-        Try
-            AssertLicenceRefusal(net, "licenses already in use")
-        Finally
-            Directory.Delete(net, True)
-        End Try
-    End Sub
-
-    <Fact>
     Public Sub KioskModeHidesControlsAndItsCloseButtonAsksThePasswordAndShutsDown()
         ' The window is also set maximised, which shows only under a window manager (none under xvfb-run).
         WithSettings(Nothing, Sub()

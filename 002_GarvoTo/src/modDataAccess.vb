@@ -2448,10 +2448,7 @@ ErrHandler:
 
         If CDbl(g_isLicenseManaged) > 0 Then
             g_LicenseDirectory = g_NetworkPath & "MANAGER\"
-            If Directory.Exists(g_LicenseDirectory) And Not File.Exists(g_LicenseDirectory & strLicenseFile) Then
-                ' No controller file: no licences, so NetworkLicenseCheck finds no free seat.
-                g_LicenseNumber = 0
-            ElseIf Directory.Exists(g_LicenseDirectory) Then
+            If Directory.Exists(g_LicenseDirectory) Then
 
                 fs = File.OpenRead(g_LicenseDirectory & strLicenseFile)
                 sr = New StreamReader(fs)
