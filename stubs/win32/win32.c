@@ -4,8 +4,8 @@
  * Each answers as Windows would for this program on this machine:
  * - the combo boxes have no EDIT child window under Mono, so FindWindowEx finds none;
  * - GetAsyncKeyState reads the real keyboard from the X display;
- * - kiosk mode hides the task bar: there is none here, so nothing is hidden;
- * - the shutdown on close is granted but does not shut this machine down. */
+ * - kiosk mode hides the task bar: there is none here, so none is found or moved;
+ * - the shutdown on close is not done: the privilege is not granted and nothing is shut down. */
 #include <errno.h>
 #include <stdint.h>
 #include <string.h>
@@ -63,17 +63,16 @@ int32_t SendMessageA(intptr_t hwnd, int32_t msg, int32_t wparam, int32_t lparam)
 }
 
 /* Kiosk mode looks for the task bar ("Shell_traywnd") to hide it. The desktop here has no
- * Windows task bar; a handle is given so the caller goes on, and SetWindowPos below leaves
- * the screen as it is. */
+ * Windows task bar: no window is found, and none is moved. */
 int64_t FindWindowA(const char *cls, const char *title)
 {
-    return 1;
+    return 0;
 }
 
 int64_t SetWindowPos(int64_t hwnd, int64_t after, int64_t x, int64_t y, int64_t cx, int64_t cy,
                      int64_t flags)
 {
-    return 1;
+    return 0;
 }
 
 /* The pseudo-handle Windows gives for the current process. */
@@ -99,23 +98,18 @@ int32_t LookupPrivilegeValueA(const char *system, const char *name, LUID *luid)
     return 1;
 }
 
-/* Grants the privilege. The last error (errno, which Mono reads as the Win32 error) is
- * ERROR_SUCCESS, as Windows leaves it when every privilege was assigned. */
+/* This process may not shut the machine down: the privilege is not granted. The last error
+ * (errno, which Mono reads as the Win32 error) is ERROR_PRIVILEGE_NOT_HELD. */
 int32_t AdjustTokenPrivileges(int32_t token, int32_t disable_all, TOKEN_PRIVILEGES *state,
                               int32_t length, TOKEN_PRIVILEGES *previous, int32_t *return_length)
 {
-    if (previous && length >= (int32_t)sizeof(TOKEN_PRIVILEGES)) {
-        *previous = *state;
-        previous->attributes = 0; /* was disabled */
-    }
-    if (return_length)
-        *return_length = sizeof(TOKEN_PRIVILEGES);
-    errno = 0;
-    return 1;
+    errno = 1314;
+    return 0;
 }
 
-/* Windows would shut down; here the request is accepted and nothing is shut down. */
+/* No shutdown is done. */
 int32_t ExitWindowsEx(int32_t options, int32_t reserved)
 {
-    return 1;
+    errno = 1314; /* ERROR_PRIVILEGE_NOT_HELD */
+    return 0;
 }
