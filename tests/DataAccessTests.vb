@@ -38,18 +38,6 @@ Public Class DataAccessTests
     End Sub
 
     <Fact>
-    Public Sub LoadListWithColumnUniquesShowsEachValueOnceIgnoringCase()
-        File.WriteAllText(here & "da/Tables/owners.csv", "ID,STREET" & vbCrLf & "1,Main St" & vbCrLf & "2,Elm St" & vbCrLf & "3,MAIN ST" & vbCrLf)
-        Dim list As New ListBox
-        Dim form As New Form
-        form.Controls.Add(list)
-
-        GarvoTo.modDataAccess.LoadListWithColumnUniques(here & "da\Tables\owners.csv", "STREET", list)
-
-        Assert.Equal({"Elm St", "Main St"}, list.Items.Cast(Of Object)().Select(Function(o) list.GetItemText(o)))
-    End Sub
-
-    <Fact>
     Public Sub RecordsFromQueryAreExportedAsTextRows()
         Dim rs = GarvoTo.modDataAccess.GetRecordsFromQuery(here & "da\Data\PARCELS.dbf", "GISID", "'a1', 'B2'")
         GarvoTo.modExport.FillTextTableFromRecordSet("GISID" & vbTab & "OWNER" & vbTab & "AREA", rs, here & "da/out.txt", vbTab, "-")

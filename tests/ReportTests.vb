@@ -184,7 +184,7 @@ Public Class ReportTests
 
     ''' <summary>Runs action with a recording xdg-open first on PATH (the desktop's part) and
     ''' returns the path it was handed.</summary>
-    Private Shared Function HandedToDesktop(action As Action) As String
+    Friend Shared Function HandedToDesktop(action As Action) As String
         Dim folder = Path.Combine(Path.GetTempPath(), "reports-desktop-" & Process.GetCurrentProcess().Id)
         Directory.CreateDirectory(folder)
         Dim log = Path.Combine(folder, "opened")

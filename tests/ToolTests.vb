@@ -80,7 +80,7 @@ Public Class ToolTests
                            f.btnHelp.PerformClick()
                            Assert.True(g_frmHelp.Visible)
                            g_frmHelp.Visible = False ' a shared window: the next tests start without it
-                           GetType(LinkLabel).GetMethod("OnLinkClicked", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f.LinkLabel1, {New LinkLabelLinkClickedEventArgs(f.LinkLabel1.Links(0))})
+                           Assert.Equal("http://www.gis-vendor.example", ReportTests.HandedToDesktop(Sub() GetType(LinkLabel).GetMethod("OnLinkClicked", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f.LinkLabel1, {New LinkLabelLinkClickedEventArgs(f.LinkLabel1.Links(0))})))
                        End Sub)
     End Sub
 
