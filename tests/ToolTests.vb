@@ -189,10 +189,15 @@ Public Class ToolTests
                            Dim dv = CType(Open(f, "Data Viewer", "frmAttributes"), frmAttributes)
                            dv.ListBox1.SelectedItem = "streets"
                            Assert.Equal("2 total features", dv.lblCount.Text)
+                           Dim full = GIS.IG88_Extent
+                           dv.DG_ATTRIBUTES.CurrentRowIndex = 1 ' ELM ST, a line running north-south through the middle of its box
+                           dv.btnZoomOut.PerformClick()
+                           Assert.NotEqual(full, GIS.IG88_Extent)
+                           Assert.Contains(Color.Cyan.ToArgb(), Enumerable.Range(-2, 5).Select(Function(d) Pixel(f, f.PB1.Width \ 2 + d, f.PB1.Height \ 2).ToArgb()))
                            dv.ListBox1.SelectedItem = "parcels"
                            Dim tbl = CType(dv.DG_ATTRIBUTES.DataSource, DataTable)
                            Assert.Contains("MAIL_ADDR", tbl.Columns.Cast(Of DataColumn)().Select(Function(c) c.ColumnName))
-                           Dim full = GIS.IG88_Extent
+                           full = GIS.IG88_Extent
                            dv.DG_ATTRIBUTES.CurrentRowIndex = 2
                            dv.btnZoomOut.PerformClick()
                            Assert.NotEqual(full, GIS.IG88_Extent)

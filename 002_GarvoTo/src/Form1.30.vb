@@ -250,8 +250,9 @@ Partial Public Class Form1
     End Sub
 
     ''' <summary>
-    ''' Appends a feature to g_SELECTION_IDs and, at the same index, to g_SELECTION_POLYS or
-    ''' g_SELECTION_POINTS. An empty slot 0 (ID below 1) is filled first; a repeated ID is skipped.
+    ''' Appends a feature to g_SELECTION_IDs and, at the same index, to g_SELECTION_POLYS,
+    ''' g_SELECTION_LINES or g_SELECTION_POINTS. An empty slot 0 (ID below 1) is filled first; a
+    ''' repeated ID is skipped.
     ''' </summary>
     Private Sub AddHighlight(ByVal gisId As Integer, ByVal shape As Object)
         Dim n As Integer
@@ -266,7 +267,13 @@ Partial Public Class Form1
         ReDim Preserve g_SELECTION_POINTS(n)
         ReDim Preserve g_SELECTION_LINES(n)
         g_SELECTION_IDs(n) = gisId
-        If TypeOf shape Is CPolygon Then g_SELECTION_POLYS(n) = shape Else g_SELECTION_POINTS(n) = shape
+        If TypeOf shape Is CPolygon Then
+            g_SELECTION_POLYS(n) = shape
+        ElseIf TypeOf shape Is CPolyLine Then
+            g_SELECTION_LINES(n) = shape
+        Else
+            g_SELECTION_POINTS(n) = shape
+        End If
         g_CurrentSelectionType = GetShapeSelectionType(shape)
     End Sub
 
@@ -307,6 +314,7 @@ Partial Public Class Form1
         Dim xMin, yMin, xMax, yMax As Double
         xMin = Double.MaxValue : yMin = Double.MaxValue : xMax = Double.MinValue : yMax = Double.MinValue
         Dim id As Integer
+        Dim part As CPart
         For Each id In ids
             Dim shape As Object = GetShape(LayerDataPath(layerName) & ".shp", id)
             If TypeOf shape Is CPoint Then
@@ -315,6 +323,11 @@ Partial Public Class Form1
             ElseIf TypeOf shape Is CPolygon Then
                 xMin = Math.Min(xMin, shape.Item(1).Left) : xMax = Math.Max(xMax, shape.Item(1).Right)
                 yMin = Math.Min(yMin, shape.Item(1).Bottom) : yMax = Math.Max(yMax, shape.Item(1).Top)
+            ElseIf TypeOf shape Is CPolyLine Then
+                For Each part In shape
+                    xMin = Math.Min(xMin, part.Left) : xMax = Math.Max(xMax, part.Right)
+                    yMin = Math.Min(yMin, part.Bottom) : yMax = Math.Max(yMax, part.Top)
+                Next
             End If
         Next
         If xMax < xMin Then Return "-1"
@@ -370,6 +383,12 @@ Partial Public Class Form1
                 SetPolyPoints(shape)
                 ConvertWorldPointsToForm(g_arrayPolyPoints)
                 G.DrawPolygon(pen, g_arrayPolyPoints)
+            ElseIf TypeOf shape Is CPolyLine Then
+                SetLinePoints(shape)
+                ConvertWorldLinePointsToForm(g_arrayLinePoints)
+                ' SetLinePoints leaves a spare point at the end.
+                ReDim Preserve g_arrayLinePoints(g_arrayLinePoints.Length - 2)
+                G.DrawLines(pen, g_arrayLinePoints)
             ElseIf TypeOf shape Is CPoint Then
                 ConvertWorldPOINTToForm(New Point(shape.X, shape.Y))
                 G.DrawEllipse(pen, g_arrayPolyPoints(0).X - 4, g_arrayPolyPoints(0).Y - 4, 8, 8)

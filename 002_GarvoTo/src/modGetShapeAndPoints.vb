@@ -4,12 +4,13 @@ Option Explicit On
 Imports ms1138
 ''' <summary>
 ''' Turns shapefile records into ms1138 geometry in map coordinates: a CPoint for a point feature, a
-''' CPolygon (one CPart per ring, closing vertex kept) for a polygon feature.
+''' CPolyLine (one CPart per part) for a line feature, a CPolygon (one CPart per ring, closing vertex
+''' kept) for a polygon feature.
 ''' </summary>
 Module modGetShapeAndPoints
 
     ''' <summary>
-    ''' The shape of feature gisId: CPoint, CPolygon, or Nothing for a null, missing or other shape.
+    ''' The shape of feature gisId: CPoint, CPolyLine, CPolygon, or Nothing for a null, missing or other shape.
     ''' </summary>
     Public Function GetShape(ByVal shpPath As String, ByVal gisId As Integer) As Object
         Dim bytRecord() As Byte = ReadShapeRecord(shpPath, gisId)
@@ -17,11 +18,12 @@ Module modGetShapeAndPoints
         Select Case BitConverter.ToInt32(bytRecord, 0) Mod 10
             Case 1
                 Return GetPoint(bytRecord, 4)
-            Case 5
+            Case 3, 5
                 ' Box (32 bytes), part count, point count, part starts, then X,Y pairs.
                 Dim intParts As Integer = BitConverter.ToInt32(bytRecord, 36)
                 Dim intPoints As Integer = BitConverter.ToInt32(bytRecord, 40)
-                Dim poly As New CPolygon
+                Dim poly As Object = New CPolygon
+                If BitConverter.ToInt32(bytRecord, 0) Mod 10 = 3 Then poly = New CPolyLine
                 Dim p, k, intLast As Integer
                 For p = 0 To intParts - 1
                     Dim part As New CPart
@@ -37,10 +39,11 @@ Module modGetShapeAndPoints
     End Function
 
     ''' <summary>
-    ''' The selection type of a shape: 1 point, 3 polygon, 0 none (g_CurrentSelectionType).
+    ''' The selection type of a shape: 1 point, 2 line, 3 polygon, 0 none (g_CurrentSelectionType).
     ''' </summary>
     Public Function GetShapeSelectionType(ByVal shape As Object) As Integer
         If TypeOf shape Is CPoint Then Return 1
+        If TypeOf shape Is CPolyLine Then Return 2
         If TypeOf shape Is CPolygon Then Return 3
         Return 0
     End Function

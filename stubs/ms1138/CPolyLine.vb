@@ -5,6 +5,10 @@ Public Class CPolyLine
 
     Private ReadOnly m_parts As New List(Of CPart)
 
+    Public Sub Add(ByVal part As CPart)
+        m_parts.Add(part)
+    End Sub
+
     ''' <summary>True while the line holds no point.</summary>
     Public ReadOnly Property IsNull() As Boolean Implements IShape.IsNull
         Get
