@@ -16,6 +16,11 @@ Public Class SelectionTests
                            End Try
                            Assert.Equal({1, 7}, GarvoTo.modPublic.g_SELECTION_IDs)
                            Assert.Contains("OWNER: FISHER LINDA", GarvoTo.modPublic.g_frmInfo.TextBox1.Text)
+                           ClickAt(f, 200950, 900700) ' empty ground, right of parcel 8 and below parcel 9
+                           Assert.Equal("Highlighted: 0", f.txtHL.Text.Trim())
+                           ' the row through parcel 7 shows the map without the outlines
+                           Dim row = ToPB1(f, 0, 900810).Y, shown = CType(f.PB1.Image, Drawing.Bitmap), mapOnly = CType(Field(f, "m_imgMapOnly"), Drawing.Bitmap)
+                           Assert.True(Enumerable.Range(0, f.PB1.Width).All(Function(x) shown.GetPixel(x, row) = mapOnly.GetPixel(x, row)))
                        End Sub)
     End Sub
 
@@ -149,10 +154,20 @@ Public Class SelectionTests
     ' A left click of the current map tool on parcel gisId's box centre, as PB1 reports it.
     Private Sub ClickParcel(f As GarvoTo.Form1, gisId As Integer)
         Dim part = CType(GarvoTo.modGetShapeAndPoints.GetShape(f.LayerDataPath(GarvoTo.modPublic.m_ParcelLayerName) & ".shp", gisId), ms1138.CPolygon).Item(1)
-        Dim x = ((part.Left + part.Right) / 2 - GarvoTo.modPublic.m_EXT_xMin) / GarvoTo.modPublic.m_EXT_width * f.PB1.Width
-        Dim y = (GarvoTo.modPublic.m_EXT_yMax - (part.Top + part.Bottom) / 2) / GarvoTo.modPublic.m_EXT_height * f.PB1.Height
-        GetType(GarvoTo.Form1).GetMethod("PB1_MouseUp", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {f.PB1, New MouseEventArgs(MouseButtons.Left, 1, CInt(x), CInt(y), 0)})
+        ClickAt(f, (part.Left + part.Right) / 2, (part.Top + part.Bottom) / 2)
     End Sub
+
+    ' A left click of the current map tool on map point (x, y).
+    Private Sub ClickAt(f As GarvoTo.Form1, x As Double, y As Double)
+        Dim p = ToPB1(f, x, y)
+        GetType(GarvoTo.Form1).GetMethod("PB1_MouseUp", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {f.PB1, New MouseEventArgs(MouseButtons.Left, 1, p.X, p.Y, 0)})
+    End Sub
+
+    ' The PB1 pixel of map point (x, y).
+    Private Function ToPB1(f As GarvoTo.Form1, x As Double, y As Double) As Drawing.Point
+        Return New Drawing.Point(CInt((x - GarvoTo.modPublic.m_EXT_xMin) / GarvoTo.modPublic.m_EXT_width * f.PB1.Width),
+                                 CInt((GarvoTo.modPublic.m_EXT_yMax - y) / GarvoTo.modPublic.m_EXT_height * f.PB1.Height))
+    End Function
 
     ' The map extent holds parcel gisId's box and is no wider than a few parcels.
     Private Sub AssertShows(f As GarvoTo.Form1, gisId As Integer)

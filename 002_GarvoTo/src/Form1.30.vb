@@ -138,6 +138,7 @@ Partial Public Class Form1
             If colIDs.Count = 0 Then
                 TextBox1.Text = "No feature found"
                 Timer4.Enabled = True
+                DrawOverlays()
                 Exit Sub
             End If
             m_isIdentifying = True
