@@ -262,18 +262,13 @@ Public Class ToolTests
                            Assert.Equal("parcels", File.ReadAllLines(dir & "/config")(2))
                            Assert.True(tool.GroupBox1.Enabled)
                            tool.btnLabels.PerformClick()
-                           ' What buffering parcel 01-002 and selecting around it leaves (the buffer is the main window's job).
-                           g_HaveBuffer = True
-                           g_BUFFERED_IDs = {2}
-                           g_SELECTION_IDs = {1, 2, 3}
-                           Try
-                               tool.btnLabels.PerformClick()
-                           Finally
-                               g_HaveBuffer = False
-                               g_BUFFERED_IDs = Nothing
-                               g_SELECTION_IDs = Nothing
-                               tool.Close()
-                           End Try
+                           ' Buffer parcel 01-002 with Select ticked (the default): the parcels found go on to the selection list.
+                           f.lstZoom2.SelectedIndex = f.lstZoom2.FindStringExact("01-002")
+                           f.cboBufferDist.Text = "20"
+                           Assert.True(f.chkBuffSel.Checked)
+                           f.btnBufferAndSelect.PerformClick()
+                           tool.btnLabels.PerformClick()
+                           tool.Close()
                        End Sub)
         Assert.Contains(Dialogs.Answered, Function(m) m.Contains("Please buffer and select"))
         Assert.DoesNotContain("Error loading lists.", Dialogs.Answered)

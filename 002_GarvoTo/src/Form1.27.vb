@@ -302,6 +302,8 @@ Partial Public Class Form1
             arrResult = Nothing
             arrID = Nothing
         Next
+        ' The Abutters Tool reads the parcels found, which Select moves on to the selection list.
+        g_BUFFER_IDs = g_SELECTION_IDs
         If chkBuffSel.Checked = True Then
             btnAddToSelection_Click(Me, e)
         Else

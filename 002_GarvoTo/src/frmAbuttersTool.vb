@@ -86,7 +86,7 @@ Public Class frmAbuttersTool
 
     ''' <summary>
     ''' Writes one tab-delimited line per owner address. The parcels are those of the last buffer
-    ''' search (g_SELECTION_IDs, 1-based record numbers of the layer table) without the buffered
+    ''' search (g_BUFFER_IDs, 1-based record numbers of the layer table) without the buffered
     ''' parcels themselves (g_BUFFERED_IDs). An address shared by several parcels is written once.
     ''' </summary>
     Private Sub btnLabels_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnLabels.Click
@@ -102,7 +102,7 @@ Public Class frmAbuttersTool
         Dim sw As StreamWriter
         Dim intRow, i As Integer
 
-        If Not g_HaveBuffer Or g_SELECTION_IDs Is Nothing Then
+        If Not g_HaveBuffer Or g_BUFFER_IDs Is Nothing Then
             MsgBox("Please buffer and select the parcels around the selection first.")
             Exit Sub
         End If
@@ -118,7 +118,7 @@ Public Class frmAbuttersTool
         rs.Open("SELECT * FROM abutters.dbf", cnADO, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
         Do While Not rs.EOF
             intRow = intRow + 1
-            If Array.IndexOf(g_SELECTION_IDs, intRow) > -1 And (g_BUFFERED_IDs Is Nothing OrElse Array.IndexOf(g_BUFFERED_IDs, intRow) < 0) Then
+            If Array.IndexOf(g_BUFFER_IDs, intRow) > -1 And (g_BUFFERED_IDs Is Nothing OrElse Array.IndexOf(g_BUFFERED_IDs, intRow) < 0) Then
                 strLine = FieldValue(rs, strGis, strLayer, strFields(0))
                 For i = 1 To 7
                     strLine = strLine & vbTab & FieldValue(rs, strGis, strLayer, strFields(i))
