@@ -261,7 +261,17 @@ Public Class MapConfigTests
                       Assert.Equal("GISID", ed.comboLyrJoin.SelectedItem)
                       Assert.Equal("PARCELID", ed.comboTableJoinField.SelectedItem)
                       Assert.Equal("ST_NAME", ed.comboLyrHyp.SelectedItem)
-                  End Sub)
+                      ed.comboLayers.SelectedItem = "parcels"
+                      ed.comboLyrHyp.SelectedItem = "OWNER"
+                      Handle(ed, "btnLayerSave_Click")
+                      HyperlinkOpensTheOwner(f)
+                  End Sub, AddressOf HyperlinkOpensTheOwner)
+    End Sub
+
+    Private Shared Sub HyperlinkOpensTheOwner(f As GarvoTo.Form1)
+        f.btnToolHyper.PerformClick()
+        SelectionTests.ClickParcel(f, 3)
+        Assert.Equal("OWNER: CARTER ROBERT", SelectionTests.Field(f, "m_strHyperText2"))
     End Sub
 
     <Fact>

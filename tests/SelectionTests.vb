@@ -152,19 +152,19 @@ Public Class SelectionTests
     End Sub
 
     ' A left click of the current map tool on parcel gisId's box centre, as PB1 reports it.
-    Private Sub ClickParcel(f As GarvoTo.Form1, gisId As Integer)
+    Friend Shared Sub ClickParcel(f As GarvoTo.Form1, gisId As Integer)
         Dim part = CType(GarvoTo.modGetShapeAndPoints.GetShape(f.LayerDataPath(GarvoTo.modPublic.m_ParcelLayerName) & ".shp", gisId), ms1138.CPolygon).Item(1)
         ClickAt(f, (part.Left + part.Right) / 2, (part.Top + part.Bottom) / 2)
     End Sub
 
     ' A left click of the current map tool on map point (x, y).
-    Private Sub ClickAt(f As GarvoTo.Form1, x As Double, y As Double)
+    Private Shared Sub ClickAt(f As GarvoTo.Form1, x As Double, y As Double)
         Dim p = ToPB1(f, x, y)
         GetType(GarvoTo.Form1).GetMethod("PB1_MouseUp", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {f.PB1, New MouseEventArgs(MouseButtons.Left, 1, p.X, p.Y, 0)})
     End Sub
 
     ' The PB1 pixel of map point (x, y).
-    Private Function ToPB1(f As GarvoTo.Form1, x As Double, y As Double) As Drawing.Point
+    Private Shared Function ToPB1(f As GarvoTo.Form1, x As Double, y As Double) As Drawing.Point
         Return New Drawing.Point(CInt((x - GarvoTo.modPublic.m_EXT_xMin) / GarvoTo.modPublic.m_EXT_width * f.PB1.Width),
                                  CInt((GarvoTo.modPublic.m_EXT_yMax - y) / GarvoTo.modPublic.m_EXT_height * f.PB1.Height))
     End Function
@@ -177,7 +177,7 @@ Public Class SelectionTests
         Assert.True(GarvoTo.modPublic.m_EXT_width < GarvoTo.modPublic.m_ORIG_EXT_width)
     End Sub
 
-    Private Function Field(f As GarvoTo.Form1, name As String) As Object
+    Friend Shared Function Field(f As GarvoTo.Form1, name As String) As Object
         Return GetType(GarvoTo.Form1).GetField(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)
     End Function
 

@@ -511,12 +511,14 @@ err_handle:
                 Fline = tReader.ReadLine
                 temp = DeCrypt(Fline, "skywalker")
 
-                ' Only the line after this layer's HYPFLD header is replaced; all other lines are
-                ' copied unchanged.
-                If temp = "#LAY_" & layerfield & "_HYPFLD" Then
+                ' Only the line after this layer's HYPFLD header is replaced, and the Hyperlink
+                ' tool's layer and field (#BROW_HYP_LAY/_FLD) become this layer and field; all
+                ' other lines are copied unchanged.
+                If temp = "#LAY_" & layerfield & "_HYPFLD" Or temp = "#BROW_HYP_FLD" Or temp = "#BROW_HYP_LAY" Then
                     oReader.Write(Fline)
                     oReader.WriteLine()
                     Fline = Crypt(LyrReadBack, "skywalker")
+                    If temp = "#BROW_HYP_LAY" Then Fline = Crypt("#" & layerfield, "skywalker")
                     oReader.Write(Fline)
                     oReader.WriteLine()
                     Fline = tReader.ReadLine
