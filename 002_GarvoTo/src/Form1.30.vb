@@ -115,16 +115,8 @@ Partial Public Class Form1
                 If strLink <> "" Then
                     If File.Exists(g_DocumentsPath & strLink) Then strLink = g_DocumentsPath & strLink
                     Try
-                        If Environment.OSVersion.Platform = PlatformID.Unix Then
-                            ' Mono opens no URL or document itself: the desktop's opener does. Its
-                            ' input is a pipe, so a text browser it may pick takes no terminal.
-                            Dim psi As New ProcessStartInfo("xdg-open", """" & Replace(strLink, "\", "/") & """")
-                            psi.UseShellExecute = False
-                            psi.RedirectStandardInput = True
-                            Process.Start(psi).StandardInput.Close()
-                        Else
-                            Process.Start(strLink)
-                        End If
+                        ' Mono's Process.Start does not hand a link to the desktop, xdg-open does.
+                        Process.Start("xdg-open", """" & Replace(strLink, "\", "/") & """")
                         m_strHyperText3 = "Opening..."
                     Catch ex As Exception
                         m_strHyperText3 = "Could not open the link"
