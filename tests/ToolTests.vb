@@ -189,10 +189,15 @@ Public Class ToolTests
                            Dim dv = CType(Open(f, "Data Viewer", "frmAttributes"), frmAttributes)
                            dv.ListBox1.SelectedItem = "streets"
                            Assert.Equal("2 total features", dv.lblCount.Text)
+                           Dim full = GIS.IG88_Extent
+                           dv.DG_ATTRIBUTES.CurrentRowIndex = 1 ' ELM ST, a line running north-south through the middle of its box
+                           dv.btnZoomOut.PerformClick()
+                           Assert.NotEqual(full, GIS.IG88_Extent)
+                           Assert.Contains(Color.Cyan.ToArgb(), Enumerable.Range(-2, 5).Select(Function(d) Pixel(f, f.PB1.Width \ 2 + d, f.PB1.Height \ 2).ToArgb()))
                            dv.ListBox1.SelectedItem = "parcels"
                            Dim tbl = CType(dv.DG_ATTRIBUTES.DataSource, DataTable)
                            Assert.Contains("MAIL_ADDR", tbl.Columns.Cast(Of DataColumn)().Select(Function(c) c.ColumnName))
-                           Dim full = GIS.IG88_Extent
+                           full = GIS.IG88_Extent
                            dv.DG_ATTRIBUTES.CurrentRowIndex = 2
                            dv.btnZoomOut.PerformClick()
                            Assert.NotEqual(full, GIS.IG88_Extent)
@@ -257,18 +262,13 @@ Public Class ToolTests
                            Assert.Equal("parcels", File.ReadAllLines(dir & "/config")(2))
                            Assert.True(tool.GroupBox1.Enabled)
                            tool.btnLabels.PerformClick()
-                           ' What buffering parcel 01-002 and selecting around it leaves (the buffer is the main window's job).
-                           g_HaveBuffer = True
-                           g_BUFFERED_IDs = {2}
-                           g_SELECTION_IDs = {1, 2, 3}
-                           Try
-                               tool.btnLabels.PerformClick()
-                           Finally
-                               g_HaveBuffer = False
-                               g_BUFFERED_IDs = Nothing
-                               g_SELECTION_IDs = Nothing
-                               tool.Close()
-                           End Try
+                           ' Buffer parcel 01-002 with Select ticked (the default): the parcels found go on to the selection list.
+                           f.lstZoom2.SelectedIndex = f.lstZoom2.FindStringExact("01-002")
+                           f.cboBufferDist.Text = "20"
+                           Assert.True(f.chkBuffSel.Checked)
+                           f.btnBufferAndSelect.PerformClick()
+                           tool.btnLabels.PerformClick()
+                           tool.Close()
                        End Sub)
         Assert.Contains(Dialogs.Answered, Function(m) m.Contains("Please buffer and select"))
         Assert.DoesNotContain("Error loading lists.", Dialogs.Answered)
