@@ -5,8 +5,13 @@ Public Class DataLoaderTests
         ' InstallPath at installed\.
         Dim here = Application.StartupPath & "/"
         If Directory.Exists(here & "installed") Then Directory.Delete(here & "installed", True)
-        Directory.CreateDirectory(here & "installed/Maps")
-        Directory.CreateDirectory(here & "installed/Data/Lookup")
+        ' The folders are those the builds lay out: DataLoader's Data\<folder>\ and the installed GarvoTo's.
+        For Each d In Directory.GetDirectories(here & "../DataLoader/Data")
+            Directory.CreateDirectory(here & "Data/" & Path.GetFileName(d))
+        Next
+        For Each d In Directory.GetDirectories(here & "../GarvoTo", "*", SearchOption.AllDirectories)
+            Directory.CreateDirectory(d.Replace(here & "../GarvoTo", here & "installed"))
+        Next
 
         Dialogs.Answered.Clear()
         Dialogs.AnswerMessageBoxes(Sub() Application.Run(New DataLoader.Form1()))
@@ -14,7 +19,7 @@ Public Class DataLoaderTests
         Assert.Equal(File.ReadAllBytes(here & "Data/Maps/Pleasantville.gis"), File.ReadAllBytes(here & "installed/Maps/Pleasantville.gis"))
         Assert.True(File.Exists(here & "installed/Data/parcels.dbf"))
         Assert.True(File.Exists(here & "installed/Data/Lookup/OWNER.csv"))
-        Assert.False(Directory.Exists(here & "installed/Photos"))
+        Assert.True(File.Exists(here & "installed/Photos/photo0.jpg"))
         Assert.Contains(Dialogs.Answered, Function(s) s.Contains("Installation complete"))
     End Sub
 End Class

@@ -4,10 +4,14 @@ Public Module Dialogs
 
     ''' <summary>Runs action with a UI timer that presses OK on every message box that opens.</summary>
     Public Sub AnswerMessageBoxes(action As Action)
-        ' An exception that an event handler lets out fails the test. Without a handler Mono prints it
-        ' and ends every message loop, and the tests after it hang.
+        ' An exception that an event handler lets out fails the test, and ends the message loop so that a
+        ' window it leaves open does not hang the test. Without a handler Mono prints it and ends every
+        ' message loop, and the tests after it hang.
         Dim fault As Exception = Nothing
-        Dim onFault As Threading.ThreadExceptionEventHandler = Sub(s, e) If fault Is Nothing Then fault = e.Exception
+        Dim onFault As Threading.ThreadExceptionEventHandler = Sub(s, e)
+                                                                  If fault Is Nothing Then fault = e.Exception
+                                                                  Application.ExitThread()
+                                                              End Sub
         AddHandler Application.ThreadException, onFault
         Try
             WhileTicking(100, Sub(t)
