@@ -14,10 +14,13 @@ Public Class Form1
 
     Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' All copying runs on the UI thread inside Load, so the form is shown and painted here or
-        ' it would stay blank until the end.
+        ' it would stay blank until the end. Inside Load the form already counts as visible, so it
+        ' is hidden first for Visible = True to show it; DoEvents lets it paint.
+        Me.Visible = False
         Me.Visible = True
         Me.TopMost = True
         Me.Refresh()
+        Application.DoEvents()
         Me.Cursor = Cursors.WaitCursor
 
         ProgressBar1.Value = 10
