@@ -31,7 +31,8 @@ Public Class Form1
         ' Every target folder below is built from this destination path.
         Dim sEndDir As String = "C:\Program Files\PelleTro\MunicipalGIS\"
         ' InstallPath in DataLoader.exe.config, relative to this program's folder, points it elsewhere.
-        If System.Configuration.ConfigurationManager.AppSettings("InstallPath") <> "" Then sEndDir = Application.StartupPath & "\" & System.Configuration.ConfigurationManager.AppSettings("InstallPath")
+        Dim sInstallPath As String = System.Configuration.ConfigurationManager.AppSettings("InstallPath")
+        If sInstallPath <> "" Then sEndDir = Application.StartupPath & "\" & sInstallPath
 
         ' data directories
         Dim putMapsHere As String = sEndDir & "Maps\"
