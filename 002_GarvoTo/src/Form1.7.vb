@@ -93,6 +93,7 @@ Partial Public Class Form1
         g_RasterTypes(3) = "png"
 
         m_SplashForm.Show()
+        Application.DoEvents()
         m_SplashForm.Refresh()
 
         ' Entries are strings in ascending order. Inserting or removing one shifts the item
