@@ -14,10 +14,13 @@ Public Class Form1
 
     Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' All copying runs on the UI thread inside Load, so the form is shown and painted here or
-        ' it would stay blank until the end.
+        ' it would stay blank until the end. Inside Load the form already counts as visible, so it
+        ' is hidden first for Visible = True to show it; DoEvents lets it paint.
+        Me.Visible = False
         Me.Visible = True
         Me.TopMost = True
         Me.Refresh()
+        Application.DoEvents()
         Me.Cursor = Cursors.WaitCursor
 
         ProgressBar1.Value = 10
@@ -28,7 +31,8 @@ Public Class Form1
         ' Every target folder below is built from this destination path.
         Dim sEndDir As String = "C:\Program Files\PelleTro\MunicipalGIS\"
         ' InstallPath in DataLoader.exe.config, relative to this program's folder, points it elsewhere.
-        If System.Configuration.ConfigurationManager.AppSettings("InstallPath") <> "" Then sEndDir = Application.StartupPath & "\" & System.Configuration.ConfigurationManager.AppSettings("InstallPath")
+        Dim sInstallPath As String = System.Configuration.ConfigurationManager.AppSettings("InstallPath")
+        If sInstallPath <> "" Then sEndDir = Application.StartupPath & "\" & sInstallPath
 
         ' data directories
         Dim putMapsHere As String = sEndDir & "Maps\"
