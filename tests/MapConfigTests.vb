@@ -58,6 +58,17 @@ Public Class MapConfigTests
 
     Private Const Flags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
 
+    ''' <summary>The colours (ARGB) of a picture's pixels.</summary>
+    Private Shared Function Colours(picture As Drawing.Image) As HashSet(Of Integer)
+        Dim bitmap As New Drawing.Bitmap(picture), seen As New HashSet(Of Integer)
+        For x = 0 To bitmap.Width - 1
+            For y = 0 To bitmap.Height - 1
+                seen.Add(bitmap.GetPixel(x, y).ToArgb())
+            Next
+        Next
+        Return seen
+    End Function
+
     ''' <summary>Runs action; when its dialog shows, fill runs and the dialog's okButton (a private field) is pressed.</summary>
     Private Shared Sub Answer(dialog As CommonDialog, okButton As String, fill As Action, action As Action)
         Dialogs.WhileTicking(100, Sub(t)
@@ -168,6 +179,8 @@ Public Class MapConfigTests
                       ed.comboLayers.SelectedItem = "parcels"
                       Assert.Equal("1000000", ed.txtLyrMaxScale.Text)
                       Assert.Equal("100000", ed.txtLyrLabelMaxScale.Text)
+                      Dim parcel = Drawing.Color.FromArgb(255, 250, 220).ToArgb()
+                      Assert.Contains(parcel, Colours(f.PB1.Image))
                       ed.txtLyrTransparency.Text = "50"
                       Handle(ed, "btnLyrSetTransparency_Click")
                       ed.txtLyrMaxScale.Text = "50000"
@@ -176,10 +189,11 @@ Public Class MapConfigTests
                       Handle(ed, "btnLyrSetMinScale_Click")
                       Dim before = f.PB1.Image
                       Handle(ed, "btnLayerSave_Click")
-                      Assert.Equal("COMPOSITE OPACITY 50 END", f.readGis(Gis, "#LAY_parcels_TRANSPARENCY"))
+                      Assert.Equal("TRANSPARENCY 50", f.readGis(Gis, "#LAY_parcels_TRANSPARENCY"))
                       Assert.Equal("MAXSCALE 50000", f.readGis(Gis, "#LAY_parcels_MAXSCALE"))
                       Assert.Equal("MINSCALE 10", f.readGis(Gis, "#LAY_parcels_MINSCALE"))
                       Assert.NotSame(before, f.PB1.Image)
+                      Assert.DoesNotContain(parcel, Colours(f.PB1.Image))
                       ed.comboLayers.SelectedItem = "streets"
                       ed.comboLayers.SelectedItem = "parcels"
                       Assert.Equal("50", ed.txtLyrTransparency.Text)
@@ -222,24 +236,37 @@ Public Class MapConfigTests
     End Sub
 
     <Fact>
-    Public Sub AnnotationOnlyDrawsNoSymbolsAndIsUndone()
+    Public Sub AnnotationOnlyDrawsTheLabelsWithoutSymbolsAndIsUndone()
+        Dim street = Drawing.Color.FromArgb(200, 60, 40).ToArgb()
+        ' The legend's "A" is brown text, drawn smoothed: its pixels are brown blended with what lies under it.
+        Dim marked = Function(f As GarvoTo.Form1) Colours(f.pbLegend.Image).Select(Function(c) Drawing.Color.FromArgb(c)).Any(Function(c) c.R > c.G + 40 AndAlso Math.Abs(CInt(c.G) - c.B) <= 2)
         UseEditor(Sub(f, ed)
                       ed.comboLayers.SelectedItem = "streets"
+                      Assert.Contains(street, Colours(f.PB1.Image))
+                      Assert.False(marked(f))
                       ed.chkAnnotation.Checked = True
-                      Dim before = f.PB1.Image
-                      Handle(ed, "btnLayerSave_Click")
-                      Assert.Equal("#COLOR 200 60 40", f.readGis(Gis, "#LAY_streets_COLOR"))
-                      Assert.Equal("#OUTLINECOLOR 200 60 40", f.readGis(Gis, "#LAY_streets_OUTLINECOLOR"))
                       Assert.False(ed.btnLyrColor.Enabled)
-                      Assert.NotSame(before, f.PB1.Image)
-                      ed.comboLayers.SelectedItem = "parcels"
-                      Assert.False(ed.chkAnnotation.Checked)
+                      Handle(ed, "btnLayerSave_Click")
+                      Assert.Equal("TYPE ANNOTATION", f.readGis(Gis, "#LAY_streets_TYPE"))
+                      Assert.DoesNotContain(street, Colours(f.PB1.Image))
+                      Assert.True(marked(f))
+                  End Sub,
+                  Sub(f)
+                      Assert.DoesNotContain(street, Colours(f.PB1.Image))
+                      Assert.True(marked(f))
+                      f.btnSettings.PerformClick()
+                      Dim ed = Application.OpenForms.OfType(Of GarvoTo.frmMapConfig2)().Single()
                       ed.comboLayers.SelectedItem = "streets"
                       Assert.True(ed.chkAnnotation.Checked)
                       Assert.False(ed.btnLyrColor.Enabled)
                       ed.chkAnnotation.Checked = False
+                      Assert.True(ed.btnLyrColor.Enabled)
+                      Assert.Contains("dashed", ed.comboLyrSymbol.Items.Cast(Of Object)().Select(Function(o) o.ToString()))
                       Handle(ed, "btnLayerSave_Click")
-                      Assert.Equal("COLOR 200 60 40", f.readGis(Gis, "#LAY_streets_COLOR"))
+                      Assert.Equal("TYPE LINE", f.readGis(Gis, "#LAY_streets_TYPE"))
+                      Assert.Contains(street, Colours(f.PB1.Image))
+                      Assert.False(marked(f))
+                      ed.Close()
                   End Sub)
     End Sub
 
@@ -340,16 +367,15 @@ Public Class MapConfigTests
                       ed.comboOverlaySymbol.SelectedItem = "line1"
                       ed.comboLyrOverlaySize.SelectedItem = "2"
                       PickColour(ed.ColorDialog1, Drawing.Color.FromArgb(7, 8, 9), Sub() Handle(ed, "btnLyrOverlayColor_Click"))
-                      Dim before = f.PB1.Image
                       Handle(ed, "btnLayerSave_Click")
                       Assert.Equal("COLOR 1 2 3", f.readGis(Gis, "#LAY_streets_COLOR"))
                       Assert.Equal("OUTLINECOLOR 4 5 6", f.readGis(Gis, "#LAY_streets_OUTLINECOLOR"))
                       Assert.Equal("SYMBOL 'dashed'", f.readGis(Gis, "#LAY_streets_SYMBOL"))
                       Assert.Equal("SIZE 5", f.readGis(Gis, "#LAY_streets_SIZE"))
-                      Assert.Equal("SYMBOL 'line1'", f.readGis(Gis, "#LAY_streets_OVERLAYSYMBOL"))
-                      Assert.Equal("SIZE 2", f.readGis(Gis, "#LAY_streets_OVERLAYSIZE"))
-                      Assert.Equal("COLOR 7 8 9", f.readGis(Gis, "#LAY_streets_OVERLAYCOLOR"))
-                      Assert.NotSame(before, f.PB1.Image)
+                      Assert.Equal("OVERLAYSYMBOL 'line1'", f.readGis(Gis, "#LAY_streets_OVERLAYSYMBOL"))
+                      Assert.Equal("OVERLAYSIZE 2", f.readGis(Gis, "#LAY_streets_OVERLAYSIZE"))
+                      Assert.Equal("OVERLAYCOLOR 7 8 9", f.readGis(Gis, "#LAY_streets_OVERLAYCOLOR"))
+                      Assert.Contains(Drawing.Color.FromArgb(7, 8, 9).ToArgb(), Colours(f.PB1.Image))
                       ed.comboLayers.SelectedItem = "parcels"
                       ed.comboLayers.SelectedItem = "streets"
                       Assert.Equal(Drawing.Color.FromArgb(1, 2, 3).ToArgb(), ed.panelLyrColor.BackColor.ToArgb())
@@ -392,7 +418,7 @@ Public Class MapConfigTests
                       Assert.Equal("COLOR 71 72 73", colourOf(saved, classes(0)))
                       Dim valueOf = Function(key As String) saved(saved.IndexOf("#LAY_streets_" & key, saved.IndexOf(classes(0))) + 1)
                       Assert.Equal("SIZE 5", valueOf("SIZE"))
-                      Assert.Equal("SIZE 2", valueOf("OVERLAYSIZE"))
+                      Assert.Equal("OVERLAYSIZE 2", valueOf("OVERLAYSIZE"))
                       Assert.Equal("COLOR 200 60 40", colourOf(saved, "EXPRESSION /./"))
                       Assert.NotSame(before, f.PB1.Image)
                       Handle(ed, "btnDeleteSymbol_Click")

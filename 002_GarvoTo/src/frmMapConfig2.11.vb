@@ -416,7 +416,7 @@ Partial Public Class frmMapConfig2
         strLayerType = Replace(strLayerType, "TYPE ", "")
         strLayerStatus = Replace(strLayerStatus, "STATUS ", "")
         strLayerData = Replace(strLayerData, "DATA ", "")
-        strLayerTransparency = Replace(Replace(Replace(strLayerTransparency, "TRANSPARENCY ", ""), "COMPOSITE OPACITY ", ""), " END", "")
+        strLayerTransparency = Replace(strLayerTransparency, "TRANSPARENCY ", "")
         strLayerTolerance = Replace(strLayerTolerance, "TOLERANCE ", "")
         strLayerToleranceUnits = Replace(strLayerToleranceUnits, "TOLERANCEUNITS ", "")
         strLayerClassItem = Replace(strLayerClassItem, "CLASSITEM ", "")
@@ -432,11 +432,8 @@ Partial Public Class frmMapConfig2
         strLayerExpression = Replace(strLayerExpression, "EXPRESSION ", "")
         strTemplate = Replace(strTemplate, "TEMPLATE ", "")
         strLayerName = Replace(strLayerName, "NAME ", "")
-        ' Annotation Only keeps both colour lines commented out (chkAnnotation_CheckedChanged); a
-        ' layer drawn as outline only (selparcels) has just its COLOR commented out.
-        Dim isAnnotationOnly As Boolean = strLayerColor.StartsWith("#") And strLayerOutlineColor.StartsWith("#")
-        strLayerColor = Replace(strLayerColor, "COLOR ", "").TrimStart("#"c)
-        strLayerOutlineColor = Replace(strLayerOutlineColor, "OUTLINECOLOR ", "").TrimStart("#"c)
+        strLayerColor = Replace(strLayerColor, "COLOR ", "")
+        strLayerOutlineColor = Replace(strLayerOutlineColor, "OUTLINECOLOR ", "")
         strLayerLabelForce = Replace(strLayerLabelForce, "FORCE ", "")
         strLayerLabelColor = Replace(strLayerLabelColor, "COLOR ", "")
         strLayerLabelShadowColor = Replace(strLayerLabelShadowColor, "SHADOWCOLOR ", "")
@@ -450,10 +447,10 @@ Partial Public Class frmMapConfig2
         strLayerLabelMinDistance = Replace(strLayerLabelMinDistance, "MINDISTANCE ", "")
         strLayerLabelBuffer = Replace(strLayerLabelBuffer, "BUFFER ", "")
         strLayerSymbol = Replace(strLayerSymbol, "SYMBOL ", "")
-        strLyrOverlaySymbol = Replace(strLyrOverlaySymbol, "SYMBOL ", "")
+        strLyrOverlaySymbol = Replace(strLyrOverlaySymbol, "OVERLAYSYMBOL ", "")
         strLayerSize = Replace(strLayerSize, "SIZE ", "")
-        strLayerOverlaySize = Replace(strLayerOverlaySize, "SIZE ", "")
-        strrgbOverlay = Replace(strrgbOverlay, "COLOR ", "")
+        strLayerOverlaySize = Replace(strLayerOverlaySize, "OVERLAYSIZE ", "")
+        strrgbOverlay = Replace(strrgbOverlay, "OVERLAYCOLOR ", "")
 
 
 
@@ -1000,7 +997,6 @@ Partial Public Class frmMapConfig2
         ' anywhere above, m_isInit stays True and the wait cursor stays on, and every later layer
         ' pick returns at the guard.
         m_isInit = False
-        If isAnnotationOnly Then chkAnnotation.Checked = True
 
         Me.Cursor = Nothing
 

@@ -395,8 +395,8 @@ Partial Public Class frmMapConfig2
                 swOutLayer.Write(eachL)
                 swOutLayer.WriteLine()
                 ' The text is written as typed, not as the parsed Double, e.g. '50.0' becomes
-                ' COMPOSITE OPACITY 50.0 END (MapServer 8 has no LAYER TRANSPARENCY).
-                eachL = Crypt("COMPOSITE OPACITY " & tmpStr2 & " END", "skywalker")
+                ' TRANSPARENCY 50.0.
+                eachL = Crypt("TRANSPARENCY " & tmpStr2, "skywalker")
                 swOutLayer.Write(eachL)
                 swOutLayer.WriteLine()
                 eachL = srInLayer.ReadLine

@@ -360,13 +360,13 @@ Private Sub comboOverlaySymbol_SelectedIndexChanged(ByVal sender As System.Objec
 					'replace line with setting
 					strmTemp.Write(strLine)
 					strmTemp.WriteLine()
-					' With no overlay symbol, the line is written with a leading #; otherwise
-					' as SYMBOL in the overlay STYLE block (MapServer 8 has no OVERLAY*). In
-					' both cases the symbol name is wrapped in single quotes.
+					' With no overlay symbol (NONE), the overlay line is written with a leading #;
+					' otherwise it is written as a plain OVERLAYSYMBOL entry. In both
+					' cases the symbol name is wrapped in single quotes.
 					If comboOverlaySymbol.SelectedItem = "NONE" Then
-						strLine = Crypt("#SYMBOL " & "'" & comboOverlaySymbol.SelectedItem & "'", "skywalker")
+						strLine = Crypt("#OVERLAYSYMBOL " & "'" & comboOverlaySymbol.SelectedItem & "'", "skywalker")
 					Else
-						strLine = Crypt("SYMBOL " & "'" & comboOverlaySymbol.SelectedItem & "'", "skywalker")
+						strLine = Crypt("OVERLAYSYMBOL " & "'" & comboOverlaySymbol.SelectedItem & "'", "skywalker")
 					End If
 					strmTemp.Write(strLine)
 					strmTemp.WriteLine()
@@ -466,8 +466,8 @@ Private Sub btnLyrOverlayColor_Click(ByVal sender As System.Object, ByVal e As S
 					strmTemp.Write(strLine)
 					strmTemp.WriteLine()
 					' The colour is written as decimal RGB; for example, orange (255, 128,
-					' 0) becomes "COLOR 255 128 0" in the overlay STYLE block.
-					strLine = Crypt("COLOR " & CStr(CC.R) & " " & CStr(CC.G) & " " & CStr(CC.B), "skywalker")
+					' 0) becomes "OVERLAYCOLOR 255 128 0".
+					strLine = Crypt("OVERLAYCOLOR " & CStr(CC.R) & " " & CStr(CC.G) & " " & CStr(CC.B), "skywalker")
 					strmTemp.Write(strLine)
 					strmTemp.WriteLine()
 					strLine = streMap.ReadLine()
@@ -559,8 +559,8 @@ Private Sub comboLyrOverlaySize_SelectedIndexChanged(ByVal sender As System.Obje
 					strmTemp.Write(strLine)
 					strmTemp.WriteLine()
 					' The chosen size is appended as text; for example, selecting 8 writes
-					' "SIZE 8" in the overlay STYLE block.
-					strLine = Crypt("SIZE " & comboLyrOverlaySize.SelectedItem, "skywalker")
+					' "OVERLAYSIZE 8".
+					strLine = Crypt("OVERLAYSIZE " & comboLyrOverlaySize.SelectedItem, "skywalker")
 					strmTemp.Write(strLine)
 					strmTemp.WriteLine()
 					strLine = streMap.ReadLine()

@@ -545,11 +545,32 @@ Partial Public Class frmMapConfig2
     End Sub
 
     ''' <summary>
+    ''' The geometry type of data file strData in the Data folder: byte 32 of a shapefile's header
+    ''' (1/8 point, 3 line, 5 polygon, +10/+20 for Z/M), or RASTER when there is no shapefile.
+    ''' </summary>
+    Private Function ShapeType(ByVal strData As String) As String
+        Dim hdr(35) As Byte
+        Dim fsShp As FileStream
+
+        ShapeType = "RASTER"
+        If File.Exists(g_DataPath & strData & ".shp") Then
+            fsShp = File.OpenRead(g_DataPath & strData & ".shp")
+            fsShp.Read(hdr, 0, 36)
+            fsShp.Close()
+            Select Case hdr(32) Mod 10
+                Case 3 : ShapeType = "LINE"
+                Case 5 : ShapeType = "POLYGON"
+                Case Else : ShapeType = "POINT"
+            End Select
+        End If
+    End Function
+
+    ''' <summary>
     ''' Adds the data file chosen in lstShapefiles to the map as layer txtAddLayerLayerName: a layer
     ''' block with every #LAY_ marker comboLayers reads goes into m_strGISTemp1, which is saved to
-    ''' the main file; DoAddLayerThings reloads the map. A shapefile's type comes from byte 32 of
-    ''' its header (1/8 point, 3 line, 5 polygon, +10/+20 for Z/M); it is drawn on top (end of the
-    ''' map). A raster goes first, drawn below, listed by its GROUP, with its class commented out.
+    ''' the main file; DoAddLayerThings reloads the map. A shapefile (ShapeType) is drawn on top
+    ''' (end of the map). A raster goes first, drawn below, listed by its GROUP, with its class
+    ''' commented out.
     ''' </summary>
     Private Sub btnAddLayerAdd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAddLayerAdd.Click
         Dim strData As String = lstShapefiles.SelectedItem
@@ -558,18 +579,7 @@ Partial Public Class frmMapConfig2
             MsgBox("Please choose a data file and a new layer name without spaces")
             Exit Sub
         End If
-        Dim strType As String = "RASTER"
-        If File.Exists(g_DataPath & strData & ".shp") Then
-            Dim hdr(35) As Byte
-            Dim fsShp As FileStream = File.OpenRead(g_DataPath & strData & ".shp")
-            fsShp.Read(hdr, 0, 36)
-            fsShp.Close()
-            Select Case hdr(32) Mod 10
-                Case 3 : strType = "LINE"
-                Case 5 : strType = "POLYGON"
-                Case Else : strType = "POINT"
-            End Select
-        End If
+        Dim strType As String = ShapeType(strData)
         Dim strBlock As String = "#CLASS_BEGIN_LAY_@|LAYER|NAME @|#LAY_@_PROJECTION|#PROJECTION|#'proj=latlong'|#END|#LAY_@_TYPE|TYPE " & strType & _
             "|#LAY_@_STATUS|STATUS ON|#LAY_@_DATA|DATA " & strData & "|#LAY_@_GROUP|" & IIf(strType = "RASTER", "", "#") & "GROUP '@'" & _
             "|#LAY_@_TRANSPARENCY|#TRANSPARENCY 100|#LAY_@_TOLERANCE|TOLERANCE 3|#LAY_@_TOLERANCEUNITS|TOLERANCEUNITS PIXELS|#LAY_@_CLASSITEM|#CLASSITEM 'NONE'" & _
@@ -578,7 +588,7 @@ Partial Public Class frmMapConfig2
             "|#LAY_@_TRANSFORM|TRANSFORM TRUE|#LAY_@_TEMPLATE|#TEMPLATE '..\Data\@.html'|#LAY_@_HYPFLD|#NONE|#LAY_@_JNFLD|#NONE|#LAY_@_JNFL|#NONE|#LAY_@_JNFLFLD|#NONE" & _
             "|#LAY_@_JNFLD2|#NONE|#LAY_@_JNFL2|#NONE|#LAY_@_JNFLFLD2|#NONE|#LAY_@_SYMCLS|#01|CLASS|#######################|#LAY_@_EXPRESSION|EXPRESSION /./" & _
             "|#LAY_@_NAME|NAME '@'|STYLE|#LAY_@_COLOR|COLOR 160 160 160|#LAY_@_OUTLINECOLOR|OUTLINECOLOR 0 0 0|#LAY_@_SYMBOL|#SYMBOL 'NONE'|#LAY_@_SIZE|SIZE 1|END" & _
-            "|STYLE|#LAY_@_OVERLAYSYMBOL|#SYMBOL 'NONE'|#LAY_@_OVERLAYSIZE|#SIZE 1|#LAY_@_OVERLAYCOLOR|#COLOR 0 0 0|END|LABEL|#LAY_@_LABEL_TYPE|#TYPE BITMAP" & _
+            "|#LAY_@_OVERLAYSYMBOL|#OVERLAYSYMBOL 'NONE'|#LAY_@_OVERLAYSIZE|#OVERLAYSIZE 1|#LAY_@_OVERLAYCOLOR|#OVERLAYCOLOR 0 0 0|LABEL|#LAY_@_LABEL_TYPE|#TYPE BITMAP" & _
             "|#LAY_@_LABEL_FONT|#FONT ARIAL|#LAY_@_LABEL_SIZE|SIZE SMALL|#LAY_@_LABEL_COLOR|COLOR 0 0 0|#LAY_@_LABEL_SHADOWCOLOR|SHADOWCOLOR 255 255 255" & _
             "|#LAY_@_LABEL_SHADOWSIZE|SHADOWSIZE 1 1|#LAY_@_LABEL_ANTIALIAS|#ANTIALIAS TRUE|#LAY_@_LABEL_POSITION|POSITION CC|#LAY_@_LABEL_PARTIAL|PARTIALS FALSE" & _
             "|#LAY_@_LABEL_FORCE|FORCE FALSE|#LAY_@_LABEL_MINDISTANCE|MINDISTANCE 100|#LAY_@_LABEL_BUFFER|BUFFER 2|END|#END_CLASS|END|#######################" & _

@@ -384,10 +384,10 @@ Partial Public Class frmMapConfig2
         lyrOutlineColor = Replace(lyrOutlineColor, "OUTLINECOLOR ", "")
 
         lyrSymbol = Replace(lyrSymbol, "SYMBOL ", "")
-        lyrOverlaySymbol = Replace(lyrOverlaySymbol, "SYMBOL ", "")
+        lyrOverlaySymbol = Replace(lyrOverlaySymbol, "OVERLAYSYMBOL ", "")
         lyrSize = Replace(lyrSize, "SIZE ", "")
-        lyrOverlaySize = Replace(lyrOverlaySize, "SIZE ", "")
-        lyrOverlayColor = Replace(lyrOverlayColor, "COLOR ", "")
+        lyrOverlaySize = Replace(lyrOverlaySize, "OVERLAYSIZE ", "")
+        lyrOverlayColor = Replace(lyrOverlayColor, "OVERLAYCOLOR ", "")
 
         ' Colour values are three integers separated by single spaces. For "255 128 0": i = 4, r =
         ' "255", g first becomes "128 0", i2 = 4, b = "0", and then g = "128". Fewer than three
@@ -708,27 +708,35 @@ Partial Public Class frmMapConfig2
 	End Sub
 
 	''' <summary>
-	''' Annotation Only: the layer draws its labels and no symbols. MapServer 8 has no TYPE
-	''' ANNOTATION (a class whose style draws nothing stands in for it), so the COLOR and
-	''' OUTLINECOLOR lines of the layer's classes in m_strGISTemp1 get a leading "#" when checked and
-	''' lose it when unchecked. The symbol controls follow the check, as comboLayers sets them.
+	''' Annotation Only: the layer's TYPE line in m_strGISTemp1 becomes TYPE ANNOTATION when checked
+	''' (its labels are drawn, its symbols not), and the geometry type of the layer's data when
+	''' unchecked. The layer is then read again, which sets the symbol controls for its type.
 	''' </summary>
 	Private Sub chkAnnotation_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkAnnotation.CheckedChanged
+		Dim lines() As String
+		Dim strKey As String
+		Dim strType As String
+		Dim strData As String
+		Dim iType As Integer
+		Dim i As Integer
+
 		If m_isInit Then Exit Sub
-		Dim L As String = comboLayers.SelectedItem
-		Dim lines() As String = File.ReadAllLines(m_strGISTemp1)
-		For i As Integer = 0 To lines.Length - 2
-			Dim strKey As String = DeCrypt(lines(i), "skywalker")
-			If strKey = "#LAY_" & L & "_COLOR" Or strKey = "#LAY_" & L & "_OUTLINECOLOR" Then
-				Dim strValue As String = DeCrypt(lines(i + 1), "skywalker").TrimStart("#"c)
-				lines(i + 1) = Crypt(IIf(chkAnnotation.Checked, "#", "") & strValue, "skywalker")
-			End If
+		lines = File.ReadAllLines(m_strGISTemp1)
+		For i = 0 To lines.Length - 2
+			strKey = DeCrypt(lines(i), "skywalker")
+			If strKey = "#LAY_" & comboLayers.SelectedItem & "_TYPE" Then iType = i + 1
+			If strKey = "#LAY_" & comboLayers.SelectedItem & "_DATA" Then strData = Replace(DeCrypt(lines(i + 1), "skywalker"), "DATA ", "")
 		Next
+		If iType = 0 Then Exit Sub
+		If chkAnnotation.Checked Then
+			strType = "ANNOTATION"
+		Else
+			strType = ShapeType(strData)
+		End If
+		lines(iType) = Crypt("TYPE " & strType, "skywalker")
 		File.WriteAllLines(m_strGISTemp1, lines)
-		For Each c As Control In New Control() {comboLyrSymbol, comboSymbolSize, btnLyrColor, btnChooseOutlineColor, comboOverlaySymbol, btnLyrOverlayColor, comboLyrOverlaySize}
-			c.Enabled = Not chkAnnotation.Checked
-		Next
 		m_isChanges = True
+		comboLayers_SelectedIndexChanged(comboLayers, e)
 	End Sub
 
 	Private Sub btnQuickZoomHelp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
