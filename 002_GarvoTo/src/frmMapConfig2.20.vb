@@ -573,15 +573,35 @@ Partial Public Class frmMapConfig2
     ''' commented out.
     ''' </summary>
     Private Sub btnAddLayerAdd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAddLayerAdd.Click
-        Dim strData As String = lstShapefiles.SelectedItem
-        Dim L As String = Trim(txtAddLayerLayerName.Text)
+        Dim strData As String
+        Dim L As String
+        Dim strType As String
+        Dim strGroup As String
+        Dim strStop As String
+        Dim strBlock As String
+        Dim strLine As String
+        Dim blockLines() As String
+        Dim lines As ArrayList
+        Dim newLines As New ArrayList
+        Dim isClass As Boolean
+        Dim i As Integer
+
+        strData = lstShapefiles.SelectedItem
+        L = Trim(txtAddLayerLayerName.Text)
         If strData = "" Or L = "" Or InStr(L, " ") > 0 Or lstLayerOrder.Items.Contains(L) Or comboLayers.Items.Contains(L) Then
             MsgBox("Please choose a data file and a new layer name without spaces")
             Exit Sub
         End If
-        Dim strType As String = ShapeType(strData)
-        Dim strBlock As String = "#CLASS_BEGIN_LAY_@|LAYER|NAME @|#LAY_@_PROJECTION|#PROJECTION|#'proj=latlong'|#END|#LAY_@_TYPE|TYPE " & strType & _
-            "|#LAY_@_STATUS|STATUS ON|#LAY_@_DATA|DATA " & strData & "|#LAY_@_GROUP|" & IIf(strType = "RASTER", "", "#") & "GROUP '@'" & _
+        strType = ShapeType(strData)
+        ' The insertion point is the first layer block for a raster, else the map's closing END.
+        strGroup = "#GROUP '@'"
+        strStop = "#END_MAIN"
+        If strType = "RASTER" Then
+            strGroup = "GROUP '@'"
+            strStop = "#CLASS_BEGIN_LAY_"
+        End If
+        strBlock = "#CLASS_BEGIN_LAY_@|LAYER|NAME @|#LAY_@_PROJECTION|#PROJECTION|#'proj=latlong'|#END|#LAY_@_TYPE|TYPE " & strType & _
+            "|#LAY_@_STATUS|STATUS ON|#LAY_@_DATA|DATA " & strData & "|#LAY_@_GROUP|" & strGroup & _
             "|#LAY_@_TRANSPARENCY|#TRANSPARENCY 100|#LAY_@_TOLERANCE|TOLERANCE 3|#LAY_@_TOLERANCEUNITS|TOLERANCEUNITS PIXELS|#LAY_@_CLASSITEM|#CLASSITEM 'NONE'" & _
             "|#LAY_@_FILTERITEM|#FILTERITEM 'NONE'|#LAY_@_FILTER|#FILTER 'NONE'|#LAY_@_MAXSCALE|MAXSCALE 1000000|#LAY_@_MINSCALE|MINSCALE 0" & _
             "|#LAY_@_SYMBOLSCALE|#SYMBOLSCALE 0|#LAY_@_LABELITEM|#LABELITEM 'NONE'|#LAY_@_LABELMAXSCALE|LABELMAXSCALE 100000|#LAY_@_LABELMINSCALE|LABELMINSCALE 0" & _
@@ -593,28 +613,26 @@ Partial Public Class frmMapConfig2
             "|#LAY_@_LABEL_SHADOWSIZE|SHADOWSIZE 1 1|#LAY_@_LABEL_ANTIALIAS|#ANTIALIAS TRUE|#LAY_@_LABEL_POSITION|POSITION CC|#LAY_@_LABEL_PARTIAL|PARTIALS FALSE" & _
             "|#LAY_@_LABEL_FORCE|FORCE FALSE|#LAY_@_LABEL_MINDISTANCE|MINDISTANCE 100|#LAY_@_LABEL_BUFFER|BUFFER 2|END|#END_CLASS|END|#######################" & _
             "|#CLASS_END_LAY_@|END|###################################"
-        Dim lines As New System.Collections.Generic.List(Of String)(File.ReadAllLines(m_strGISTemp1))
-        Dim newLines As New System.Collections.Generic.List(Of String)
-        Dim isClass As Boolean = False
-        For Each strLine As String In Split(Replace(strBlock, "@", L), "|")
+        lines = New ArrayList(File.ReadAllLines(m_strGISTemp1))
+        blockLines = Split(Replace(strBlock, "@", L), "|")
+        For i = 0 To blockLines.Length - 1
+            strLine = blockLines(i)
             If strLine = "#LAY_" & L & "_SYMCLS" Then isClass = (strType = "RASTER")
             If strLine = "#CLASS_END_LAY_" & L Then isClass = False
             If isClass And Not strLine.StartsWith("#") Then strLine = "#" & strLine
             newLines.Add(Crypt(strLine, "skywalker"))
         Next
-        ' The insertion point is the first layer block for a raster, else the map's closing END.
-        Dim strStop As String = IIf(strType = "RASTER", "#CLASS_BEGIN_LAY_", "#END_MAIN")
-        Dim i As Integer = 0
+        i = 0
         Do Until i >= lines.Count - 1 OrElse DeCrypt(lines(i), "skywalker").StartsWith(strStop)
-            i += 1
+            i = i + 1
         Loop
         If strType <> "RASTER" Then
             Do Until i <= 0 OrElse DeCrypt(lines(i), "skywalker") = "END"
-                i -= 1
+                i = i - 1
             Loop
         End If
         lines.InsertRange(i, newLines)
-        File.WriteAllLines(m_strGISTemp1, lines.ToArray())
+        File.WriteAllLines(m_strGISTemp1, CType(lines.ToArray(GetType(String)), String()))
         File.Copy(m_strGISTemp1, m_strGISMain, True)
         DoAddLayerThings()
         If strType = "RASTER" Then lstLayerOrder.Items.Add(L) Else lstLayerOrder.Items.Insert(0, L)

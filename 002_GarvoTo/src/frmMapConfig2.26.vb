@@ -685,23 +685,27 @@ Partial Public Class frmMapConfig2
 	''' first class that matches, and ALL FEATURES (/./) matches every feature.
 	''' </summary>
 	Friend Sub AddSymbolClass(ByVal strLayer As String, ByVal strFilter As String)
-		Dim lines As New System.Collections.Generic.List(Of String)(File.ReadAllLines(m_strGISTemp1))
-		Dim iStart As Integer = 0
+		Dim lines As ArrayList
+		Dim newClass As ArrayList
+		Dim iStart As Integer
+		Dim iEnd As Integer
+
+		lines = New ArrayList(File.ReadAllLines(m_strGISTemp1))
 		Do Until iStart >= lines.Count OrElse DeCrypt(lines(iStart), "skywalker") = "#LAY_" & strLayer & "_SYMCLS"
-			iStart += 1
+			iStart = iStart + 1
 		Loop
-		Dim iEnd As Integer = iStart
+		iEnd = iStart
 		Do Until iEnd >= lines.Count - 1 OrElse DeCrypt(lines(iEnd), "skywalker") = "#END_CLASS"
-			iEnd += 1
+			iEnd = iEnd + 1
 		Loop
 		If iEnd >= lines.Count - 1 Then
 			MsgBox("Layer " & strLayer & " has no symbol class to copy")
 			Exit Sub
 		End If
-		Dim newClass As System.Collections.Generic.List(Of String) = lines.GetRange(iStart, iEnd - iStart + 2)
+		newClass = New ArrayList(lines.GetRange(iStart, iEnd - iStart + 2))
 		newClass(5) = Crypt("EXPRESSION (" & strFilter & ")", "skywalker")
 		lines.InsertRange(iStart, newClass)
-		File.WriteAllLines(m_strGISTemp1, lines.ToArray())
+		File.WriteAllLines(m_strGISTemp1, CType(lines.ToArray(GetType(String)), String()))
 		comboMultiSymbols.Items.Add(strFilter)
 		comboMultiSymbols.SelectedItem = strFilter
 		m_isChanges = True
