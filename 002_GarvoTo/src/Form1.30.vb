@@ -369,7 +369,7 @@ Partial Public Class Form1
         GIS.IG88_Zoom = old_zoom
         Dim PB As New Bitmap(PB1.Image)
         Dim G As Graphics = Graphics.FromImage(PB)
-        Dim id As Integer
+        Dim id, j As Integer
         For Each id In ids
             Dim shape As Object = GetShape(LayerDataPath(layerName) & ".shp", id)
             If TypeOf shape Is CPolygon Then
@@ -379,9 +379,10 @@ Partial Public Class Form1
             ElseIf TypeOf shape Is CPolyLine Then
                 SetLinePoints(shape)
                 ConvertWorldLinePointsToForm(g_arrayLinePoints)
-                ' SetLinePoints leaves a spare point at the end.
-                ReDim Preserve g_arrayLinePoints(g_arrayLinePoints.Length - 2)
-                G.DrawLines(pen, g_arrayLinePoints)
+                ' As DrawOverlays draws lines: SetLinePoints leaves a spare point at the end.
+                For j = 1 To g_arrayLinePoints.GetLength(0) - 2
+                    G.DrawLine(pen, g_arrayLinePoints(j - 1), g_arrayLinePoints(j))
+                Next
             ElseIf TypeOf shape Is CPoint Then
                 ConvertWorldPOINTToForm(New Point(shape.X, shape.Y))
                 G.DrawEllipse(pen, g_arrayPolyPoints(0).X - 4, g_arrayPolyPoints(0).Y - 4, 8, 8)
