@@ -177,6 +177,7 @@ Public Class MapConfigTests
     Public Sub LayerGeneralSettingsAreSavedAndDrawn()
         UseEditor(Sub(f, ed)
                       ed.comboLayers.SelectedItem = "parcels"
+                      Assert.Equal("100", ed.txtLyrTransparency.Text)
                       Assert.Equal("1000000", ed.txtLyrMaxScale.Text)
                       Assert.Equal("100000", ed.txtLyrLabelMaxScale.Text)
                       Dim parcel = Drawing.Color.FromArgb(255, 250, 220).ToArgb()
@@ -237,34 +238,34 @@ Public Class MapConfigTests
 
     <Fact>
     Public Sub AnnotationOnlyDrawsTheLabelsWithoutSymbolsAndIsUndone()
-        Dim street = Drawing.Color.FromArgb(200, 60, 40).ToArgb()
+        Dim parcel = Drawing.Color.FromArgb(255, 250, 220).ToArgb()
         ' The legend's "A" is brown text, drawn smoothed: its pixels are brown blended with what lies under it.
         Dim marked = Function(f As GarvoTo.Form1) Colours(f.pbLegend.Image).Select(Function(c) Drawing.Color.FromArgb(c)).Any(Function(c) c.R > c.G + 40 AndAlso Math.Abs(CInt(c.G) - c.B) <= 2)
         UseEditor(Sub(f, ed)
-                      ed.comboLayers.SelectedItem = "streets"
-                      Assert.Contains(street, Colours(f.PB1.Image))
+                      ed.comboLayers.SelectedItem = "parcels"
+                      Assert.Contains(parcel, Colours(f.PB1.Image))
                       Assert.False(marked(f))
                       ed.chkAnnotation.Checked = True
                       Assert.False(ed.btnLyrColor.Enabled)
                       Handle(ed, "btnLayerSave_Click")
-                      Assert.Equal("TYPE ANNOTATION", f.readGis(Gis, "#LAY_streets_TYPE"))
-                      Assert.DoesNotContain(street, Colours(f.PB1.Image))
+                      Assert.Equal("TYPE ANNOTATION", f.readGis(Gis, "#LAY_parcels_TYPE"))
+                      Assert.DoesNotContain(parcel, Colours(f.PB1.Image))
                       Assert.True(marked(f))
                   End Sub,
                   Sub(f)
-                      Assert.DoesNotContain(street, Colours(f.PB1.Image))
+                      Assert.DoesNotContain(parcel, Colours(f.PB1.Image))
                       Assert.True(marked(f))
                       f.btnSettings.PerformClick()
                       Dim ed = Application.OpenForms.OfType(Of GarvoTo.frmMapConfig2)().Single()
-                      ed.comboLayers.SelectedItem = "streets"
+                      ed.comboLayers.SelectedItem = "parcels"
                       Assert.True(ed.chkAnnotation.Checked)
                       Assert.False(ed.btnLyrColor.Enabled)
                       ed.chkAnnotation.Checked = False
                       Assert.True(ed.btnLyrColor.Enabled)
-                      Assert.Contains("dashed", ed.comboLyrSymbol.Items.Cast(Of Object)().Select(Function(o) o.ToString()))
+                      Assert.Contains("fill-1", ed.comboLyrSymbol.Items.Cast(Of Object)().Select(Function(o) o.ToString()))
                       Handle(ed, "btnLayerSave_Click")
-                      Assert.Equal("TYPE LINE", f.readGis(Gis, "#LAY_streets_TYPE"))
-                      Assert.Contains(street, Colours(f.PB1.Image))
+                      Assert.Equal("TYPE POLYGON", f.readGis(Gis, "#LAY_parcels_TYPE"))
+                      Assert.Contains(parcel, Colours(f.PB1.Image))
                       Assert.False(marked(f))
                       ed.Close()
                   End Sub)

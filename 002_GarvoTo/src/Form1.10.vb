@@ -604,7 +604,7 @@ Partial Public Class Form1
 
             'loop through the annotation layers in gis and draw the marker to the legend
             '---------------------------------------------------------
-            For L = 0 To lngNumberOfAnnotationLayers - 1
+            For L = 0 To lstLayers.Items.Count - 1
                 If readGis(g_ProjectPath & g_CurrentMapName & ".gis", "#LAY_" & lstLayers.Items(L) & "_TYPE") = "TYPE ANNOTATION" Then
                     imageSize_AnnoCheckBufferImage_graphicsHandle.DrawImage(imageSize_AnnoCheck, 5, (L * 15) + 5)
                 End If
