@@ -15,15 +15,16 @@ Module modGetShapeAndPoints
     Public Function GetShape(ByVal shpPath As String, ByVal gisId As Integer) As Object
         Dim bytRecord() As Byte = ReadShapeRecord(shpPath, gisId)
         If bytRecord Is Nothing OrElse bytRecord.Length < 20 Then Return Nothing
-        Select Case BitConverter.ToInt32(bytRecord, 0) Mod 10
+        Dim intType As Integer = BitConverter.ToInt32(bytRecord, 0) Mod 10
+        Select Case intType
             Case 1
                 Return GetPoint(bytRecord, 4)
             Case 3, 5
                 ' Box (32 bytes), part count, point count, part starts, then X,Y pairs.
                 Dim intParts As Integer = BitConverter.ToInt32(bytRecord, 36)
                 Dim intPoints As Integer = BitConverter.ToInt32(bytRecord, 40)
-                Dim poly As Object = New CPolygon
-                If BitConverter.ToInt32(bytRecord, 0) Mod 10 = 3 Then poly = New CPolyLine
+                Dim poly As Object
+                If intType = 3 Then poly = New CPolyLine Else poly = New CPolygon
                 Dim p, k, intLast As Integer
                 For p = 0 To intParts - 1
                     Dim part As New CPart
