@@ -160,6 +160,18 @@ Public Class Form1
         End If
 
         ProgressBar1.Value = 70
+        Label3.Text = "Installing Labels..."
+        Label3.Refresh()
+        ProgressBar2.Value = 0
+        If System.IO.Directory.Exists(putLabelsHere) Then
+            k = System.IO.Directory.GetFiles(getLabelsFromHere, "*.*")
+            ProgressBar2.Maximum = k.Length
+            For i = 0 To k.GetLength(0) - 1
+                ProgressBar2.Value = CInt(i)
+                System.IO.File.Copy(k(CInt(i)), putLabelsHere & Replace(k(CInt(i)), getLabelsFromHere, ""), True)
+                System.IO.File.SetAttributes(putLabelsHere & Replace(k(CInt(i)), getLabelsFromHere, ""), IO.FileAttributes.Normal)
+            Next
+        End If
 
         'copy logo
         ProgressBar1.Value = 80
