@@ -32,7 +32,7 @@ Partial Public Class Form1
         Dim i As Long
         ' The marker test runs before each read, so the "#END_MAIN" line itself is encrypted and
         ' written before the loop stops. Option Compare Text makes this test case-insensitive.
-        Do Until str = "#END_MAIN"
+        Do Until str = "#END_MAIN" OrElse sr.EndOfStream
             str = sr.ReadLine()
             strEncrypted = Crypt(str, "skywalker")
             swGIS.Write(strEncrypted)
@@ -68,7 +68,7 @@ Partial Public Class Form1
         Dim i As Long
         ' The stop test is made on the decrypted text, so the encrypted marker line is decrypted
         ' and written before the loop ends.
-        Do Until str = "#END_MAIN"
+        Do Until str = "#END_MAIN" OrElse sr.EndOfStream
             strEncrypted = sr.ReadLine()
             str = DeCrypt(strEncrypted, "skywalker")
             swMap.Write(str)
@@ -279,7 +279,9 @@ Partial Public Class Form1
             If m_strBackgroundType = "full" Then
                 'load background bitmap to fit
                 Dim internetMapImage As New System.Drawing.Bitmap(Me.BackgroundImage, Me.Width, Me.Height)
+                Dim oldBackground As Image = Me.BackgroundImage
                 Me.BackgroundImage = internetMapImage
+                oldBackground.Dispose()
             End If
         End If
         ClearSelection()
@@ -455,6 +457,7 @@ Partial Public Class Form1
         Me.Cursor = theCursor
         Exit Sub
 L0:
+        g_isClickStreet = False
         Me.Cursor = theCursor
     End Sub
     Private Sub PB1_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PB1.MouseDown
@@ -473,7 +476,7 @@ L0:
                     ' edge is set to 250.
                     If e.X > PB1.Width - txtDrawingText.Width Then
                         txtDrawingText.Left = e.X - txtDrawingText.Width
-                        txtDrawingText.Top = e.Y
+                        txtDrawingText.Top = Math.Min(e.Y, PB1.Height - txtDrawingText.Height)
                     ElseIf e.Y > PB1.Height - txtDrawingText.Height Then
                         txtDrawingText.Left = e.X
                         txtDrawingText.Top = PB1.Height - txtDrawingText.Height
@@ -504,6 +507,9 @@ L0:
                     Dim gr As Graphics = Graphics.FromImage(bm)
                     gr.SmoothingMode = Drawing2D.SmoothingMode.AntiAlias
                     gr.FillEllipse(CType(theBrush, Brush), rect)
+                    gr.Dispose()
+                    CType(thePen, Pen).Dispose()
+                    CType(theBrush, Brush).Dispose()
                     PB1.Image = bm
                     Exit Sub
                 Case "line"
