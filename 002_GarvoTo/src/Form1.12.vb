@@ -11,9 +11,9 @@ Partial Public Class Form1
             Dim mx_d As Double = e.X
             Dim my_d As Double = e.Y
             If mx_d > PB1.Width Then mx_d = PB1.Width
-            If mx_d < PB1.Left Then mx_d = 0
+            If mx_d < 0 Then mx_d = 0
             If my_d > PB1.Height Then my_d = PB1.Height
-            If my_d < PB1.Top Then my_d = 0
+            If my_d < 0 Then my_d = 0
 
             ' Screen y grows downward, so x counts up from m_EXT_xMin and y counts down from
             ' m_EXT_yMax. Example: xMin 1000, width 500, picture 250 wide, mouse x 50 gives 1100.
@@ -59,6 +59,8 @@ Partial Public Class Form1
 
                         '* Draw the ellipse
                         myGraphic.FillEllipse(blueBrush, cR)
+                        myGraphic.Dispose()
+                        blueBrush.Dispose()
 
                         PB1.Image = bm
                     End If
@@ -157,6 +159,8 @@ Partial Public Class Form1
                     myGraphic = Graphics.FromImage(bm)
                     myGraphic.SmoothingMode = Drawing2D.SmoothingMode.AntiAlias
                     myGraphic.DrawLine(DrawingPen, m_Point1.X, m_Point1.Y, m_Point2.X, m_Point2.Y)
+                    myGraphic.Dispose()
+                    DrawingPen.Dispose()
                     PB1.Image = bm
                     ' -1 marks a point as unset for the next drag.
                     m_isMeasureHaveMouse = False
@@ -178,6 +182,7 @@ Partial Public Class Form1
 
         If m_isHandPan = True Then
             Dim handPanCurs As New System.Windows.Forms.Cursor(Me.GetType, "handpan.cur")
+            handPanCurs.Dispose()
             m_HandPanHaveMouse = False
             ' The panel centre is measured in picture coordinates after the drag. Example: panel
             ' 800x600, picture at Left 100, Top -50 gives "299+349". It must be read before Left
@@ -313,6 +318,10 @@ Partial Public Class Form1
                         rotation = True
                     End If
                 End If
+                myGraphic.Dispose()
+                DrawingPen.Dispose()
+                drawingPenB.Dispose()
+                rBrush1.Dispose()
                 PB1.Image = bm
                 txtMeasure.Visible = False
                 m_Point1.X = -1
@@ -466,11 +475,15 @@ Partial Public Class Form1
 
 
             gr.FillPath(Brushes.White, backingPath)
+            backingPath.Dispose()
         End If
         ' The backing is filled before the text path so the text lands on top.
         xs_GraphicsPath.Transform(xs_Matrix)
         gr.FillPath(Brushes.DarkCyan, xs_GraphicsPath)
         gr.DrawPath(Pens.DarkCyan, xs_GraphicsPath)
+        xs_GraphicsPath.Dispose()
+        xs_Matrix.Dispose()
+        sf.Dispose()
     End Sub
 
 
