@@ -37,6 +37,7 @@ Partial Public Class Form1
         ' The form stays disabled until the preview closes or the kiosk print returns.
         Me.Enabled = False
 
+        Try
         Dim tmpOrigExtent As String = GIS.IG88_Extent
         Dim objInputBox As New frmInputBox
         ' The title prompt is shown only outside kiosk mode.
@@ -86,8 +87,13 @@ Partial Public Class Form1
             obj.Document.Print()
         End If
 
+        objInputBox.Dispose()
+        obj.Dispose()
+        dialog.Dispose()
+        Finally
         Me.Enabled = True
         Me.Cursor = Nothing
+        End Try
 
         If g_PMB_strKioskMode = "1" Then
             If Not g_PMB_strPrintMessage = "NONE" Then
@@ -142,7 +148,9 @@ Partial Public Class Form1
         Dim tmpMinY As String
 
         If intPlacePlus < 0 And intPlaceDoublePlus < 0 Then
+            Dim strLeadSign As String = ""
             If tmpCurrentExtentString.Substring(0, 1) = "-" Or tmpCurrentExtentString.Substring(0, 1) = "+" Then
+                strLeadSign = tmpCurrentExtentString.Substring(0, 1)
                 tmpCurrentExtentString = tmpCurrentExtentString.Substring(1, tmpCurrentExtentString.Length - 1)
             End If
             ' The string is taken apart from the right. With "100+200+300+400", the last "+" gives
@@ -183,6 +191,7 @@ Partial Public Class Form1
             m_EXT_yMin = CType(tmpMinY, Double)
             m_EXT_xMax = CType(tmpMaxX, Double)
             m_EXT_yMax = CType(tmpMaxY, Double)
+            tmpMinX = strLeadSign & tmpMinX
         Else
             ' The split drops the "+" of the "+-" or "++" pair, so the max part keeps its own
             ' sign. With "100+200+-300+400" this gives "100+200" and "-300+400", so xMax is -300
@@ -244,7 +253,9 @@ WhereErr:
         Dim tmpMinY As String
 
         If intPlacePlus < 0 And intPlaceDoublePlus < 0 Then
+            Dim strLeadSign As String = ""
             If tmpCurrentExtentString.Substring(0, 1) = "-" Or tmpCurrentExtentString.Substring(0, 1) = "+" Then
+                strLeadSign = tmpCurrentExtentString.Substring(0, 1)
                 tmpCurrentExtentString = tmpCurrentExtentString.Substring(1, tmpCurrentExtentString.Length - 1)
             End If
             intHyphen3Place = tmpCurrentExtentString.LastIndexOf("+")
@@ -282,6 +293,7 @@ WhereErr:
             m_EXT_yMin = CType(tmpMinY, Double)
             m_EXT_xMax = CType(tmpMaxX, Double)
             m_EXT_yMax = CType(tmpMaxY, Double)
+            tmpMinX = strLeadSign & tmpMinX
         Else
             Dim tmpXString As String = tmpCurrentExtentString.Substring(0, intHyphen1Place)
             Dim tmpYString As String = tmpCurrentExtentString.Substring(intHyphen1Place + 1, tmpCurrentExtentString.Length - (intHyphen1Place + 1))
