@@ -197,6 +197,7 @@ Partial Public Class Form1
             If Not pbLogo.Image Is Nothing Then
             i_logo_ref = New Bitmap(pbLogo.Image, pbLogo.Width, pbLogo.Height)
             mapGraphics.DrawImage(i_logo_ref, rect_Logo.X, rect_Logo.Y)
+            i_logo_ref.Dispose()
             End If
 
             'Draw the locus footprint into the rect_locus space
@@ -328,11 +329,14 @@ Partial Public Class Form1
                 ' fPrintWidth feeds the scale calculation below, so each branch must set it.
                 fPrintHeight = r.Height
                 fPrintWidth = r.Width
+                r.Dispose()
+                i_map_ref.Dispose()
             Else
                 Dim i_map_ref As New Bitmap(Me.pbPrinting.Image)
                 mapGraphics.DrawImage(i_map_ref, rect_Title.Left, rect_Title.Top)
                 fPrintHeight = i_map_ref.Height
                 fPrintWidth = i_map_ref.Width
+                i_map_ref.Dispose()
 
             End If
 
@@ -420,6 +424,19 @@ Partial Public Class Form1
 
             mapGraphics.DrawString(scaleString, Me.fontPrintLegendText.Font, System.Drawing.Brushes.Black, scaleStartX, rect_PrintLogo.Y - 12)
 
+            br_mstrip.Dispose()
+            br_left.Dispose()
+            br_text.Dispose()
+            br_right.Dispose()
+            br_bg.Dispose()
+            br_box2.Dispose()
+            p_right.Dispose()
+            p_bg.Dispose()
+            br_w.Dispose()
+            iScaledLocus.Dispose()
+            IBigLogo.Dispose()
+            ISouhArrow.Dispose()
+
         End If
 
         ' The flag is cleared whether or not the framed composition ran, before the save dialog
@@ -449,9 +466,10 @@ Partial Public Class Form1
                         fileMap.Save(SaveFileDialog1.FileName, System.Drawing.Imaging.ImageFormat.Tiff)
                         Exit Select
                     Case 6 'emf
-                        fileMap.Save(SaveFileDialog1.FileName, System.Drawing.Imaging.ImageFormat.Emf)
+                        SaveAsEmf(fileMap, SaveFileDialog1.FileName)
                         Exit Select
                 End Select
+                fileMap.Dispose()
             Else
                 ' The unframed export stretches the PB1 image to the form's size, not to the page
                 ' size.
@@ -473,12 +491,58 @@ Partial Public Class Form1
                         outMapRef.Save(SaveFileDialog1.FileName, System.Drawing.Imaging.ImageFormat.Tiff)
                         Exit Select
                     Case 6 'emf
-                        outMapRef.Save(SaveFileDialog1.FileName, System.Drawing.Imaging.ImageFormat.Emf)
+                        SaveAsEmf(outMapRef, SaveFileDialog1.FileName)
                         Exit Select
                 End Select
+                outMapRef.Dispose()
             End If
         End If
 
+        mapGraphics.Dispose()
+        exportMap.Dispose()
+
+    End Sub
+
+    ''' <summary>
+    ''' GDI+ has no EMF encoder and libgdiplus records no metafile, so the file is written here: an
+    ''' EMR_HEADER, one EMR_STRETCHDIBITS record holding the image as a bottom-up 24-bit DIB, and
+    ''' EMR_EOF, at 96 pixels per inch.
+    ''' </summary>
+    Private Sub SaveAsEmf(ByVal img As Image, ByVal fileName As String)
+        Dim w As Integer = img.Width
+        Dim h As Integer = img.Height
+        Dim bmp As New Bitmap(w, h, Imaging.PixelFormat.Format24bppRgb)
+        Using g As Graphics = Graphics.FromImage(bmp)
+            g.DrawImage(img, 0, 0, w, h)
+        End Using
+        Dim data As Imaging.BitmapData = bmp.LockBits(New Rectangle(0, 0, w, h), Imaging.ImageLockMode.ReadOnly, Imaging.PixelFormat.Format24bppRgb)
+        Dim stride As Integer = (w * 3 + 3) And Not 3
+        Dim bits(stride * h - 1) As Byte
+        For y As Integer = 0 To h - 1
+            Runtime.InteropServices.Marshal.Copy(New IntPtr(data.Scan0.ToInt64() + CLng(y) * data.Stride), bits, (h - 1 - y) * stride, w * 3)
+        Next
+        bmp.UnlockBits(data)
+        bmp.Dispose()
+        Using bw As New IO.BinaryWriter(IO.File.Create(fileName))
+            Dim put As Action(Of Integer()) = Sub(values) Array.ForEach(values, Sub(v) bw.Write(v))
+            ' EMR_HEADER: bounds in pixels and frame in 0.01 mm (both inclusive), signature " EMF",
+            ' version, file size, 3 records, 1 handle, no description or palette, and a 96 dpi
+            ' reference device of 960 pixels on 254 mm.
+            put(New Integer() {1, 88, 0, 0, w - 1, h - 1, 0, 0, CInt((w - 1) * 2540 / 96), CInt((h - 1) * 2540 / 96), &H464D4520, &H10000, 88 + 120 + bits.Length + 20, 3})
+            bw.Write(CShort(1))
+            bw.Write(CShort(0))
+            put(New Integer() {0, 0, 0, 960, 960, 254, 254})
+            ' EMR_STRETCHDIBITS: bounds, destination, source rectangle, offsets and sizes of the
+            ' BITMAPINFOHEADER and bits, DIB_RGB_COLORS, SRCCOPY, destination size; then the
+            ' BITMAPINFOHEADER and the bits.
+            put(New Integer() {&H51, 120 + bits.Length, 0, 0, w - 1, h - 1, 0, 0, 0, 0, w, h, 80, 40, 120, bits.Length, 0, &HCC0020, w, h, 40, w, h})
+            bw.Write(CShort(1))
+            bw.Write(CShort(24))
+            put(New Integer() {0, bits.Length, 3780, 3780, 0, 0})
+            bw.Write(bits)
+            ' EMR_EOF with no palette.
+            put(New Integer() {&HE, 20, 0, 16, 20})
+        End Using
     End Sub
 
     ''' <summary>
@@ -496,8 +560,10 @@ Partial Public Class Form1
     Private Sub Form1_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Resize
         ' A full-size background is rescaled to the form's new size on each resize.
         If m_strBackground <> "NONE" AndAlso m_strBackgroundType = "full" Then
-            Dim resizedBackground As New Bitmap(Me.BackgroundImage, Me.Width, Me.Height)
+            Dim oldBackground As Image = Me.BackgroundImage
+            Dim resizedBackground As New Bitmap(oldBackground, Me.Width, Me.Height)
             Me.BackgroundImage = resizedBackground
+            oldBackground.Dispose()
         End If
         m_Sized = True
     End Sub
@@ -663,6 +729,7 @@ Partial Public Class Form1
             ' line is always read. The key match is case-insensitive under Option Compare Text.
             Do While inpString <> "#END_MAIN"
                 newText = infile.ReadLine()
+                If newText Is Nothing Then Exit Do
                 inpString = DeCrypt(newText, "skywalker")
                 Select Case inpString
                     Case Is = strKey
