@@ -83,6 +83,8 @@ Partial Public Class Form1
 
     End Sub
 
+    Private m_hyperCurCache As Cursor
+
     Private Sub btnToolHyper_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnToolHyper.Click
         '### Collapse the other toobar panels
         m_HandPanHaveMouse = False
@@ -98,7 +100,8 @@ Partial Public Class Form1
         Me.btnToolHyper.ForeColor = Color.DarkCyan
         ' Loads the cursor from a resource named "hyper.cur" in the assembly, scoped to this form
         ' type's namespace.
-        mycurs = New Cursor(Me.GetType(), "hyper.cur")
+        If m_hyperCurCache Is Nothing Then m_hyperCurCache = New Cursor(Me.GetType(), "hyper.cur")
+        mycurs = m_hyperCurCache
         Me.btnToolZoomIn.ForeColor = Color.Black
         Me.btnToolZoomOut.ForeColor = Color.Black
         Me.btnToolPan.ForeColor = Color.Black
@@ -179,7 +182,7 @@ Partial Public Class Form1
             End If
 
         End If
-        If comboOpenMap.SelectedText <> "" Then
+        If comboOpenMap.Text <> "" Then
             ' The selection and buffer are cleared before the reload so that old highlights are
             ' not redrawn over the refreshed map.
             g_SELECTION_IDs = Nothing
@@ -263,6 +266,8 @@ Partial Public Class Form1
         frm = System.Drawing.Graphics.FromHwnd(Form.ActiveForm.Handle)
         Dim p As New Pen(ColorIn, intWidth)
         frm.DrawPolygon(p, PointsIn)
+        p.Dispose()
+        frm.Dispose()
     End Sub
 
     'draw a polygon on a PictureBox
@@ -275,6 +280,8 @@ Partial Public Class Form1
         q = PB1.CreateGraphics
 
         q.DrawPolygon(p, PointsIn)
+        p.Dispose()
+        q.Dispose()
     End Sub
 
     'What is this?  Convert a world point to a form point?  A single point?
@@ -559,7 +566,9 @@ Partial Public Class Form1
 
         Dim tmpSingleX, tmpSingleY As Double
         For intLoop = 0 To PointsIn.GetLength(0) - 1
-            PointsTmp(intLoop) = PointsIn(intLoop)
+            PointsTmp(intLoop) = New ms1138.CPoint
+            PointsTmp(intLoop).X = PointsIn(intLoop).X
+            PointsTmp(intLoop).Y = PointsIn(intLoop).Y
         Next
         For intLoop = 0 To PointsTmp.GetLength(0) - 1
             ' X becomes relative to shapeXmin and Y is measured down from shapeYmax, e.g.
