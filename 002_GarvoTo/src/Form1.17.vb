@@ -274,8 +274,8 @@ Partial Public Class Form1
             End Select
 
             If modGeoFunctions.PointInPolygon_NODES(arrPoint, myPoints) Then 'the points should be OUTSIDE
-                pNdx.X = 0 - pNdx.X
-                pNdx.Y = 0 - pNdx.Y
+                pNdx.X = 2 * myPoints(intPoint2).X - pNdx.X
+                pNdx.Y = 2 * myPoints(intPoint2).Y - pNdx.Y
             End If
 
             ' The loop never fills slot 0; after the loop it is set to the first buffered vertex.
@@ -292,6 +292,7 @@ Partial Public Class Form1
         G = Graphics.FromImage(newBM)
 
         G.DrawPolygon(g_PEN_Buffer, bufferPoints)
+        G.Dispose()
 
         PB1.Image = newBM
 
@@ -320,6 +321,8 @@ Partial Public Class Form1
 
             ' The text box's Left and Top are used directly as pixel positions on the image.
             G.DrawString(Me.txtDrawingText.Text, g_DrawingFont, myBush, txtDrawingText.Left, txtDrawingText.Top)
+            G.Dispose()
+            myBush.Dispose()
             PB1.Image = newBM
 
             txtDrawingText.Visible = False
@@ -523,10 +526,10 @@ Partial Public Class Form1
                 pointBufferY.Y = inPolyPoints(arrayTwo).Y - b2
             Else
                 pointBufferX.X = inPolyPoints(arrayOne).X - a2
-                pointBufferX.Y = inPolyPoints(arrayOne).Y - b2
+                pointBufferX.Y = inPolyPoints(arrayOne).Y + b2
 
                 pointBufferY.X = inPolyPoints(arrayTwo).X - a2
-                pointBufferY.Y = inPolyPoints(arrayTwo).Y - b2
+                pointBufferY.Y = inPolyPoints(arrayTwo).Y + b2
             End If
 
 
@@ -572,6 +575,11 @@ Partial Public Class Form1
             GMarker.DrawEllipse(pensX, newRect3Y)       'draw the marker
 
             PB1.Image = newBMMarker
+            GMarker.Dispose()
+            pensY.Dispose()
+            pensX.Dispose()
+            blueBrush.Dispose()
+            goldBrush.Dispose()
             PB1.Refresh()
 
             Dim Slope11 As Double
@@ -588,7 +596,7 @@ Partial Public Class Form1
                 ' A zero-length offset segment has no slope. Its point is added once, directly,
                 ' and the intersection is skipped.
                 If pointBufferY.X = pointBufferX.X And pointBufferY.Y = pointBufferX.Y Then
-                    If pointBufferY.X <> LastX.X And pointBufferY.Y <> LastX.Y Then
+                    If pointBufferY.X <> LastX.X Or pointBufferY.Y <> LastX.Y Then
                         LastX.X = pointBufferY.X
                         LastX.Y = pointBufferY.Y
 
@@ -784,6 +792,7 @@ SKIPPER:
         PB1.Refresh()
 
         G.DrawPolygon(g_PEN_Buffer, point24)
+        G.Dispose()
         PB1.Image = newBM
         PB1.Refresh()
 
@@ -819,6 +828,8 @@ SKIPPER:
         G = Graphics.FromImage(newBM)
         PB1.Refresh()
         G.DrawPolygon(myPen, NewBuff)
+        G.Dispose()
+        myPen.Dispose()
         PB1.Image = newBM
 
         For i = 0 To NewBuff.GetLength(0) - 1
@@ -871,6 +882,7 @@ SKIPPER:
             PB1.Refresh()
 
             G2.DrawPolygon(g_PEN_Buffer, NewBuff)
+            G2.Dispose()
             PB1.Image = newBM2
 
         End If
@@ -954,7 +966,7 @@ SKIPPER:
                 tmpListNum = CInt(VB.Int(e.Y / lstLayers.ItemHeight))
             End If
 
-            If tmpListNum < 0 Then
+            If tmpListNum < 0 Or tmpListNum > lstLayers.Items.Count - 1 Then
                 Exit Sub
             End If
 
