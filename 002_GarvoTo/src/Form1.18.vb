@@ -123,7 +123,7 @@ Partial Public Class Form1
                 If YtopX2 < -10000 Then YtopX2 = -999
                 ' Abs makes XC non-negative, so both offset points move right or stay, and their Y
                 ' is read off the perpendicular through each vertex.
-                Dim XC As Double = Math.Abs((System.Math.Cos(thetaLplus)) * intBuffer)
+                Dim XC As Double = Math.Abs((System.Math.Cos(thetaLplus * (Math.PI / 180))) * intBuffer)
                 arrP.X = CInt(inPolyPoints(ii).X + XC)
                 arrP.Y = CInt(slopeej * arrP.X + YtopX1)
                 arrP2.X = CInt(inPolyPoints(jj).X + XC)
@@ -172,10 +172,10 @@ Partial Public Class Form1
                     'SCREWS UP IF LINES ARE OFF FROM EACH OTHER AND BUFFER IN PERFECT X ORIENTATION (00:51 PM)12/4/2008
                     If slope1 = 0 Then ' if slope1 is 0 then YT3 is the y 
                         NewYpoint_Start.Y = Point_First1.Y
-                        NewYpoint_Start.X = (YT4 - Point_First1.Y) / slope2
+                        NewYpoint_Start.X = (Point_First1.Y - YT4) / slope2
                     ElseIf slope2 = 0 Then ' if slope2 is 0 y=b just the y intercept
                         NewYpoint_Start.Y = arrP.Y
-                        NewYpoint_Start.X = (YT4 - arrP.Y) / slope1
+                        NewYpoint_Start.X = (arrP.Y - YT3) / slope1
                     Else
                         ' Same intersection as y = slope1*x + YT3 against y = slope2*x + YT4;
                         ' slope1 1, YT3 0, slope2 -1, YT4 4 gives y 2 and x 2.
@@ -194,6 +194,8 @@ Partial Public Class Form1
                     Dim solidBrushRed As Object = New SolidBrush(Color.Navy)
                     ' The label is the loop counter, so each mark carries its segment number.
                     newNewGRAPHIC.DrawString(CStr(YtopX), Me.lblXY.Font, solidBrushRed, NewYpoint_Start.X, NewYpoint_Start.Y)
+                    newNewGRAPHIC.Dispose()
+                    CType(solidBrushRed, IDisposable).Dispose()
 
                     PB1.Image = newNewBMP
                     PB1.Refresh()
@@ -632,6 +634,7 @@ skipLink1:
         PB1.Refresh()
 
         grfx.DrawPolygon(g_PEN_Buffer, g_arrayPolyPoints)
+        grfx.Dispose()
         PB1.Image = PB1grfx
         PB1.Refresh()
 
