@@ -182,11 +182,13 @@ Partial Public Class Form1
         strSQL = "SELECT * FROM " & strTABLE
 
         ' Open the destination recordset using a CSV text connection
+        Err.Clear()
         adoCN.Open("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & strLookupPath &
            ";Extended Properties=Text")
 
         ' Open a recordset and put the data to it
         adoRS.Open(strSQL, adoCN, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
+        If Err.Number <> 0 Then MsgBox("Unable to open " & strLookupPath & strTABLE & ": " & Err.Description)
 
         'GOING THRU ADO WITH ALL 2000 LINES WILL TAKE FOREVER
         If Not adoRS.BOF Then  'IF RECORD FOUND
@@ -222,8 +224,10 @@ Partial Public Class Form1
         'BUILDING
         strTABLE = "BUILDING.csv"
         strSQL = "SELECT * FROM " & strTABLE
+        Err.Clear()
         adoCN.Open("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & strLookupPath & ";Extended Properties=Text")
         adoRS.Open(strSQL, adoCN, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
+        If Err.Number <> 0 Then MsgBox("Unable to open " & strLookupPath & strTABLE & ": " & Err.Description)
 
         'GOING THRU ADO WITH ALL 2000 LINES WILL TAKE FOREVER
         i = 0
@@ -253,8 +257,10 @@ Partial Public Class Form1
         'LOT
         strTABLE = "LOT.csv"
         strSQL = "SELECT * FROM " & strTABLE
+        Err.Clear()
         adoCN.Open("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & strLookupPath & ";Extended Properties=Text")
         adoRS.Open(strSQL, adoCN, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
+        If Err.Number <> 0 Then MsgBox("Unable to open " & strLookupPath & strTABLE & ": " & Err.Description)
 
         'GOING THRU ADO WITH ALL 2000 LINES WILL TAKE FOREVER
         i = 0
