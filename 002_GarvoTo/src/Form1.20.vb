@@ -273,9 +273,9 @@ Partial Public Class Form1
 
 
             ' The probe walks out from the edge midpoint along the perpendicular in steps of
-            ' lookStep. n_SUP passes 15 on the sixteenth pass, so the loop always runs 16 times
-            ' and only the last and farthest probe decides the side. With lookStep 0.5 that probe
-            ' sits 8 units out.
+            ' lookStep. It stops at the first probe pair with one point inside and one outside.
+            ' Otherwise n_SUP passes 15 on the sixteenth pass and the last and farthest probe
+            ' decides the side. With lookStep 0.5 that probe sits 8 units out.
             While DIRTY = False
                 isinpolyplus = False
                 isinpoly = False
@@ -340,8 +340,10 @@ Partial Public Class Form1
                 isinpolyplus = PointInPolygon_NODES_1138(PointPlus, inPolyPoints)
                 isinpoly = PointInPolygon_NODES_1138(PointMinus, inPolyPoints)
                 If isinpolyplus = True And isinpoly = False Then
+                    Exit While
                 End If
                 If isinpolyplus = False And isinpoly = True Then
+                    Exit While
                 Else
 
                 End If
@@ -371,7 +373,7 @@ Partial Public Class Form1
             xcomp = Math.Cos(thetaPlusDegree) * intBuffer 'Higher the buffer, the more buffering
             ycomp = Math.Sin(thetaPlusDegree) * intBuffer
             ' Both ends of the edge shift by the same vector, so the offset edge stays parallel to
-            ' the original. If the far plus probe fell outside the polygon the shift goes toward
+            ' the original. If the deciding plus probe fell outside the polygon the shift goes toward
             ' it, otherwise the opposite way. With intBuffer 10 and a plus angle of 0 rad, xcomp
             ' is 10 and ycomp is 0.
             If isinpolyplus = False Then
@@ -478,6 +480,7 @@ Partial Public Class Form1
                     minbufferpolypoints(minbufferpolypoints.Length - 1).X = path11.PathPoints(pathIndex).X
                     minbufferpolypoints(minbufferpolypoints.Length - 1).Y = path11.PathPoints(pathIndex).Y
                 Next pathIndex
+                path11.Dispose()
             End If
 
 
