@@ -259,10 +259,11 @@ Partial Public Class Form1
                 bLooping = False
                 Dim bCheck1 As Boolean
                 Dim bcheck2 As Boolean
-                ' Only the last probe decides the side. The loop always stops after 16 passes
-                ' because counterListener passes 15 long before LoopStopCounter. bCheck1 and
-                ' bcheck2 therefore hold the result for points 16 * lookStep from the edge
-                ' midpoint. With lookStep 2, that is 32 units out on each side.
+                ' The last probe decides the side. The loop stops at the first probe pair with
+                ' one point inside and the other outside, or after 16 passes because
+                ' counterListener passes 15 long before LoopStopCounter. bCheck1 and bcheck2 hold
+                ' the result for points at most 16 * lookStep from the edge midpoint. With
+                ' lookStep 2, that is at most 32 units out on each side.
                 While bLooping = False
                     bCheck1 = False
                     bcheck2 = False
@@ -291,8 +292,10 @@ Partial Public Class Form1
                     bCheck1 = PointInPolygon_NODES_1138(pTestPCMiddlePTPlus, geometryPartFormWorld)
                     bcheck2 = PointInPolygon_NODES_1138(pTestPClMiddlePTMinus, geometryPartFormWorld)
                     If bCheck1 = True And bcheck2 = False Then
+                        bLooping = True
                     End If
                     If bCheck1 = False And bcheck2 = True Then
+                        bLooping = True
                     End If
                     midBufferX = midBufferX + lookStep
                     counterListener = counterListener + 1
@@ -449,6 +452,7 @@ Partial Public Class Form1
                         combinedArray(combinedArray.Length - 1).X = pGraphPath.PathPoints(k).X
                         combinedArray(combinedArray.Length - 1).Y = pGraphPath.PathPoints(k).Y
                     Next
+                    pGraphPath.Dispose()
 
                 End If
 
@@ -536,6 +540,7 @@ nextone:
         g.SmoothingMode = Drawing2D.SmoothingMode.AntiAlias
         PB1.Refresh()
         g.DrawPolygon(g_PEN_Buffer, g_arrayPolyPoints)
+        g.Dispose()
 
         Dim xI As Integer
 
@@ -648,6 +653,12 @@ nextone:
         If intColor = 4 Then
             g.DrawEllipse(colBBB, Circlearea)
         End If
+
+        g.Dispose()
+        colYYY.Dispose()
+        colGGG.Dispose()
+        colRRR.Dispose()
+        colBBB.Dispose()
 
 
         PB1.Image = MyBitmap
