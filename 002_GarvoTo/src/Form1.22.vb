@@ -142,7 +142,7 @@ Partial Public Class Form1
         'GENERALIZE SHAPES
 
         For i = 0 To g_BUFFER_POLYS.Length - 1
-            If CDbl(g_dblGenTol) >= 0 Then
+            If CDbl(g_dblGenBufferTol) >= 0 Then
                 generalizeShp.LetPolyline2(g_BUFFER_POLYS(i))
                 generalizeShp.Generalize(g_dblGenBufferTol, False)
                 generalizeShp.GetResultCPoly(g_BUFFER_POLYS(i))
@@ -216,6 +216,11 @@ Partial Public Class Form1
         If g_SelectWithinBufferAddAmount = -1 Then
             ' -1 means the margin is derived as twice the typed distance, so "20" gives a
             ' margin of 40, rounded to Integer.
+            If Not IsNumeric(strBufferSize) Then
+                MsgBox("Please enter numbers only for buffer size.")
+                Me.Cursor = CurCursor
+                Exit Sub
+            End If
             selectWithinBufferAmountToAdd = (strBufferSize * 2)
         Else
             selectWithinBufferAmountToAdd = g_SelectWithinBufferAddAmount
@@ -247,14 +252,14 @@ Partial Public Class Form1
         Next
 
         'get text for each parcel
-        If g_SELECTION_IDs.Length > g_AddSelTextLimit Then
+        If g_SELECTION_IDs IsNot Nothing AndAlso g_SELECTION_IDs.Length > g_AddSelTextLimit Then
             ' Above g_AddSelTextLimit the text pass is optional. Declining keeps
             ' g_SELECTION_TEXT from an earlier run.
             If MsgBox("More than " & g_AddSelTextLimit & " features selected. Gathering text information will take some time." & vbCrLf & _
                       "Would you like to gather text information?", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
                 AddSelectionText()
             End If
-        Else
+        ElseIf g_SELECTION_IDs IsNot Nothing Then
             AddSelectionText()
         End If
 
@@ -295,8 +300,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub AddSelectionText()
-        ' Any failure shows one message and skips the lines below that hide the progress bar
-        ' and notice.
+        ' Any failure shows one message, then hides the progress bar and notice.
         On Error GoTo Err
         Dim i, g_iRecordCounter As Integer
         Dim prpLayerName, strTableValue, strTableLayerName, strTableLayerJoinField,
@@ -345,6 +349,13 @@ Partial Public Class Form1
             strTable2LayerName = strTable2LayerName.Remove(0, 1)
             strTable2LayerJoinField = readGis(varProjPath & varMapName & ".gis", "#LAY_" & ParcelLayer & "_JNFLFLD2")
             strTable2LayerJoinField = strTable2LayerJoinField.Remove(0, 1)
+        End If
+        If strTable2LayerName IsNot Nothing AndAlso strTable2LayerName.StartsWith("..\Data\Tables\") Then
+            If g_UseUserDir > 0 Then
+                strTable2LayerName = strTable2LayerName.Replace("..\Data\Tables\", Application.UserAppDataPath & "\Data\Tables\")
+            Else
+                strTable2LayerName = strTable2LayerName.Replace("..\Data\Tables\", Application.StartupPath & "\Data\Tables\")
+            End If
         End If
 
         g_SELECTION_TEXT = Nothing
@@ -446,6 +457,9 @@ Partial Public Class Form1
         Exit Sub
 Err:
         MsgBox("Error adding selection text.")
+        Me.ProgressBar1.Visible = False
+        Me.txtNotice.Text = ""
+        Me.txtNotice.Visible = False
     End Sub
 
     Private Sub PositiveWholeNumbersOnly_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles _
@@ -480,11 +494,6 @@ Err:
         ' Shorter lists are searched on every keystroke.
         If Me.lstZoom2.Items.Count > g_TooManyRecordsToSearchListsOnEachCharClick Then
             If Asc(e.KeyChar) = 13 Then
-                ' Typing over a selection clears the box first, so the search starts from the
-                ' new text.
-                If Me.txtSearchParcel.SelectedText <> "" Then
-                    Me.txtSearchParcel.Text = ""
-                End If
                 sst = UCase(Me.txtSearchParcel.Text)
                 For i = 0 To Me.lstZoom2.Items.Count - 1
                     Dim r As DataRowView
