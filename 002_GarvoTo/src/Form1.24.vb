@@ -38,9 +38,14 @@ Partial Public Class Form1
         GIS.IG88_Zoom = j
 
         ' With fewer than two listed parcels, the whole selection is reset through ClearSelection
-        ' instead of shrinking the arrays.
+        ' instead of shrinking the arrays, but only when a highlighted feature is in the list.
         If Me.lstSelParcelIDs.Items.Count < 2 Then
-            ClearSelection()
+            For i = 0 To g_SELECTION_IDs.Length - 1
+                If Me.lstSelGISIDs.Items.Contains(g_SELECTION_IDs(i)) Then
+                    ClearSelection()
+                    Exit For
+                End If
+            Next
         Else
             Dim searchIDX As Integer
             For i = 0 To g_SELECTION_IDs.Length - 1
@@ -203,7 +208,7 @@ Partial Public Class Form1
         Dim myLayerName As String = m_ParcelLayerName
         Dim myNewdoc As String = g_DocumentsPath & "Labels.txt"
         Dim myDocPath As String = g_DocumentsPath
-        Dim myValuesDelimited As String
+        Dim myValuesDelimited As String = ""
         Dim myFields As Collection
         Dim myJoinedFields As Collection
         Dim lockField, lockDuplicate As Boolean
