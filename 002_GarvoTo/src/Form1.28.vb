@@ -530,6 +530,8 @@ Partial Public Class Form1
                     buffPoints(buffPoints.Length - 1).Y = g_arcpath.PathPoints(pCount).Y
                 Next
 
+                g_arcpath.Dispose()
+
             End If
 
             ' The order per edge is the corner arc around the start vertex, then the edge's two
@@ -738,11 +740,11 @@ bType:
         ' Remove(0, 1) throw ArgumentOutOfRangeException.
         ParcelJNFLD = ParcelJNFLD.Remove(0, 1)
 
-        Dim sTab As String
-        Dim sJnFld As String
+        Dim sTab As String = ""
+        Dim sJnFld As String = ""
 
         ' With Option Compare Text this test is case-insensitive, so "none" also skips the join
-        ' lookup. sTab and sJnFld are assigned only inside this block.
+        ' lookup. sTab and sJnFld are read from the file only inside this block.
         If ParcelJNFLD <> "NONE" Then
             sTab = readGis(g_ProjectPath & fgMapName & ".gis", "#LAY_" & fgLayerName & "_JNFL")
             sTab = sTab.Remove(0, 1)
@@ -793,7 +795,7 @@ bType:
 
         Dim i As Integer
         Dim selStr As String
-        Dim strArray(1) As String
+        Dim strArray(0) As String
         Dim csvstr As String
 
         'Loop through selected list
