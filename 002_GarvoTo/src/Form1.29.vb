@@ -52,7 +52,7 @@ Partial Public Class Form1
         ' an empty string.
         strFieldJnfld = strFieldJnfld.Remove(0, 1)
 
-        Dim strTargTable, strTargField As String
+        Dim strTargTable As String = "", strTargField As String = ""
 
         If strFieldJnfld <> "NONE" Then
             ' find what table and the field we need to join on
@@ -107,7 +107,7 @@ Partial Public Class Form1
         ' do the SQL query here
         Dim idx As Integer
 
-        ReDim fieldNames(1)
+        ReDim fieldNames(0)
 
 
         For idx = 0 To Me.lstSelParcelIDs.Items.Count - 1
