@@ -609,6 +609,7 @@ Partial Public Class Form1
             'Assign the Icon property of the form to the Icon object: ic
             Me.Icon = ic
             g_frmInfo.Icon = ic
+            streamIcon.Close()
             streamIcon = Nothing
         End If
 
