@@ -540,6 +540,7 @@ Partial Public Class Form1
             While readPlugins.Peek > -1
                 comboPlugins.Items.Add(readPlugins.ReadLine())
             End While
+            readPlugins.Close()
 
         End If
 
@@ -625,7 +626,7 @@ Partial Public Class Form1
         g_CurrentMapName = ""
         For y = 0 To comboOpenMap.Items.Count - 1
             If comboOpenMap.Items(y) = m_strDefaultMap Then
-                g_CurrentMapName = comboOpenMap.Text
+                g_CurrentMapName = CStr(comboOpenMap.Items(y))
 
                 If g_CurrentMapName.StartsWith("*") Then
                     g_ProjectPath = g_strNetworkMapDir
