@@ -188,15 +188,15 @@ Partial Public Class Form1
     ''' Passing 0 for lpRect marks the whole client area for repainting. A nonzero bErase erases the
     ''' background before the repaint.
     ''' </summary>
-    Private Declare Function InvalidateRect Lib "user32" (ByVal hwnd As Long, ByVal lpRect As Long, _
-    ByVal bErase As Long) As Long
+    Private Declare Function InvalidateRect Lib "user32" (ByVal hwnd As IntPtr, ByVal lpRect As IntPtr, _
+    ByVal bErase As Integer) As Integer
 
     ''' <summary>
     ''' ShellExecute returns a value above 32 on success. A value of 32 or less is one of the error
     ''' codes declared below, and 0 means the system ran out of memory or resources. Because of the
     ''' "A" alias and the Declare defaults, strings are passed as ANSI.
     ''' </summary>
-    Private Declare Function ShellExecute Lib "shell32.dll" Alias "ShellExecuteA" (ByVal hwnd As Long, ByVal lpOperation As String, ByVal lpFile As String, ByVal lpParameters As String, ByVal lpDirectory As String, ByVal nShowCmd As Long) As Long
+    Private Declare Function ShellExecute Lib "shell32.dll" Alias "ShellExecuteA" (ByVal hwnd As IntPtr, ByVal lpOperation As String, ByVal lpFile As String, ByVal lpParameters As String, ByVal lpDirectory As String, ByVal nShowCmd As Integer) As Integer
 
     ''' <summary>
     ''' FindWindow returns zero when no top-level window matches. Nothing for either argument is
