@@ -78,7 +78,14 @@ Public Class GeneralizeShapes
 		'*******************************************************
 		ReDim m_uPoly(lByteLen \ Marshal.SizeOf(tmpPoint))
 		'Access memory and assign point values
-		CopyMemory(VarPtr(m_uPoly(1)), lPtr, lByteLen)
+		Dim i As Integer, pPt As CPoint
+		For i = 1 To UBound(m_uPoly)
+			tmpPoint = CType(Marshal.PtrToStructure(New IntPtr(CLng(lPtr) + CLng(i - 1) * Marshal.SizeOf(tmpPoint)), GetType(Type_Point)), Type_Point)
+			pPt = New CPoint
+			pPt.X = tmpPoint.X
+			pPt.Y = tmpPoint.Y
+			m_uPoly(i) = pPt
+		Next i
 		'*******************************************************
 	End Sub
 	Public Sub LetPolyline2(ByVal PolyIn As CPolygon)
