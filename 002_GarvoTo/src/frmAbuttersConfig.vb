@@ -65,40 +65,40 @@ Public Class frmAbuttersConfig
 
         ' This finds the EDIT child window of the combo box. If the handle is zero, the box has no
         ' text box and no message is sent.
-        hc = FindWindowEx(comboLayers.Handle, 0, "EDIT", String.Empty)
+        hc = FindWindowEx(comboLayers.Handle, 0, "EDIT", Nothing)
         If Not hc.Equals(IntPtr.Zero) Then
             SendMessage(hc, EM_SETREADONLY, True, 0)
         End If
 
-        hc = FindWindowEx(ComboBox1.Handle, 0, "EDIT", String.Empty)
+        hc = FindWindowEx(ComboBox1.Handle, 0, "EDIT", Nothing)
         If Not hc.Equals(IntPtr.Zero) Then
             SendMessage(hc, EM_SETREADONLY, True, 0)
         End If
-        hc = FindWindowEx(ComboBox2.Handle, 0, "EDIT", String.Empty)
+        hc = FindWindowEx(ComboBox2.Handle, 0, "EDIT", Nothing)
         If Not hc.Equals(IntPtr.Zero) Then
             SendMessage(hc, EM_SETREADONLY, True, 0)
         End If
-        hc = FindWindowEx(ComboBox3.Handle, 0, "EDIT", String.Empty)
+        hc = FindWindowEx(ComboBox3.Handle, 0, "EDIT", Nothing)
         If Not hc.Equals(IntPtr.Zero) Then
             SendMessage(hc, EM_SETREADONLY, True, 0)
         End If
-        hc = FindWindowEx(ComboBox4.Handle, 0, "EDIT", String.Empty)
+        hc = FindWindowEx(ComboBox4.Handle, 0, "EDIT", Nothing)
         If Not hc.Equals(IntPtr.Zero) Then
             SendMessage(hc, EM_SETREADONLY, True, 0)
         End If
-        hc = FindWindowEx(ComboBox5.Handle, 0, "EDIT", String.Empty)
+        hc = FindWindowEx(ComboBox5.Handle, 0, "EDIT", Nothing)
         If Not hc.Equals(IntPtr.Zero) Then
             SendMessage(hc, EM_SETREADONLY, True, 0)
         End If
-        hc = FindWindowEx(ComboBox6.Handle, 0, "EDIT", String.Empty)
+        hc = FindWindowEx(ComboBox6.Handle, 0, "EDIT", Nothing)
         If Not hc.Equals(IntPtr.Zero) Then
             SendMessage(hc, EM_SETREADONLY, True, 0)
         End If
-        hc = FindWindowEx(ComboBox7.Handle, 0, "EDIT", String.Empty)
+        hc = FindWindowEx(ComboBox7.Handle, 0, "EDIT", Nothing)
         If Not hc.Equals(IntPtr.Zero) Then
             SendMessage(hc, EM_SETREADONLY, True, 0)
         End If
-        hc = FindWindowEx(ComboBox8.Handle, 0, "EDIT", String.Empty)
+        hc = FindWindowEx(ComboBox8.Handle, 0, "EDIT", Nothing)
         If Not hc.Equals(IntPtr.Zero) Then
             SendMessage(hc, EM_SETREADONLY, True, 0)
         End If
@@ -107,6 +107,10 @@ Public Class frmAbuttersConfig
 LocalErr:
         Me.Cursor = Nothing
         MsgBox("Error loading form.")
+    End Sub
+
+    Private Sub frmAbuttersConfig_FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs) Handles Me.FormClosed
+        If Not callingForm Is Nothing Then callingForm.Enabled = True
     End Sub
 
     ''' <summary>
@@ -244,7 +248,7 @@ LocalErr:
         InFile2.Close()
         InFile2 = Nothing
 
-        If bWrite = 4 Then bIsNew = True
+        If bWrite > 0 Then bIsNew = True
 
         InFile3 = File.OpenRead(lConfig)
         aReader2 = New StreamReader(InFile3)
