@@ -157,6 +157,7 @@ ErrorHandler:
 
         Exit Function
 ErrorHandler:
+        If Not datafs Is Nothing Then datafs.Close()
         MsgBox("Error reading .gis file: " & strGISfile & vbCrLf & "Key: " & strKey)
     End Function
 
@@ -214,8 +215,9 @@ ErrorHandler:
 
         Dim strConfigLine As String
         Dim configFsRead As System.IO.FileStream
-        ' If "config" does not exist, this raises and the save error is shown. By then "fields"
-        ' has already been rewritten.
+        ' If "config" does not exist, an empty one is created first so that no old values are
+        ' read back.
+        If Not System.IO.File.Exists(strConfig) Then System.IO.File.Create(strConfig).Close()
         configFsRead = System.IO.File.OpenRead(strConfig)
         Dim reader As System.IO.StreamReader = New System.IO.StreamReader(configFsRead)
         Dim lineCount As Integer
@@ -323,6 +325,7 @@ ErrorHandler:
 
         Exit Function
 ErrorHandler:
+        If Not datafs Is Nothing Then datafs.Close()
         MsgBox("Error reading .gis file: " & strGISfile & vbCrLf & "Key: " & strKey)
     End Function
 
