@@ -31,7 +31,9 @@ Public Class frmAttributes
         g_isAttributeViewerOpen = True
         Dim MyIcon As Icon
         If System.IO.File.Exists(g_IconPath & "icon5.ico") Then
-            MyIcon = New Icon(New System.IO.StreamReader(g_IconPath & "icon5.ico").BaseStream, 16, 16)
+            Using srIcon As New System.IO.StreamReader(g_IconPath & "icon5.ico")
+                MyIcon = New Icon(srIcon.BaseStream, 16, 16)
+            End Using
             Me.Icon = MyIcon
         End If
         ListBox1.Items.Clear()
@@ -62,6 +64,7 @@ Public Class frmAttributes
         strDBFfileName = "zx8x25hj.dbf"
         Dim rst As New ADODB.Recordset
         Dim dt As New DataTable(strLayerName)
+        Try
 
         ' The map file value has the form "DATA <name>". The prefix is stripped to leave the table
         ' name.
@@ -125,14 +128,18 @@ Public Class frmAttributes
             lblCount.Text = dt.Rows.Count & " total features"
             rst.Close()
             cnl.Close()
-            If System.IO.File.Exists(g_DataPath & strDBFfileName) Then
-                System.IO.File.Delete(g_DataPath & strDBFfileName)
+            If System.IO.File.Exists(g_TempPath & strDBFfileName) Then
+                System.IO.File.Delete(g_TempPath & strDBFfileName)
             End If
         End If
         ' The designer starts this button disabled. It is enabled only after a table has been
         ' bound.
         btnZoomOut.Enabled = True
-        Me.Cursor = Nothing
+        Finally
+            If rst.State <> ADODB.ObjectStateEnum.adStateClosed Then rst.Close()
+            If cnl.State <> ADODB.ObjectStateEnum.adStateClosed Then cnl.Close()
+            Me.Cursor = Nothing
+        End Try
     End Sub
 
 

@@ -16,6 +16,12 @@ Public Class Connection
         m_connectionString = ConnectionString
     End Sub
 
+    Public ReadOnly Property State() As Integer
+        Get
+            Return If(m_connectionString Is Nothing, ObjectStateEnum.adStateClosed, ObjectStateEnum.adStateOpen)
+        End Get
+    End Property
+
     Public Sub Close()
         If m_connectionString Is Nothing Then Throw New InvalidOperationException("Operation is not allowed when the object is closed.")
         m_connectionString = Nothing
@@ -29,4 +35,9 @@ End Class
 
 Public Enum ConnectOptionEnum
     adConnectUnspecified = -1
+End Enum
+
+Public Enum ObjectStateEnum
+    adStateClosed = 0
+    adStateOpen = 1
 End Enum

@@ -18,6 +18,12 @@ Public Class Recordset
         m_rows = Nothing
     End Sub
 
+    Public ReadOnly Property State() As Integer
+        Get
+            Return If(m_rows Is Nothing, ObjectStateEnum.adStateClosed, ObjectStateEnum.adStateOpen)
+        End Get
+    End Property
+
     Public ReadOnly Property EOF() As Boolean
         Get
             Return m_position >= Rows().Rows.Count
