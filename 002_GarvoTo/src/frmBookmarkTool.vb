@@ -97,6 +97,7 @@ Public Class frmBookmarkTool
         msReader = New System.IO.StreamReader(msFile)
 
         'read the file and load all lines with ### into the listbox
+        Try
         While msReader.Peek > -1
             strTemp = msReader.ReadLine
             lngIndex = InStr(strTemp, "###", CompareMethod.Text)
@@ -120,7 +121,9 @@ Public Class frmBookmarkTool
                 End If
             End If
         End While
-        msReader.Close()
+        Finally
+            msReader.Close()
+        End Try
     End Sub
 
     Private Sub lstNames_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lstNames.SelectedIndexChanged
