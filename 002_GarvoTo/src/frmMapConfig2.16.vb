@@ -15,7 +15,7 @@ Partial Public Class frmMapConfig2
         C_txtRZ.Text = ""
         Dim da As New Odbc.OdbcDataAdapter
         Dim ds As New DataSet
-        On Error Resume Next
+        On Error GoTo RZLayerError
         Dim i As Integer
         If Not C_comboRZlayer.SelectedItem = "NONE" Then
             tableFile = callingForm.readGis(g_ProjectPath & callingForm.comboOpenMap.SelectedItem & ".gis", "#LAY_" & C_comboRZlayer.SelectedItem & "_DATA")
@@ -89,6 +89,10 @@ Partial Public Class frmMapConfig2
             C_comboRZfield.Enabled = False
         End If
         Cursor = Nothing
+        Exit Sub
+RZLayerError:
+        Cursor = Nothing
+        MsgBox(Err.Description)
 
     End Sub
 
@@ -106,6 +110,8 @@ Partial Public Class frmMapConfig2
             C_comboFullScreenSelect.Enabled = True
             C_comboTiledSelect.Enabled = False
             C_btnColor.Enabled = False
+        Else
+            Return
         End If
         If Not C_comboFullScreenSelect.SelectedItem = Nothing Then
             Cursor = Cursors.WaitCursor
@@ -115,8 +121,9 @@ Partial Public Class frmMapConfig2
             m_strBackgroundDir = g_BackgroundPath & "Full\"
             m_strBackgroundType = "full"
             m_strBackground = C_comboFullScreenSelect.SelectedItem
-            callingForm.BackgroundImage = Image.FromFile(m_strBackgroundDir & m_strBackground)
-            Dim resizedimage2 As New Bitmap(callingForm.BackgroundImage, callingForm.Width, callingForm.Height)
+            Dim loadedImage As Image = Image.FromFile(m_strBackgroundDir & m_strBackground)
+            Dim resizedimage2 As New Bitmap(loadedImage, callingForm.Width, callingForm.Height)
+            loadedImage.Dispose()
             callingForm.BackgroundImage = resizedimage2
             If System.IO.File.Exists(g_ConfigPath) Then
                 System.IO.File.Delete(g_ConfigPath)
