@@ -240,11 +240,11 @@ Partial Public Class frmMapConfig2
             Dim sTableType As String
             Dim sNewfName As String
             sNewfName = OpenFileDialog2.FileName
-            ' String.EndsWith is case-sensitive even under Option Compare Text. An upper-case
-            ' extension leaves sTableType empty, and then no fields are listed.
-            If sNewfName.EndsWith("csv") Then sTableType = "csv"
-            If sNewfName.EndsWith("txt") Then sTableType = "txt"
-            If sNewfName.EndsWith("dbf") Then sTableType = "dbf"
+            ' String.EndsWith is case-sensitive even under Option Compare Text, so each test
+            ' asks for a case-insensitive comparison.
+            If sNewfName.EndsWith("csv", StringComparison.OrdinalIgnoreCase) Then sTableType = "csv"
+            If sNewfName.EndsWith("txt", StringComparison.OrdinalIgnoreCase) Then sTableType = "txt"
+            If sNewfName.EndsWith("dbf", StringComparison.OrdinalIgnoreCase) Then sTableType = "dbf"
 
             Dim finfo As FileInfo
             Dim sNewDir As String
@@ -379,7 +379,13 @@ Partial Public Class frmMapConfig2
                     ' Jet's dBASE IV provider treats the folder as the database and each .dbf file
                     ' as a table.
                     adoCn.Open("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & sNewDir & ";Extended Properties=DBASE IV")
+                    On Error Resume Next
                     rst.Open(selectCommand, adoCn, CursorTypeEnum.adOpenForwardOnly, LockTypeEnum.adLockReadOnly)
+                    If Err.Number <> 0 Then
+                        adoCn.Close()
+                        GoTo err_handle
+                    End If
+                    On Error GoTo err_handle
 
                     comboTableJoinField.Items.Clear()
                     Dim iField As Integer
