@@ -212,16 +212,16 @@ Partial Public Class frmMapConfig2
             comboTableJoinField2.Items.Clear()
             Dim strFullPath As String = (OpenFileDialog2.FileName)
             Dim strFileExt As String
-            ' String.EndsWith compares case-sensitively whatever Option Compare says. A name
-            ' ending in "CSV" leaves strFileExt unset, no Case matches, and the field list stays
-            ' empty.
-            If strFullPath.EndsWith("csv") Then
+            ' String.EndsWith ignores Option Compare, so each test asks for a case-insensitive
+            ' comparison. A name ending in "CSV" is treated as csv, and the field list is
+            ' filled.
+            If strFullPath.EndsWith("csv", StringComparison.OrdinalIgnoreCase) Then
                 strFileExt = "csv"
             End If
-            If strFullPath.EndsWith("txt") Then
+            If strFullPath.EndsWith("txt", StringComparison.OrdinalIgnoreCase) Then
                 strFileExt = "txt"
             End If
-            If strFullPath.EndsWith("dbf") Then
+            If strFullPath.EndsWith("dbf", StringComparison.OrdinalIgnoreCase) Then
                 strFileExt = "dbf"
             End If
 
@@ -349,7 +349,7 @@ Partial Public Class frmMapConfig2
                     ' C:\data and SELECT * FROM parcels.
                     dataConn.Open("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & strTablePath & ";Extended Properties=DBASE IV")
                     ' Only field names are needed, so a forward-only, read-only cursor is enough.
-                    dataRS.Open(strSQL, dataConn, CursorTypeEnum.adOpenForwardOnly, LockTypeEnum.adLockReadOnly)
+                    OpenReadOnlyOrClose(dataRS, strSQL, dataConn)
                     comboTableJoinField2.Items.Clear()
                     For f = 0 To dataRS.Fields.Count - 1
                         comboTableJoinField2.Items.Add(dataRS.Fields.Item(f).Name.ToString)
@@ -599,6 +599,15 @@ L0:
 
         End If
         Me.Cursor = Nothing
+    End Sub
+
+    Private Sub OpenReadOnlyOrClose(ByVal rs As ADODB.Recordset, ByVal strSQL As String, ByVal conn As ADODB.Connection)
+        Try
+            rs.Open(strSQL, conn, CursorTypeEnum.adOpenForwardOnly, LockTypeEnum.adLockReadOnly)
+        Catch
+            conn.Close()
+            Throw
+        End Try
     End Sub
 
     Private Sub C_comboRZfield2_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles C_comboRZfield2.SelectedIndexChanged
