@@ -61,10 +61,14 @@ Partial Public Class frmMapConfig2
             End If
             cnt += 1
             ' This caps the copy if no #END_MAIN line is found. After the message the partial copy
-            ' still replaces the source file below.
+            ' is discarded and the source file is left as it was.
             If cnt > 500000 Then
                 MsgBox("500000 line limit reached")
-                Exit While
+                srTmpGIS.Close()
+                swTmpGIS.Close()
+                File.Delete(strTmpTmpGIS)
+                Me.Cursor = Nothing
+                Exit Sub
             End If
         End While
         ' Both streams must be closed before the delete and move. Open handles lock the files, and
@@ -565,6 +569,11 @@ Partial Public Class frmMapConfig2
         Me.Cursor = Cursors.WaitCursor
         Dim strTmpGIS1 As String = g_ProjectPath & callingForm.comboOpenMap.SelectedItem & ".gis"
         Dim strTmpTmpGIS1 As String = g_TempPath & callingForm.comboOpenMap.SelectedItem & "_tmp1.gis"
+        If Not File.Exists(strTmpTmpGIS1) Then
+            MsgBox(strTmpTmpGIS1 & " not found")
+            Me.Cursor = Nothing
+            Exit Sub
+        End If
         File.Delete(strTmpGIS1)
         File.Move(strTmpTmpGIS1, strTmpGIS1)
 
