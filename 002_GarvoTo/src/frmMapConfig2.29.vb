@@ -9,6 +9,7 @@ Partial Public Class frmMapConfig2
     Private Sub btnOTB_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOTB.Click
 
         Dim Fileext As String
+        Dim adoConn As Connection = Nothing
         On Error GoTo objerr
         Dim i As Integer
 
@@ -99,7 +100,7 @@ Partial Public Class frmMapConfig2
                     Dim strLine As String
                     Dim strHold As String
 
-                    fsFile = System.IO.File.OpenRead(strFilename)
+                    fsFile = System.IO.File.OpenRead(OpenFileDialog2.FileName)
                     sr = New StreamReader(fsFile)
                     ' Only the header line is read. An empty file gives Nothing here, so the
                     ' IndexOf call below fails and the error handler shows the message.
@@ -123,6 +124,10 @@ Partial Public Class frmMapConfig2
                         C_comboRZfield2.Items.Add("*" & UCase(strLine))
                     Loop
                     cboTJF.Items.Add(strText)
+                    C_comboAZstreet.Items.Add("*" & UCase(strText))
+                    C_comboAddressField.Items.Add("*" & UCase(strText))
+                    C_comboRZfield.Items.Add("*" & UCase(strText))
+                    C_comboRZfield2.Items.Add("*" & UCase(strText))
 
 
                 Case "txt"
@@ -132,7 +137,7 @@ Partial Public Class frmMapConfig2
                     Dim strLine As String
                     Dim strHold As String
 
-                    fsFile = System.IO.File.OpenRead(strFilename)
+                    fsFile = System.IO.File.OpenRead(OpenFileDialog2.FileName)
                     sr = New StreamReader(fsFile)
                     strHold = sr.ReadLine
                     sr.Close()
@@ -149,11 +154,15 @@ Partial Public Class frmMapConfig2
                         C_comboRZfield2.Items.Add("*" & UCase(strLine))
                     Loop
                     cboTJF.Items.Add(strText)
+                    C_comboAZstreet.Items.Add("*" & UCase(strText))
+                    C_comboAddressField.Items.Add("*" & UCase(strText))
+                    C_comboRZfield.Items.Add("*" & UCase(strText))
+                    C_comboRZfield2.Items.Add("*" & UCase(strText))
 
                 Case "dbf"
                     Dim strsource As String
                     Dim strSQL As String
-                    Dim adoConn As New Connection
+                    adoConn = New Connection
                     Dim adoRS As New Recordset
                     strsource = "Provider=MSDASQL/SQLServer ODBC;Driver={Microsoft Visual FoxPro Driver};SourceType=DBF;SourceDB=" & strFolder & ";InternetTimeout=300000;" & _
                                         "Transact Updates=False"
@@ -196,6 +205,9 @@ Partial Public Class frmMapConfig2
         Exit Sub
 objerr:
 
+        If adoConn IsNot Nothing AndAlso (adoConn.State And ObjectStateEnum.adStateOpen) <> 0 Then
+            adoConn.Close()
+        End If
         MsgBox("There was a problem accessing the table")
         Me.Cursor = Nothing
     End Sub
