@@ -16,6 +16,7 @@ Partial Public Class frmMapConfig2
         ' that lead back here. The flag is cleared only at the end.
         If m_isInit = True Then Exit Sub
         m_isInit = True
+        Try
 
         Cursor = Cursors.WaitCursor
 
@@ -92,8 +93,10 @@ Partial Public Class frmMapConfig2
         m_isMapLoaded = True
         LoadMapConfig()
 
+        Finally
         m_isInit = False
 
         Cursor = Nothing
+        End Try
     End Sub
 End Class
