@@ -117,9 +117,25 @@ Partial Public Class frmMapConfig2
         reader1.Close()
         writer1.Close()
 
-        File.Delete(strGISmain)
+        ' Under Option Compare Text a new name differing only in case counts as the same name, so
+        ' the old file is removed before the move in that case.
+        If strNewMapName = strOldMapName Then
+            File.Delete(strGISmain)
+        End If
         ' File.Move does not overwrite, so the new name must not match an existing .gis file.
-        File.Move(strGISTemp1, g_ProjectPath & strNewMapName & ".gis")
+        Try
+            File.Move(strGISTemp1, g_ProjectPath & strNewMapName & ".gis")
+        Catch ex As Exception
+            File.Delete(strGISTemp1)
+            Me.TopMost = False
+            MsgBox(ex.Message)
+            Me.TopMost = True
+            Me.Cursor = Nothing
+            Exit Sub
+        End Try
+        If strNewMapName <> strOldMapName Then
+            File.Delete(strGISmain)
+        End If
 
         ' For any other map each list is edited in place. The old name must be in all three lists,
         ' because IndexOf returns -1 when it is missing and Items(-1) throws.
