@@ -109,6 +109,7 @@ Public Class frmMultiAdd
 
             ' Jet opens the dBASE IV folder named in h_path and runs the query held in the hidden
             ' h_query label.
+            Try
             conn.Open("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & h_path.Text & ";Extended Properties=DBASE IV")
 
             rs.Open(sql, conn, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
@@ -194,9 +195,12 @@ Public Class frmMultiAdd
 
             End Select
 
+            Finally
+            If Not stream Is Nothing Then stream.Close()
             ' The recordset is closed before the connection it was opened on.
-            rs.Close()
-            conn.Close()
+            If rs.State <> ADODB.ObjectStateEnum.adStateClosed Then rs.Close()
+            If conn.State <> ADODB.ObjectStateEnum.adStateClosed Then conn.Close()
+            End Try
 
         Else
             Exit Sub
