@@ -99,7 +99,7 @@ Public Class frmSymbols
         rsADO.Close()
         cnADO.Close()
 
-        If (System.IO.File.Exists(modPublic.g_DataPath & strFILENAME)) Then System.IO.File.Delete(modPublic.g_DataPath & strFILENAME)
+        If (System.IO.File.Exists(modPublic.g_TempPath & strFILENAME)) Then System.IO.File.Delete(modPublic.g_TempPath & strFILENAME)
 
         Me.Cursor = Nothing
 
@@ -145,6 +145,7 @@ Public Class frmSymbols
         Next
 
         If intField1 < 0 Then
+            Me.lstValues.DataSource = Nothing
             Me.lstValues.Items.Add("Field Not Found")
         Else
             Me.lstValues.DataSource = ds.Tables(0)
