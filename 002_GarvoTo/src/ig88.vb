@@ -89,7 +89,9 @@ Public Class IG88
             ' image_file is relative to IG88_Temp, the folder sent as map_web_imagepath.
             msImageFile = IG88_Temp & strImageFile
             fsImage = New FileStream(msImageFile, FileMode.Open)
-            IG88_Img = System.Drawing.Image.FromStream(fsImage)
+            Using imgStream As System.Drawing.Image = System.Drawing.Image.FromStream(fsImage)
+                IG88_Img = New System.Drawing.Bitmap(imgStream)
+            End Using
             fsImage.Close()
             Kill(msImageFile)
             getMap = True
@@ -110,9 +112,11 @@ Public Class IG88
         Dim colLayers As New Collection
         Dim utfString As New System.Text.UTF8Encoding(True)
         fsMapfile = File.OpenRead(IG88_Map)
-        ReDim ByteArray(fsMapfile.Length)
-        Do While fsMapfile.Read(ByteArray, 0, ByteArray.Length) > 0
-            strTemp = strTemp & utfString.GetString(ByteArray, 0, ByteArray.Length)
+        ReDim ByteArray(fsMapfile.Length - 1)
+        Dim intRead As Integer = fsMapfile.Read(ByteArray, 0, ByteArray.Length)
+        Do While intRead > 0
+            strTemp = strTemp & utfString.GetString(ByteArray, 0, intRead)
+            intRead = fsMapfile.Read(ByteArray, 0, ByteArray.Length)
         Loop
         strMapLines = Split(Replace(strTemp, vbCrLf, vbLf), vbLf)
         For lngCount = 0 To strMapLines.Length - 1
@@ -123,7 +127,7 @@ Public Class IG88
             If InStr(strLayerLine, "LAYER") Then
                 strLayerLine = Replace(parseMapFileLine(strMapLines(lngCount + 1)), """", "")
                 strLayer = Split(strLayerLine, " ")
-                colLayers.Add(strLayer(1))
+                If strLayer.Length > 1 Then colLayers.Add(strLayer(1))
             End If
         Next lngCount
         fsMapfile.Close()
@@ -153,13 +157,16 @@ Public Class IG88
         Try
             pRunExe.Start() 'Run the exe
         Catch ex As Exception
-
+            pRunExe.Dispose()
+            Throw
         End Try
         strOutput = pRunExe.StandardOutput
         Do
             str = strOutput.ReadLine
             runExe = runExe & str & vbCrLf
         Loop Until str Is Nothing
+        pRunExe.WaitForExit()
+        pRunExe.Dispose()
     End Function
     ''' <summary>
     ''' This collapses runs of spaces to one and drops a single leading space. Tabs are left as they
