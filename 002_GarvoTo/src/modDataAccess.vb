@@ -265,6 +265,7 @@ ErrHandler2:
 
         Exit Function
 ErrHandler:
+        If Not sr Is Nothing Then sr.Close()
         MsgBox("Error reading .gis file:" & vbCrLf & strGISfile & vbCrLf & "Key: " & strKey)
     End Function
 
@@ -315,7 +316,10 @@ ErrHandler:
                         For i = 0 To displayADO.Fields.Count - 1
 
                             If displayADO.Fields(i).Name = strItemField Then
-                                Return displayADO.Fields(i).Value
+                                strJoinItemResult = displayADO.Fields(i).Value
+                                displayADO.Close()
+                                cnADO.Close()
+                                Return strJoinItemResult
                             End If
 
                         Next i
@@ -396,7 +400,10 @@ ErrHandler:
                         For i = 0 To displayADO.Fields.Count - 1
 
                             If displayADO.Fields(i).Name = strItemField Then
-                                Return displayADO.Fields(i).Value
+                                strJoinItemResult = displayADO.Fields(i).Value
+                                displayADO.Close()
+                                cnADO.Close()
+                                Return strJoinItemResult
                             End If
                         Next i
 
@@ -431,7 +438,10 @@ ErrHandler:
                         For i = 0 To displayADO.Fields.Count - 1
 
                             If displayADO.Fields(i).Name = strItemField Then
-                                Return displayADO.Fields(i).Value
+                                strJoinItemResult = displayADO.Fields(i).Value
+                                displayADO.Close()
+                                cnADO.Close()
+                                Return strJoinItemResult
                             End If
                         Next i
 
@@ -495,7 +505,10 @@ ErrHandler:
                         For i = 0 To ADO_Recordset.Fields.Count - 1
 
                             If ADO_Recordset.Fields(i).Name = strField Then
-                                Return ADO_Recordset.Fields(i).Value
+                                GetFieldValueFromClause = ADO_Recordset.Fields(i).Value
+                                ADO_Recordset.Close()
+                                ADO_Connection.Close()
+                                Exit Function
                             End If
                         Next i
 
@@ -578,7 +591,10 @@ ErrHandler:
                         For i = 0 To ADO_Recordset.Fields.Count - 1
 
                             If ADO_Recordset.Fields(i).Name = strField Then
-                                Return ADO_Recordset.Fields(i).Value
+                                GetFieldValueFromClause = ADO_Recordset.Fields(i).Value
+                                ADO_Recordset.Close()
+                                ADO_Connection.Close()
+                                Exit Function
                             End If
                         Next i
 
@@ -617,7 +633,10 @@ ErrHandler:
                         For i = 0 To ADO_Recordset.Fields.Count - 1
 
                             If ADO_Recordset.Fields(i).Name = strField Then
-                                Return ADO_Recordset.Fields(i).Value
+                                GetFieldValueFromClause = ADO_Recordset.Fields(i).Value
+                                ADO_Recordset.Close()
+                                ADO_Connection.Close()
+                                Exit Function
                             End If
                         Next i
 
@@ -769,11 +788,13 @@ ErrHandler:
                             intIndex = i
                         End If
                     Next i
-                    ADO_Recordset.MoveFirst()
-                    While ADO_Recordset.EOF = False
-                        thisCollection.Add(ADO_Recordset.Fields(intIndex).Value)
-                        ADO_Recordset.MoveNext()
-                    End While
+                    If ADO_Recordset.BOF = False Then
+                        ADO_Recordset.MoveFirst()
+                        While ADO_Recordset.EOF = False
+                            thisCollection.Add(ADO_Recordset.Fields(intIndex).Value)
+                            ADO_Recordset.MoveNext()
+                        End While
+                    End If
                 End If
 
                 ds.Dispose()
@@ -811,11 +832,13 @@ ErrHandler:
                             intIndex = i
                         End If
                     Next i
-                    ADO_Recordset.MoveFirst()
-                    While ADO_Recordset.EOF = False
-                        thisCollection.Add(ADO_Recordset.Fields(intIndex).Value)
-                        ADO_Recordset.MoveNext()
-                    End While
+                    If ADO_Recordset.BOF = False Then
+                        ADO_Recordset.MoveFirst()
+                        While ADO_Recordset.EOF = False
+                            thisCollection.Add(ADO_Recordset.Fields(intIndex).Value)
+                            ADO_Recordset.MoveNext()
+                        End While
+                    End If
                 End If
 
                 ds.Dispose()
@@ -1355,7 +1378,10 @@ ExitFunctionbyReturn:
 
         Exit Function
 ErrHandler:
-
+        If Not cnADO Is Nothing Then
+            If cnADO.State <> ADODB.ObjectStateEnum.adStateClosed Then cnADO.Close()
+        End If
+        MsgBox("Error reading records from: " & strFile)
     End Function
 
     Public Sub LoadListWithColumnUniques(ByVal strFile As String, ByVal strField As String, ByVal List1 As ListBox)
@@ -1474,7 +1500,7 @@ ErrHandler:
                 List1.DisplayMember = dt.Columns(0).Caption
         End Select
 
-        recDS.Dispose()
+        If Not recDS Is Nothing Then recDS.Dispose()
         oleadapter.Dispose()
 
         displayADO.Close()
@@ -1606,7 +1632,7 @@ ErrHandler:
                 List1.DisplayMember = dt.Columns(0).Caption
         End Select
 
-        recDS.Dispose()
+        If Not recDS Is Nothing Then recDS.Dispose()
         oleadapter.Dispose()
 
         displayADO.Close()
@@ -1746,7 +1772,7 @@ ErrHandler:
                 List1.DisplayMember = dt.Columns(0).Caption
         End Select
 
-        recDS.Dispose()
+        If Not recDS Is Nothing Then recDS.Dispose()
         oleadapter.Dispose()
 
         displayADO.Close()
@@ -1869,7 +1895,7 @@ ErrHandler:
                 List1.DisplayMember = dt.Columns(0).Caption
         End Select
 
-        recDS.Dispose()
+        If Not recDS Is Nothing Then recDS.Dispose()
         oleadapter.Dispose()
 
         displayADO.Close()
@@ -1948,7 +1974,7 @@ ErrHandler:
                 End If
 
 
-                displayADO.MoveFirst()
+                If displayADO.BOF = False Then displayADO.MoveFirst()
                 If displayADO.BOF = False Then
                     If displayADO.EOF = False Then
 
@@ -2151,7 +2177,7 @@ ErrHandler:
 
     Public Function SaveTextToFile(ByVal strData As String, _
      ByVal FullPath As String, _
-     Optional ByVal ErrInfo As String = "") As Boolean
+     Optional ByRef ErrInfo As String = "") As Boolean
         Dim bAns As Boolean = False
         Dim objReader As StreamWriter
         Try
@@ -2160,7 +2186,12 @@ ErrHandler:
             objReader.Close()
             bAns = True
         Catch Ex As Exception
-
+            If Not objReader Is Nothing Then
+                Try
+                    objReader.Close()
+                Catch
+                End Try
+            End If
             ErrInfo = Ex.Message
         End Try
         Return bAns
