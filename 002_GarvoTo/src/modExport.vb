@@ -38,11 +38,14 @@ Module modExport
         st = ""
         If Not rsJoinedRows Is Nothing Then
             Try
-                rsJoinedRows.MoveFirst()
+                If Not (rsJoinedRows.BOF And rsJoinedRows.EOF) Then rsJoinedRows.MoveFirst()
                 While Not rsJoinedRows.EOF
                     sb.Write(rsJoinedRows.GetString(StringFormatEnum.adClipString, 1000, strDelimiter, vbCrLf, strNullExp))
                 End While
             Catch ex As Exception
+                sb.Close()
+                fs.Close()
+                Throw
             End Try
         End If
         sb.Close()
