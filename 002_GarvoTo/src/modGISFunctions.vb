@@ -53,6 +53,11 @@ Module modGISFunctions
     '****CONVERT SCALE TO INCHES IN REALITY***************************
     strReply = CStr(CDbl(strReply) / 0.130548302870630181111)
 
+    If W = 0 And h = 0 Then
+        NewMapScale = "ERROR"
+        Exit Function
+    End If
+
     ' When W equals h the height branch is taken; both branches give the same extent in that case.
     If W > h Then
         If CDbl(strReply) > W Then
