@@ -503,9 +503,9 @@ Public Sub FindLineIntersection(ByVal x11 As Single, ByVal y11 As Single, ByVal 
     'If denom is not zero,
 	'then compute the ua and ub parameters.
 	ua = ((x11 - x21) * dy2 + (y21 - y11) * dx2) / denom
-    ' If the division raised an error, all six outputs become 1.0E+38 and nothing else is
-    ' computed.
-    If Err.Number Then
+    ' If the lines are parallel or the division raised an error, all six outputs become 1.0E+38
+    ' and nothing else is computed.
+    If Err.Number <> 0 Or denom = 0 Then
 		inter_x = 1.0E+38
 		inter_y = 1.0E+38
 		inter_x1 = 1.0E+38
@@ -563,7 +563,7 @@ Function DoLineSegsIntersect(ByVal Line1_A As ms1138.CPoint, ByVal Line1_B As ms
 
     Dim TotalDenom As Double
     Dim dx1 As Double
-    Dim dx2 As Single
+    Dim dx2 As Double
     Dim dy1 As Double
     Dim dy2 As Double
     Dim ua As Double
@@ -683,10 +683,10 @@ Function DoLineSegsIntersect(ByVal Line1_A As ms1138.CPoint, ByVal Line1_B As ms
 	Y = myL1A + dy1 * ua
 
 	
-	' The comparisons are strict, so a crossing that lies on the edge of the overlap box, such as
-	' a shared endpoint, is reported as (0,0).
-	If X > mxOverlapMin And X < mxOverlapMax Then
-		If Y > myOverlapMin And Y < myOverlapMax Then
+	' The comparisons are inclusive, so a crossing that lies on the edge of the overlap box, such as
+	' a shared endpoint, is also reported.
+	If X >= mxOverlapMin And X <= mxOverlapMax Then
+		If Y >= myOverlapMin And Y <= myOverlapMax Then
             DoLineSegsIntersect_Out.X = X
             DoLineSegsIntersect_Out.Y = Y
             Return (DoLineSegsIntersect_Out)
