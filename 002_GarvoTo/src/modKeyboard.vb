@@ -26,6 +26,7 @@ Module modKeyboard
 	''' &amp;H5B is the left Windows key.
 	''' </summary>
 	Public Const VK_STARTKEY As Integer = &H5B
+	Private Const VK_RWIN As Integer = &H5C
 	Public Const WH_KEYBOARD_LL As Integer = 13
 	''' <summary>
 	''' This bit is set in KBDLLHOOKSTRUCT.flags while Alt is held, which is how Alt+Tab and Alt+Esc
@@ -34,12 +35,12 @@ Module modKeyboard
 	Public Const LLKHF_ALTDOWN As Integer = &H20
 	
 	Private Structure KBDLLHOOKSTRUCT
-		Dim vkCode As Long 'Specifies a virtual-key code. The code must be a value in the range 1 to 254.
-        Dim scanCode As Long 'Specifies a hardware scan code for the key.
-        Dim flags As Long 'Specifies the extended-key flag, event-injected flag, context code, and
+		Dim vkCode As Integer 'Specifies a virtual-key code. The code must be a value in the range 1 to 254.
+        Dim scanCode As Integer 'Specifies a hardware scan code for the key.
+        Dim flags As Integer 'Specifies the extended-key flag, event-injected flag, context code, and
 		' the transition-state flag.
-		Dim time As Long 'Specifies the time stamp for this message.
-        Dim dwExtraInfo As Long 'Specifies extra information associated with the message.
+		Dim time As Integer 'Specifies the time stamp for this message.
+        Dim dwExtraInfo As IntPtr 'Specifies extra information associated with the message.
     End Structure
     Private p As KBDLLHOOKSTRUCT
 	
@@ -47,9 +48,9 @@ Module modKeyboard
 	''' <summary>
 	''' The high bit (&amp;H8000) of the result is set while the key is down.
 	''' </summary>
-	Public Declare Function GetKeyState Lib "user32" (ByVal nVirtKey As Long) As Integer
+	Public Declare Function GetKeyState Lib "user32" (ByVal nVirtKey As Integer) As Integer
 	Public Declare Function SetWindowsHookEx Lib "user32" Alias "SetWindowsHookExA" (ByVal idHook As Long, ByVal lpfn As Long, ByVal hmod As Long, ByVal dwThreadId As Long) As Long
-	Public Declare Function CallNextHookEx Lib "user32" (ByVal hHook As Long, ByVal nCode As Long, ByVal wParam As Long, ByVal lParam As Object) As Long
+	Public Declare Function CallNextHookEx Lib "user32" (ByVal hHook As Long, ByVal nCode As Long, ByVal wParam As Long, ByVal lParam As IntPtr) As Long
 	Public Declare Function UnhookWindowsHookEx Lib "user32" (ByVal hHook As Long) As Long
 	
 	' Notes:
@@ -90,7 +91,7 @@ Module modKeyboard
 
         If nCode = HC_ACTION AndAlso (wParam = WM_KEYDOWN Or wParam = WM_SYSKEYDOWN Or wParam = WM_KEYUP Or wParam = WM_SYSKEYUP) Then
             ' Make a local copy of the KBDLLHOOKSTRUCT data structure pointed to by the lParam argument.
-            CopyMemory(p, lParam, Len(p))
+            p = CType(Runtime.InteropServices.Marshal.PtrToStructure(New IntPtr(lParam), GetType(KBDLLHOOKSTRUCT)), KBDLLHOOKSTRUCT)
 
 
             ' <CTRL-ESC>
@@ -98,7 +99,7 @@ Module modKeyboard
             ' trigger the event in both cases.
             ' Note:  We must keep track of whether the event had been handled already.
 
-            swallow = (p.vkCode = VK_TAB And ((p.flags And LLKHF_ALTDOWN) <> 0&)) Or (p.vkCode = VK_ESCAPE And ((p.flags And LLKHF_ALTDOWN) <> 0&)) Or (p.vkCode = VK_ESCAPE And (GetKeyState(VK_CONTROL) And &H8000) <> 0) Or (p.vkCode = VK_STARTKEY)
+            swallow = (p.vkCode = VK_TAB And ((p.flags And LLKHF_ALTDOWN) <> 0&)) Or (p.vkCode = VK_ESCAPE And ((p.flags And LLKHF_ALTDOWN) <> 0&)) Or (p.vkCode = VK_ESCAPE And (GetKeyState(VK_CONTROL) And &H8000) <> 0) Or (p.vkCode = VK_STARTKEY) Or (p.vkCode = VK_RWIN)
 
             ' We have two possible cases here:
             ' (1) swallow:   The event has been processed already ; return -1 to any subsequent hook.
@@ -107,7 +108,7 @@ Module modKeyboard
         End If
 
         ' Returning a nonzero value stops the key from reaching later hooks and the focused
-        ' window. Alt+Tab, Alt+Esc, Ctrl+Esc and VK_STARTKEY are swallowed on both press and
+        ' window. Alt+Tab, Alt+Esc, Ctrl+Esc, VK_STARTKEY and VK_RWIN are swallowed on both press and
         ' release; F4 and Alt+Space, listed above, are not checked.
         If swallow Then
             LowLevelKeyboardProc = -1
