@@ -49,8 +49,8 @@ Module modShell
     Public Const MaxLFNPath = 260
 
     'Used to find the Absolute StartDir
-    Private Declare Function FreeLibrary Lib "kernel32" (ByVal hLibModule As Long) As Long
-    Private Declare Function LoadLibrary Lib "kernel32" Alias "LoadLibraryA" (ByVal lpLibFileName As String) As Long
+    Private Declare Function FreeLibrary Lib "kernel32" (ByVal hLibModule As Integer) As Integer
+    Private Declare Function LoadLibrary Lib "kernel32" Alias "LoadLibraryA" (ByVal lpLibFileName As String) As Integer
     Public Declare Function GetProcAddress Lib "kernel32" (ByVal hModule As Integer, ByVal lpProcName As String) As Integer
     Private Declare Function CallWindowProc Lib "user32" Alias "CallWindowProcA" (ByVal lpPrevWndFunc As Integer, ByVal hwnd As Integer, ByVal MSG As Integer, ByVal wParam As Integer, ByVal lParam As Integer) As Integer
     ''' <summary>
@@ -70,7 +70,7 @@ Module modShell
         Else
             lpDllEntryPoint = GetProcAddress(hDll, "DllUnregisterServer")
         End If
-        If CallWindowProc(lpDllEntryPoint, hWnd, 0, 0, 0) Then
+        If lpDllEntryPoint = 0 OrElse CallWindowProc(lpDllEntryPoint, hWnd, 0, 0, 0) <> 0 Then
             RegisterServer = False
         Else
             RegisterServer = True
@@ -83,13 +83,14 @@ Module modShell
     ''' fpath is a FindFirstFile search pattern, such as a folder followed by \*. The result is True
     ''' once at least one subfolder name has been stored, and the "." and ".." entries are skipped.
     ''' </summary>
-    Function EnumDirs(ByVal fpath As String, ByVal retarr() As String) As Boolean
+    Function EnumDirs(ByVal fpath As String, ByRef retarr() As String) As Boolean
         Dim Found As Long, Myname As String, nx As Long
         Dim FileInfo As WIN32_FIND_DATA
 
         'Looks for files in the same Absolute Directory as
         Found = FindFirstFile(fpath, FileInfo)
         Myname = Trim(Replace(FileInfo.cFileName, vbNullChar, ""))
+        FileInfo.cFileName = vbNullChar
         nx = 0
         EnumDirs = False
         While Len(Myname) > 0
