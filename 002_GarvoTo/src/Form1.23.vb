@@ -30,7 +30,6 @@ Partial Public Class Form1
         'If we optimized the searching for large # of records then use another technique
         If lstZoom4.Items.Count > g_TooManyRecordsToSearchListsOnEachCharClick Then
             If Asc(e.KeyChar) = 13 Then
-                If txtSearchOwner.SelectedText <> "" Then txtSearchOwner.Text = ""
 
                 Dim rowview As DataRowView
                 Dim j As Integer
@@ -116,7 +115,6 @@ Partial Public Class Form1
         'If we optimized the searching for large # of records then use another technique
         If lstStreet.Items.Count > g_TooManyRecordsToSearchListsOnEachCharClick Then
             If Asc(e.KeyChar) = 13 Then
-                If txtSearchStreet.SelectedText <> "" Then txtSearchStreet.Text = ""
 
                 Dim rowview As DataRowView
                 Dim j As Integer
