@@ -64,47 +64,47 @@ Public Class frmAbuttersConfigII
 
         ' Only a combo box with an editable text part has an EDIT child window. When none is found
         ' the handle is zero and the call is skipped.
-        hwndEdit = FindWindowEx(Me.comboLayers.Handle, 0, "EDIT", "")
+        hwndEdit = FindWindowEx(Me.comboLayers.Handle, 0, "EDIT", Nothing)
         If Not hwndEdit.Equals(IntPtr.Zero) Then
             SendMessage(hwndEdit, EM_SETREADONLY, True, 0)
         End If
         'sets comboBox1
-        hwndEdit = FindWindowEx(Me.ComboBox1.Handle, 0, "EDIT", "")
+        hwndEdit = FindWindowEx(Me.ComboBox1.Handle, 0, "EDIT", Nothing)
         If Not hwndEdit.Equals(IntPtr.Zero) Then
             SendMessage(hwndEdit, EM_SETREADONLY, True, 0)
         End If
         'sets comboBox2
-        hwndEdit = FindWindowEx(Me.ComboBox2.Handle, 0, "EDIT", "")
+        hwndEdit = FindWindowEx(Me.ComboBox2.Handle, 0, "EDIT", Nothing)
         If Not hwndEdit.Equals(IntPtr.Zero) Then
             SendMessage(hwndEdit, EM_SETREADONLY, True, 0)
         End If
         'sets comboBox3
-        hwndEdit = FindWindowEx(Me.ComboBox3.Handle, 0, "EDIT", "")
+        hwndEdit = FindWindowEx(Me.ComboBox3.Handle, 0, "EDIT", Nothing)
         If Not hwndEdit.Equals(IntPtr.Zero) Then
             SendMessage(hwndEdit, EM_SETREADONLY, True, 0)
         End If
         'sets comboBox4
-        hwndEdit = FindWindowEx(Me.ComboBox4.Handle, 0, "EDIT", "")
+        hwndEdit = FindWindowEx(Me.ComboBox4.Handle, 0, "EDIT", Nothing)
         If Not hwndEdit.Equals(IntPtr.Zero) Then
             SendMessage(hwndEdit, EM_SETREADONLY, True, 0)
         End If
         'sets comboBox5
-        hwndEdit = FindWindowEx(Me.ComboBox5.Handle, 0, "EDIT", "")
+        hwndEdit = FindWindowEx(Me.ComboBox5.Handle, 0, "EDIT", Nothing)
         If Not hwndEdit.Equals(IntPtr.Zero) Then
             SendMessage(hwndEdit, EM_SETREADONLY, True, 0)
         End If
         'sets comboBox6
-        hwndEdit = FindWindowEx(Me.ComboBox6.Handle, 0, "EDIT", "")
+        hwndEdit = FindWindowEx(Me.ComboBox6.Handle, 0, "EDIT", Nothing)
         If Not hwndEdit.Equals(IntPtr.Zero) Then
             SendMessage(hwndEdit, EM_SETREADONLY, True, 0)
         End If
         'sets comboBox7
-        hwndEdit = FindWindowEx(Me.ComboBox7.Handle, 0, "EDIT", "")
+        hwndEdit = FindWindowEx(Me.ComboBox7.Handle, 0, "EDIT", Nothing)
         If Not hwndEdit.Equals(IntPtr.Zero) Then
             SendMessage(hwndEdit, EM_SETREADONLY, True, 0)
         End If
         'sets comboBox8
-        hwndEdit = FindWindowEx(Me.ComboBox8.Handle, 0, "EDIT", "")
+        hwndEdit = FindWindowEx(Me.ComboBox8.Handle, 0, "EDIT", Nothing)
         If Not hwndEdit.Equals(IntPtr.Zero) Then
             SendMessage(hwndEdit, EM_SETREADONLY, True, 0)
         End If
@@ -114,6 +114,10 @@ Public Class frmAbuttersConfigII
 ErrorHandler:
         Me.Cursor = Nothing
         MsgBox("Error loading form.")
+    End Sub
+
+    Private Sub frmAbuttersConfigII_FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs) Handles Me.FormClosed
+        If Not callingForm Is Nothing Then callingForm.Enabled = True
     End Sub
 
     ''' <summary>
@@ -235,9 +239,9 @@ ErrorHandler:
         reader.Close()
         configFsRead.Close()
         configFsRead = Nothing
-        ' Old values are kept only when the file has exactly 4 lines. Otherwise source, offset and
-        ' density stay Nothing and are written as empty lines.
-        If lineCount = 4 Then
+        ' Old values are read back whenever the file has lines. A line the file lacks stays
+        ' Nothing and is written as an empty line.
+        If lineCount > 0 Then
             coord = True
         End If
 
