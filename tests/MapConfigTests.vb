@@ -494,6 +494,11 @@ Public Class MapConfigTests
                           Assert.Equal("NAME Gardens", f.readGis(Path.Combine(maps, "Gardens.gis"), "#BEGIN_NAME"))
                           Assert.Equal("Gardens", ed.Label41.Text)
                           Assert.Contains("Gardens", names(f))
+                          ' A name that another map holds is refused: both maps stay and no working copy is left.
+                          ed.lstMaps.SelectedItem = "Gardens"
+                          TypeIntoInputBoxes("Pleasantville", Sub() Handle(ed, "btnRename_Click"))
+                          Assert.True(File.Exists(Path.Combine(maps, "Gardens.gis")))
+                          Assert.False(File.Exists(Path.Combine(maps, "Gardens_tmp.gis")))
                           ed.comboMapUnits.SelectedItem = "METERS"
                           Assert.Equal("UNITS METERS", f.readGis(Path.Combine(maps, "Gardens.gis"), "#BEGIN_UNITS"))
                           Assert.False(File.Exists(Path.Combine(maps, "Parks.gis")))

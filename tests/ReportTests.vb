@@ -104,20 +104,24 @@ Public Class ReportTests
         Directory.CreateDirectory(folder)
         MainWindow.Use(Sub(f)
                            Dim paper = f.MyPrintDocument.DefaultPageSettings.PaperSize
-                           Dim layout = Export(f, 1, 3, Path.Combine(folder, "layout.png"))
+                           Dim layout = CType(Export(f, 1, 3, Path.Combine(folder, "layout.png")), Bitmap)
                            Assert.True(layout.RawFormat.Equals(ImageFormat.Png))
                            Assert.Equal(New Size(paper.Height, paper.Width), layout.Size)
                            Assert.Equal(Color.Gainsboro.ToArgb(), layout.GetPixel(layout.Width - 60, layout.Height \ 2).ToArgb())
                            Dim map = Export(f, 2, 1, Path.Combine(folder, "map.jpg"))
                            Assert.True(map.RawFormat.Equals(ImageFormat.Jpeg))
                            Assert.Equal(f.Size, map.Size)
+                           ' The EMF type holds an enhanced metafile, not the PNG that GDI+ writes for it.
+                           Dim emf = Export(f, 2, 6, Path.Combine(folder, "map.emf"))
+                           Assert.True(emf.RawFormat.Equals(ImageFormat.Emf))
+                           Assert.Equal(f.Size, emf.Size)
                        End Sub)
     End Sub
 
     ''' <summary>btnExport answered as a user does: frmInputBoxX picks the page layout (1) or the
     ''' map only (2), frmInputBox gets a title, the save dialog a file name and the type
     ''' filterIndex. Returns the saved image.</summary>
-    Private Shared Function Export(f As GarvoTo.Form1, exportType As Integer, filterIndex As Integer, file As String) As Bitmap
+    Private Shared Function Export(f As GarvoTo.Form1, exportType As Integer, filterIndex As Integer, file As String) As Image
         IO.File.Delete(file)
         Answering(Function(o)
                       If TypeOf o Is GarvoTo.frmInputBoxX Then
@@ -137,7 +141,7 @@ Public Class ReportTests
                       Return True
                   End Function, Sub() f.btnExport.PerformClick())
         Using s As New FileStream(file, FileMode.Open, FileAccess.Read)
-            Return CType(Image.FromStream(New MemoryStream(New BinaryReader(s).ReadBytes(CInt(s.Length)))), Bitmap)
+            Return Image.FromStream(New MemoryStream(New BinaryReader(s).ReadBytes(CInt(s.Length))))
         End Using
     End Function
 

@@ -115,6 +115,16 @@ Public Class SelectionTests
                            f.lstSelParcelIDs.SelectedIndex = 0
                            f.btnSelectionFindOnMap.PerformClick()
                            Assert.Equal({1}, GarvoTo.modPublic.g_SELECTION_IDs)
+                           ' Removing a highlighted parcel that is not listed leaves the list as it is; the
+                           ' listed one is removed.
+                           f.TabControl1.SelectedTab = f.Map
+                           f.btnToolIdentify.PerformClick()
+                           ClickParcel(f, 4)
+                           f.btnRemoveFromSelection.PerformClick()
+                           Assert.Equal({"01-001"}, f.lstSelParcelIDs.Items.Cast(Of String)())
+                           ClickParcel(f, 1)
+                           f.btnRemoveFromSelection.PerformClick()
+                           Assert.Empty(f.lstSelParcelIDs.Items)
                        End Sub)
     End Sub
 
