@@ -1,6 +1,6 @@
 Imports GarvoTo.modPublic
 
-' G3 navigation, G4 layers on and off, G5 measure, driven through Form1's own controls.
+' Navigation, layers on and off and measure, driven through Form1's own controls.
 Public Class NavigationTests
     ' Raises PB1's mouse events as a user's mouse does (the handlers are Private).
     Private Shared Sub Mouse(f As GarvoTo.Form1, what As String, x As Integer, y As Integer)

@@ -3,7 +3,7 @@ Imports System.Drawing.Imaging
 Imports System.Drawing.Printing
 Imports System.Reflection
 
-' Reports, printing and map export (jobs G14-G15), driven on the sample town through the main
+' Reports, printing and map export, driven on the sample town through the main
 ' window's own buttons. The record pages go to the default printer (CUPS with cups-pdf, see .ci/run).
 Public Class ReportTests
     Private Const Hidden As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance

@@ -1,4 +1,4 @@
-' Identify, hyperlink, the searches, the highlight and selection lists and the buffer (jobs G6-G13),
+' Identify, hyperlink, the searches, the highlight and selection lists and the buffer,
 ' driven on the sample town through the main window's own handlers.
 Public Class SelectionTests
     <Fact>

@@ -1,4 +1,4 @@
-' Start options of netcon.txt and config.cfg, kiosk mode and closing (jobs G19-G20). Each test sets its
+' Start options of netcon.txt and config.cfg, kiosk mode and closing. Each test sets its
 ' option in the test host's own install (build/tests) and puts the files back afterwards.
 Public Class StartOptionTests
     Private ReadOnly Here As String = Application.StartupPath & "/"
