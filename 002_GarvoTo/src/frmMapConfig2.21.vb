@@ -379,13 +379,7 @@ Partial Public Class frmMapConfig2
                     ' Jet's dBASE IV provider treats the folder as the database and each .dbf file
                     ' as a table.
                     adoCn.Open("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & sNewDir & ";Extended Properties=DBASE IV")
-                    On Error Resume Next
-                    rst.Open(selectCommand, adoCn, CursorTypeEnum.adOpenForwardOnly, LockTypeEnum.adLockReadOnly)
-                    If Err.Number <> 0 Then
-                        adoCn.Close()
-                        GoTo err_handle
-                    End If
-                    On Error GoTo err_handle
+                    OpenReadOnlyOrClose(rst, selectCommand, adoCn)
 
                     comboTableJoinField.Items.Clear()
                     Dim iField As Integer

@@ -601,6 +601,10 @@ L0:
         Me.Cursor = Nothing
     End Sub
 
+    ''' <summary>
+    ''' Opens rs forward-only and read-only on conn. If the open fails, conn is closed before the
+    ''' error goes on to the caller's handler.
+    ''' </summary>
     Private Sub OpenReadOnlyOrClose(ByVal rs As ADODB.Recordset, ByVal strSQL As String, ByVal conn As ADODB.Connection)
         Try
             rs.Open(strSQL, conn, CursorTypeEnum.adOpenForwardOnly, LockTypeEnum.adLockReadOnly)

@@ -9,7 +9,6 @@ Partial Public Class frmMapConfig2
     Private Sub btnOTB_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOTB.Click
 
         Dim Fileext As String
-        Dim adoConn As Connection = Nothing
         On Error GoTo objerr
         Dim i As Integer
 
@@ -162,7 +161,7 @@ Partial Public Class frmMapConfig2
                 Case "dbf"
                     Dim strsource As String
                     Dim strSQL As String
-                    adoConn = New Connection
+                    Dim adoConn As New Connection
                     Dim adoRS As New Recordset
                     strsource = "Provider=MSDASQL/SQLServer ODBC;Driver={Microsoft Visual FoxPro Driver};SourceType=DBF;SourceDB=" & strFolder & ";InternetTimeout=300000;" & _
                                         "Transact Updates=False"
@@ -174,7 +173,7 @@ Partial Public Class frmMapConfig2
                     adoConn.Open("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & strFolder & ";Extended Properties=DBASE IV")
 
 
-                    adoRS.Open(strSQL, adoConn)
+                    OpenReadOnlyOrClose(adoRS, strSQL, adoConn)
 
                     cboTJF.Items.Clear()
                     For i = 0 To adoRS.Fields.Count - 1
@@ -205,9 +204,6 @@ Partial Public Class frmMapConfig2
         Exit Sub
 objerr:
 
-        If adoConn IsNot Nothing AndAlso (adoConn.State And ObjectStateEnum.adStateOpen) <> 0 Then
-            adoConn.Close()
-        End If
         MsgBox("There was a problem accessing the table")
         Me.Cursor = Nothing
     End Sub
