@@ -38,61 +38,61 @@ Partial Public Class Form1
         Me.Enabled = False
 
         Try
-        Dim tmpOrigExtent As String = GIS.IG88_Extent
-        Dim objInputBox As New frmInputBox
-        ' The title prompt is shown only outside kiosk mode.
-        If g_PMB_isKioskMode = False Then
-            objInputBox.Label1.Text = "To add a title to your map, enter it here:"
-            objInputBox.TextBox1.Text = ""
-            objInputBox.ShowDialog()
-        End If
+            Dim tmpOrigExtent As String = GIS.IG88_Extent
+            Dim objInputBox As New frmInputBox
+            ' The title prompt is shown only outside kiosk mode.
+            If g_PMB_isKioskMode = False Then
+                objInputBox.Label1.Text = "To add a title to your map, enter it here:"
+                objInputBox.TextBox1.Text = ""
+                objInputBox.ShowDialog()
+            End If
 
-        Dim obj As New System.Windows.Forms.PageSetupDialog
-
-
-        'Assign the document that will set up the page:
-
-        obj.Document = MyPrintDocument
-        ' Because Document is set first, these settings go to MyPrintDocument's default page
-        ' settings. They apply to both the preview and the kiosk print, even though this dialog is
-        ' never shown.
-        obj.PageSettings.Landscape = True
-        ' Margins are in hundredths of an inch, so 25 is a quarter inch on each side.
-        obj.PageSettings.Margins.Bottom = 25
-        obj.PageSettings.Margins.Top = 25
-        obj.PageSettings.Margins.Left = 25
-        obj.PageSettings.Margins.Right = 25
+            Dim obj As New System.Windows.Forms.PageSetupDialog
 
 
-        Dim dialog As New System.Windows.Forms.PrintPreviewDialog
-        dialog.Document = MyPrintDocument
-        dialog.Text = "Print Preview"
-        ' These indexes follow Mono's PrintPreviewDialog: Controls(0) is its ToolBar (buttons Print,
-        ' Zoom, ...; child controls Page label, page NumericUpDown, Close).
-        CType(dialog.Controls(0), ToolBar).Buttons(1).Visible = False  'Gets rid of Zoom
-        dialog.Controls(0).Controls(1).Visible = False  'Gets rid of up/down/left/right arrows
-        CType(dialog.Controls(0), ToolBar).Buttons(0).Visible = False  'Gets rid of Printer Icon
+            'Assign the document that will set up the page:
 
-        dialog.Size = Me.Size
+            obj.Document = MyPrintDocument
+            ' Because Document is set first, these settings go to MyPrintDocument's default page
+            ' settings. They apply to both the preview and the kiosk print, even though this dialog is
+            ' never shown.
+            obj.PageSettings.Landscape = True
+            ' Margins are in hundredths of an inch, so 25 is a quarter inch on each side.
+            obj.PageSettings.Margins.Bottom = 25
+            obj.PageSettings.Margins.Top = 25
+            obj.PageSettings.Margins.Left = 25
+            obj.PageSettings.Margins.Right = 25
 
-        ' Kiosk mode sends the page straight to the printer with no preview.
-        If g_PMB_strKioskMode <> "1" Then
-            ' Mono's preview draws each page on an unturned sheet of PaperSize, so for the preview the
-            ' landscape sheet is given as the paper itself, and the page settings are put back after.
-            Dim paper As PaperSize = obj.PageSettings.PaperSize
-            obj.PageSettings.PaperSize = New PaperSize(paper.PaperName, paper.Height, paper.Width) : obj.PageSettings.Landscape = False
-            dialog.ShowDialog()
-            obj.PageSettings.PaperSize = paper : obj.PageSettings.Landscape = True
-        Else
-            obj.Document.Print()
-        End If
 
-        objInputBox.Dispose()
-        obj.Dispose()
-        dialog.Dispose()
+            Dim dialog As New System.Windows.Forms.PrintPreviewDialog
+            dialog.Document = MyPrintDocument
+            dialog.Text = "Print Preview"
+            ' These indexes follow Mono's PrintPreviewDialog: Controls(0) is its ToolBar (buttons Print,
+            ' Zoom, ...; child controls Page label, page NumericUpDown, Close).
+            CType(dialog.Controls(0), ToolBar).Buttons(1).Visible = False  'Gets rid of Zoom
+            dialog.Controls(0).Controls(1).Visible = False  'Gets rid of up/down/left/right arrows
+            CType(dialog.Controls(0), ToolBar).Buttons(0).Visible = False  'Gets rid of Printer Icon
+
+            dialog.Size = Me.Size
+
+            ' Kiosk mode sends the page straight to the printer with no preview.
+            If g_PMB_strKioskMode <> "1" Then
+                ' Mono's preview draws each page on an unturned sheet of PaperSize, so for the preview the
+                ' landscape sheet is given as the paper itself, and the page settings are put back after.
+                Dim paper As PaperSize = obj.PageSettings.PaperSize
+                obj.PageSettings.PaperSize = New PaperSize(paper.PaperName, paper.Height, paper.Width) : obj.PageSettings.Landscape = False
+                dialog.ShowDialog()
+                obj.PageSettings.PaperSize = paper : obj.PageSettings.Landscape = True
+            Else
+                obj.Document.Print()
+            End If
+
+            objInputBox.Dispose()
+            obj.Dispose()
+            dialog.Dispose()
         Finally
-        Me.Enabled = True
-        Me.Cursor = Nothing
+            Me.Enabled = True
+            Me.Cursor = Nothing
         End Try
 
         If g_PMB_strKioskMode = "1" Then

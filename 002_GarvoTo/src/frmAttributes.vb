@@ -66,79 +66,79 @@ Public Class frmAttributes
         Dim dt As New DataTable(strLayerName)
         Try
 
-        ' The map file value has the form "DATA <name>". The prefix is stripped to leave the table
-        ' name.
-        strTempFileName = callingForm.readGis(g_ProjectPath & callingForm.comboOpenMap.SelectedItem & ".gis", "#LAY_" & ListBox1.SelectedItem & "_DATA")
-        strTempFileName = strTempFileName.Replace("DATA ", "")
-        If System.IO.File.Exists(g_TempPath & strDBFfileName) Then ' Delete the existing recordset so we don't get an "overwrite" prompt
-            System.IO.File.Delete(g_TempPath & strDBFfileName)
-        End If
-        ' Copying the layer's table to a fixed name in the temp folder means Jet reads a copy.
-        ' File.Copy without the overwrite flag throws if the target exists, so the delete above
-        ' has to come first.
-        System.IO.File.Copy(g_DataPath & strTempFileName & ".dbf", g_TempPath & strDBFfileName)
-        strPath = g_TempPath
-
-        If strLayerName = m_ParcelLayerName Then ' if the map used a join, then show the joined table instead of the original layer table
-            m_isJoinedTable = True
-            Dim strJoinFile, strJoinFileName, strJoinFilePath As String
-            strJoinFile = callingForm.readGis(g_ProjectPath & g_CurrentMapName & ".gis", "#LAY_" & strLayerName & "_JNFL")
-            ' Drops the first character of the stored value. An empty value makes Remove throw.
-            strJoinFile = strJoinFile.Remove(0, 1)
-
-            If strJoinFile.StartsWith("..\Data\Tables\") Then
-                If g_UseUserDir > 0 Then
-                    strJoinFile = strJoinFile.Replace("..\Data\Tables\", Application.UserAppDataPath & "\Data\Tables\")
-                Else
-                    strJoinFile = strJoinFile.Replace("..\Data\Tables\", Application.StartupPath & "\Data\Tables\")
-                End If
-            End If
-
-            ' Worked example: "C:\Maps\Data\Tables\owners.dbf" gives the name "owners" and the
-            ' path "C:\Maps\Data\Tables\". A value with no backslash makes the Substring below
-            ' throw.
-            strJoinFileName = strJoinFile.Substring(strJoinFile.LastIndexOf("\") + 1, strJoinFile.Length - strJoinFile.LastIndexOf("\") - 1)
-            ' String.Replace is case-sensitive even under Option Compare Text, so ".DBF" is not
-            ' stripped.
-            strJoinFileName = strJoinFileName.Replace(".dbf", "")
-            strJoinFilePath = strJoinFile.Substring(0, strJoinFile.LastIndexOf("\")) + "\"
-            strPath = strJoinFilePath
-            strDBFfileName = strJoinFileName
-            Dim strConnectionA As String = "Provider=MSDASQL/SQLServer ODBC;Driver={Microsoft Visual FoxPro Driver};SourceType=DBF;SourceDB=" & strPath & ";InternetTimeout=300000;Transact Updates=False" ' set recordset connection string
-            strSQL = "SELECT * FROM " & strDBFfileName
-            ' For the Jet dBASE IV provider the Data Source is a folder, and each .dbf in it is a
-            ' table. That is why the query selects from a file name.
-            cnl.Open("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & strPath & ";Extended Properties=DBASE IV")
-            ' A forward-only, read-only cursor is enough because Fill reads every row once into
-            ' the DataTable.
-            rst.Open(strSQL, cnl, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
-            da.Fill(dt, rst)
-            DG_ATTRIBUTES.DataSource = dt
-            lblCount.Text = dt.Rows.Count & " total features"
-            rst.Close()
-            cnl.Close()
-        Else ' show the layer attributes
-            m_isJoinedTable = False
-            Dim strConnectionB As String = "Provider=MSDASQL/SQLServer ODBC;Driver={Microsoft Visual FoxPro Driver};SourceType=DBF;SourceDB=" & strPath & ";InternetTimeout=300000;Transact Updates=False" ' set recordset connection string
-            strSQL = "SELECT * FROM " & strDBFfileName
-            cnl.Open("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & strPath & ";Extended Properties=DBASE IV")
-            rst.Open(strSQL, cnl, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
-            da.Fill(dt, rst)
-            DG_ATTRIBUTES.DataSource = dt
-            lblCount.Text = dt.Rows.Count & " total features"
-            rst.Close()
-            cnl.Close()
-            If System.IO.File.Exists(g_TempPath & strDBFfileName) Then
+            ' The map file value has the form "DATA <name>". The prefix is stripped to leave the table
+            ' name.
+            strTempFileName = callingForm.readGis(g_ProjectPath & callingForm.comboOpenMap.SelectedItem & ".gis", "#LAY_" & ListBox1.SelectedItem & "_DATA")
+            strTempFileName = strTempFileName.Replace("DATA ", "")
+            If System.IO.File.Exists(g_TempPath & strDBFfileName) Then ' Delete the existing recordset so we don't get an "overwrite" prompt
                 System.IO.File.Delete(g_TempPath & strDBFfileName)
             End If
-        End If
-        ' The designer starts this button disabled. It is enabled only after a table has been
-        ' bound.
-        btnZoomOut.Enabled = True
+            ' Copying the layer's table to a fixed name in the temp folder means Jet reads a copy.
+            ' File.Copy without the overwrite flag throws if the target exists, so the delete above
+            ' has to come first.
+            System.IO.File.Copy(g_DataPath & strTempFileName & ".dbf", g_TempPath & strDBFfileName)
+            strPath = g_TempPath
+
+            If strLayerName = m_ParcelLayerName Then ' if the map used a join, then show the joined table instead of the original layer table
+                m_isJoinedTable = True
+                Dim strJoinFile, strJoinFileName, strJoinFilePath As String
+                strJoinFile = callingForm.readGis(g_ProjectPath & g_CurrentMapName & ".gis", "#LAY_" & strLayerName & "_JNFL")
+                ' Drops the first character of the stored value. An empty value makes Remove throw.
+                strJoinFile = strJoinFile.Remove(0, 1)
+
+                If strJoinFile.StartsWith("..\Data\Tables\") Then
+                    If g_UseUserDir > 0 Then
+                        strJoinFile = strJoinFile.Replace("..\Data\Tables\", Application.UserAppDataPath & "\Data\Tables\")
+                    Else
+                        strJoinFile = strJoinFile.Replace("..\Data\Tables\", Application.StartupPath & "\Data\Tables\")
+                    End If
+                End If
+
+                ' Worked example: "C:\Maps\Data\Tables\owners.dbf" gives the name "owners" and the
+                ' path "C:\Maps\Data\Tables\". A value with no backslash makes the Substring below
+                ' throw.
+                strJoinFileName = strJoinFile.Substring(strJoinFile.LastIndexOf("\") + 1, strJoinFile.Length - strJoinFile.LastIndexOf("\") - 1)
+                ' String.Replace is case-sensitive even under Option Compare Text, so ".DBF" is not
+                ' stripped.
+                strJoinFileName = strJoinFileName.Replace(".dbf", "")
+                strJoinFilePath = strJoinFile.Substring(0, strJoinFile.LastIndexOf("\")) + "\"
+                strPath = strJoinFilePath
+                strDBFfileName = strJoinFileName
+                Dim strConnectionA As String = "Provider=MSDASQL/SQLServer ODBC;Driver={Microsoft Visual FoxPro Driver};SourceType=DBF;SourceDB=" & strPath & ";InternetTimeout=300000;Transact Updates=False" ' set recordset connection string
+                strSQL = "SELECT * FROM " & strDBFfileName
+                ' For the Jet dBASE IV provider the Data Source is a folder, and each .dbf in it is a
+                ' table. That is why the query selects from a file name.
+                cnl.Open("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & strPath & ";Extended Properties=DBASE IV")
+                ' A forward-only, read-only cursor is enough because Fill reads every row once into
+                ' the DataTable.
+                rst.Open(strSQL, cnl, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
+                da.Fill(dt, rst)
+                DG_ATTRIBUTES.DataSource = dt
+                lblCount.Text = dt.Rows.Count & " total features"
+                rst.Close()
+                cnl.Close()
+            Else ' show the layer attributes
+                m_isJoinedTable = False
+                Dim strConnectionB As String = "Provider=MSDASQL/SQLServer ODBC;Driver={Microsoft Visual FoxPro Driver};SourceType=DBF;SourceDB=" & strPath & ";InternetTimeout=300000;Transact Updates=False" ' set recordset connection string
+                strSQL = "SELECT * FROM " & strDBFfileName
+                cnl.Open("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & strPath & ";Extended Properties=DBASE IV")
+                rst.Open(strSQL, cnl, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
+                da.Fill(dt, rst)
+                DG_ATTRIBUTES.DataSource = dt
+                lblCount.Text = dt.Rows.Count & " total features"
+                rst.Close()
+                cnl.Close()
+                If System.IO.File.Exists(g_TempPath & strDBFfileName) Then
+                    System.IO.File.Delete(g_TempPath & strDBFfileName)
+                End If
+            End If
+            ' The designer starts this button disabled. It is enabled only after a table has been
+            ' bound.
+            btnZoomOut.Enabled = True
         Finally
-            If rst.State <> ADODB.ObjectStateEnum.adStateClosed Then rst.Close()
-            If cnl.State <> ADODB.ObjectStateEnum.adStateClosed Then cnl.Close()
-            Me.Cursor = Nothing
+                If rst.State <> ADODB.ObjectStateEnum.adStateClosed Then rst.Close()
+                If cnl.State <> ADODB.ObjectStateEnum.adStateClosed Then cnl.Close()
+                Me.Cursor = Nothing
         End Try
     End Sub
 

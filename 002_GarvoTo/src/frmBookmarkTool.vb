@@ -98,31 +98,31 @@ Public Class frmBookmarkTool
 
         'read the file and load all lines with ### into the listbox
         Try
-        While msReader.Peek > -1
-            strTemp = msReader.ReadLine
-            lngIndex = InStr(strTemp, "###", CompareMethod.Text)
-            If lngIndex > 0 Then
-                Dim strTempGroup As String
-                strTempGroup = parseGroup(strTemp)
-                If strTempGroup <> "NOTHING" Then
-                    If strTempGroup.Trim(" "c) <> "" Then
-                        If strTempGroup = lstGroups.SelectedItem Then
-                            ' The placeholder check also hides a bookmark named "NOTHING", in any
-                            ' case, from the list.
-                            If parseName(strTemp) <> "NOTHING" Then
-                                'insert next if to TRIM the length of the name so that it can be 0 length.
-                                If parseName(strTemp).Trim <> "" Then
-                                    lstNames.Items.Add(parseName(strTemp))
+            While msReader.Peek > -1
+                strTemp = msReader.ReadLine
+                lngIndex = InStr(strTemp, "###", CompareMethod.Text)
+                If lngIndex > 0 Then
+                    Dim strTempGroup As String
+                    strTempGroup = parseGroup(strTemp)
+                    If strTempGroup <> "NOTHING" Then
+                        If strTempGroup.Trim(" "c) <> "" Then
+                            If strTempGroup = lstGroups.SelectedItem Then
+                                ' The placeholder check also hides a bookmark named "NOTHING", in any
+                                ' case, from the list.
+                                If parseName(strTemp) <> "NOTHING" Then
+                                    'insert next if to TRIM the length of the name so that it can be 0 length.
+                                    If parseName(strTemp).Trim <> "" Then
+                                        lstNames.Items.Add(parseName(strTemp))
+                                    End If
                                 End If
-                            End If
 
+                            End If
                         End If
                     End If
                 End If
-            End If
-        End While
+            End While
         Finally
-            msReader.Close()
+                msReader.Close()
         End Try
     End Sub
 

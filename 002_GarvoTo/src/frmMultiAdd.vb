@@ -110,96 +110,96 @@ Public Class frmMultiAdd
             ' Jet opens the dBASE IV folder named in h_path and runs the query held in the hidden
             ' h_query label.
             Try
-            conn.Open("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & h_path.Text & ";Extended Properties=DBASE IV")
+                conn.Open("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & h_path.Text & ";Extended Properties=DBASE IV")
 
-            rs.Open(sql, conn, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
-            adapter.Fill(dt, rs)
+                rs.Open(sql, conn, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
+                adapter.Fill(dt, rs)
 
-            ' FilterIndex is 1-based and follows the filter order: 1 is csv, 2 is tab.
-            Select Case SaveFileDialog1.FilterIndex
+                ' FilterIndex is 1-based and follows the filter order: 1 is csv, 2 is tab.
+                Select Case SaveFileDialog1.FilterIndex
 
-                Case 1 'csv
+                    Case 1 'csv
 
-                    ' The old file is deleted first because OpenWrite does not truncate. A shorter
-                    ' export would otherwise keep trailing bytes of the old file.
-                    If System.IO.File.Exists(TheFile) Then
-                        System.IO.File.Delete(TheFile)
-                        stream = System.IO.File.OpenWrite(TheFile)
-                        Dim savefile As New System.IO.StreamWriter(stream)
-                        For iColumns As Int32 = 0 To dt.Columns.Count - 1
-                            ' Every caption gets a delimiter, including the last. Columns A and B
-                            ' give "A,B,".
-                            temp = temp & dt.Columns(iColumns).Caption.ToString & ","
-                        Next
-                        savefile.Write(temp)
-                        savefile.WriteLine()
+                        ' The old file is deleted first because OpenWrite does not truncate. A shorter
+                        ' export would otherwise keep trailing bytes of the old file.
+                        If System.IO.File.Exists(TheFile) Then
+                            System.IO.File.Delete(TheFile)
+                            stream = System.IO.File.OpenWrite(TheFile)
+                            Dim savefile As New System.IO.StreamWriter(stream)
+                            For iColumns As Int32 = 0 To dt.Columns.Count - 1
+                                ' Every caption gets a delimiter, including the last. Columns A and B
+                                ' give "A,B,".
+                                temp = temp & dt.Columns(iColumns).Caption.ToString & ","
+                            Next
+                            savefile.Write(temp)
+                            savefile.WriteLine()
 
-                        rs.MoveFirst()
-                        ' A row count of -1 returns all remaining rows. Fields are joined by the
-                        ' delimiter and rows by a bare CR.
-                        temp = rs.GetString(ADODB.StringFormatEnum.adClipString, -1, ",", vbCr, Nothing)
-                        savefile.Write(temp)
-                        savefile.WriteLine()
+                            rs.MoveFirst()
+                            ' A row count of -1 returns all remaining rows. Fields are joined by the
+                            ' delimiter and rows by a bare CR.
+                            temp = rs.GetString(ADODB.StringFormatEnum.adClipString, -1, ",", vbCr, Nothing)
+                            savefile.Write(temp)
+                            savefile.WriteLine()
 
-                        savefile.Close()
-                    Else
-                        stream = System.IO.File.OpenWrite(TheFile)
-                        Dim savefile As New System.IO.StreamWriter(stream)
-                        For iColumns As Int32 = 0 To dt.Columns.Count - 1
-                            temp = temp & dt.Columns(iColumns).Caption.ToString & ","
-                        Next
-                        savefile.Write(temp)
-                        savefile.WriteLine()
+                            savefile.Close()
+                        Else
+                            stream = System.IO.File.OpenWrite(TheFile)
+                            Dim savefile As New System.IO.StreamWriter(stream)
+                            For iColumns As Int32 = 0 To dt.Columns.Count - 1
+                                temp = temp & dt.Columns(iColumns).Caption.ToString & ","
+                            Next
+                            savefile.Write(temp)
+                            savefile.WriteLine()
 
-                        rs.MoveFirst()
-                        temp = rs.GetString(ADODB.StringFormatEnum.adClipString, -1, ",", vbCr, Nothing)
-                        savefile.Write(temp)
-                        savefile.WriteLine()
+                            rs.MoveFirst()
+                            temp = rs.GetString(ADODB.StringFormatEnum.adClipString, -1, ",", vbCr, Nothing)
+                            savefile.Write(temp)
+                            savefile.WriteLine()
 
-                        savefile.Close()
-                    End If
+                            savefile.Close()
+                        End If
 
-                Case 2 'txt
-                    If System.IO.File.Exists(TheFile) Then
-                        System.IO.File.Delete(TheFile)
-                        stream = System.IO.File.OpenWrite(TheFile)
-                        Dim savefile As New System.IO.StreamWriter(stream)
-                        For iColumns As Int32 = 0 To dt.Columns.Count - 1
-                            temp = temp & dt.Columns(iColumns).Caption.ToString & Microsoft.VisualBasic.Chr(9)
-                        Next
-                        savefile.Write(temp)
-                        savefile.WriteLine()
+                    Case 2 'txt
+                        If System.IO.File.Exists(TheFile) Then
+                            System.IO.File.Delete(TheFile)
+                            stream = System.IO.File.OpenWrite(TheFile)
+                            Dim savefile As New System.IO.StreamWriter(stream)
+                            For iColumns As Int32 = 0 To dt.Columns.Count - 1
+                                temp = temp & dt.Columns(iColumns).Caption.ToString & Microsoft.VisualBasic.Chr(9)
+                            Next
+                            savefile.Write(temp)
+                            savefile.WriteLine()
 
-                        rs.MoveFirst()
-                        temp = rs.GetString(ADODB.StringFormatEnum.adClipString, -1, Microsoft.VisualBasic.Chr(9), vbCr, Nothing)
-                        savefile.Write(temp)
-                        savefile.WriteLine()
+                            rs.MoveFirst()
+                            temp = rs.GetString(ADODB.StringFormatEnum.adClipString, -1, Microsoft.VisualBasic.Chr(9), vbCr, Nothing)
+                            savefile.Write(temp)
+                            savefile.WriteLine()
 
-                        savefile.Close()
-                    Else
-                        stream = System.IO.File.OpenWrite(TheFile)
-                        Dim savefile As New System.IO.StreamWriter(stream)
-                        For iColumns As Int32 = 0 To dt.Columns.Count - 1
-                            temp = temp & dt.Columns(iColumns).Caption.ToString & Microsoft.VisualBasic.Chr(9)
-                        Next
-                        savefile.Write(temp)
-                        savefile.WriteLine()
+                            savefile.Close()
+                        Else
+                            stream = System.IO.File.OpenWrite(TheFile)
+                            Dim savefile As New System.IO.StreamWriter(stream)
+                            For iColumns As Int32 = 0 To dt.Columns.Count - 1
+                                temp = temp & dt.Columns(iColumns).Caption.ToString & Microsoft.VisualBasic.Chr(9)
+                            Next
+                            savefile.Write(temp)
+                            savefile.WriteLine()
 
-                        rs.MoveFirst()
-                        temp = rs.GetString(ADODB.StringFormatEnum.adClipString, -1, Microsoft.VisualBasic.Chr(9), vbCr, Nothing)
-                        savefile.Write(temp)
-                        savefile.WriteLine()
+                            rs.MoveFirst()
+                            temp = rs.GetString(ADODB.StringFormatEnum.adClipString, -1, Microsoft.VisualBasic.Chr(9), vbCr, Nothing)
+                            savefile.Write(temp)
+                            savefile.WriteLine()
 
-                        savefile.Close()
-                    End If
+                            savefile.Close()
+                        End If
 
-            End Select
+                End Select
 
             Finally
-            If Not stream Is Nothing Then stream.Close()
-            ' The recordset is closed before the connection it was opened on.
-            If rs.State <> ADODB.ObjectStateEnum.adStateClosed Then rs.Close()
-            If conn.State <> ADODB.ObjectStateEnum.adStateClosed Then conn.Close()
+                If Not stream Is Nothing Then stream.Close()
+                ' The recordset is closed before the connection it was opened on.
+                If rs.State <> ADODB.ObjectStateEnum.adStateClosed Then rs.Close()
+                If conn.State <> ADODB.ObjectStateEnum.adStateClosed Then conn.Close()
             End Try
 
         Else
