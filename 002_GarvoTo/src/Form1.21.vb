@@ -101,12 +101,12 @@ Partial Public Class Form1
             'set up array and start looping
             ReDim bufferedArray(geometryPartFormWorld.GetLength(0))
             bx = 2
-            Dim rp1241Pt As ms1138.CPoint
-            Dim rp2421Pt As ms1138.CPoint
+            Dim prevOffsetEdgeStart As ms1138.CPoint
+            Dim prevOffsetEdgeEnd As ms1138.CPoint
             p1242Pt = New ms1138.CPoint
             p2420Pt = New ms1138.CPoint
-            rp1241Pt = New ms1138.CPoint
-            rp2421Pt = New ms1138.CPoint
+            prevOffsetEdgeStart = New ms1138.CPoint
+            prevOffsetEdgeEnd = New ms1138.CPoint
 
             Dim linelength As Double
             Dim linelengthincrease As Double
@@ -315,10 +315,10 @@ Partial Public Class Form1
                 strDebugInfo = strDebugInfo & vbNewLine & "midpointY:" & CStr(MidstepY)
 
 
-                Dim deeplyStupidPt1 As ms1138.CPoint 'slope stuff,, 4251 etc, this is just to test
-                Dim deeplyStupidPt2 As ms1138.CPoint
-                deeplyStupidPt1 = New ms1138.CPoint
-                deeplyStupidPt2 = New ms1138.CPoint
+                Dim offsetEdgeStart As ms1138.CPoint 'the edge moved out by the buffer distance
+                Dim offsetEdgeEnd As ms1138.CPoint
+                offsetEdgeStart = New ms1138.CPoint
+                offsetEdgeEnd = New ms1138.CPoint
                 interceptPCub = geometryPartFormWorld(FirstOrSecondArray).Y - PCslopePerp * geometryPartFormWorld(FirstOrSecondArray).X
                 Dim interceptPCub2 As Double
                 interceptPCub2 = geometryPartFormWorld(FirstOrSecondArraySecondSet).Y - PCslopePerp * geometryPartFormWorld(FirstOrSecondArraySecondSet).X 'Y =MX+B, MX - Y +B therefore we can solve for both B's to really decipher where the line is. first use same slope as point, then use slope of perp line 
@@ -333,27 +333,27 @@ Partial Public Class Form1
                 ' of the shape, judged only by that one probe.
                 If bCheck1 = False Then
                     If u = 2 Then
-                        deeplyStupidPt1.X = geometryPartFormWorld(FirstOrSecondArray).X + usgxcomp
-                        deeplyStupidPt1.Y = geometryPartFormWorld(FirstOrSecondArray).Y - usgycomp
-                        deeplyStupidPt2.X = geometryPartFormWorld(FirstOrSecondArraySecondSet).X + usgxcomp
-                        deeplyStupidPt2.Y = geometryPartFormWorld(FirstOrSecondArraySecondSet).Y - usgycomp
+                        offsetEdgeStart.X = geometryPartFormWorld(FirstOrSecondArray).X + usgxcomp
+                        offsetEdgeStart.Y = geometryPartFormWorld(FirstOrSecondArray).Y - usgycomp
+                        offsetEdgeEnd.X = geometryPartFormWorld(FirstOrSecondArraySecondSet).X + usgxcomp
+                        offsetEdgeEnd.Y = geometryPartFormWorld(FirstOrSecondArraySecondSet).Y - usgycomp
                     Else
-                        deeplyStupidPt1.X = geometryPartFormWorld(FirstOrSecondArray).X + usgxcomp
-                        deeplyStupidPt1.Y = geometryPartFormWorld(FirstOrSecondArray).Y + usgycomp
-                        deeplyStupidPt2.X = geometryPartFormWorld(FirstOrSecondArraySecondSet).X + usgxcomp
-                        deeplyStupidPt2.Y = geometryPartFormWorld(FirstOrSecondArraySecondSet).Y + usgycomp
+                        offsetEdgeStart.X = geometryPartFormWorld(FirstOrSecondArray).X + usgxcomp
+                        offsetEdgeStart.Y = geometryPartFormWorld(FirstOrSecondArray).Y + usgycomp
+                        offsetEdgeEnd.X = geometryPartFormWorld(FirstOrSecondArraySecondSet).X + usgxcomp
+                        offsetEdgeEnd.Y = geometryPartFormWorld(FirstOrSecondArraySecondSet).Y + usgycomp
                     End If
                 Else
                     If u = 2 Then
-                        deeplyStupidPt1.X = geometryPartFormWorld(FirstOrSecondArray).X - usgxcomp
-                        deeplyStupidPt1.Y = geometryPartFormWorld(FirstOrSecondArray).Y + usgycomp
-                        deeplyStupidPt2.X = geometryPartFormWorld(FirstOrSecondArraySecondSet).X - usgxcomp
-                        deeplyStupidPt2.Y = geometryPartFormWorld(FirstOrSecondArraySecondSet).Y + usgycomp
+                        offsetEdgeStart.X = geometryPartFormWorld(FirstOrSecondArray).X - usgxcomp
+                        offsetEdgeStart.Y = geometryPartFormWorld(FirstOrSecondArray).Y + usgycomp
+                        offsetEdgeEnd.X = geometryPartFormWorld(FirstOrSecondArraySecondSet).X - usgxcomp
+                        offsetEdgeEnd.Y = geometryPartFormWorld(FirstOrSecondArraySecondSet).Y + usgycomp
                     Else
-                        deeplyStupidPt1.X = geometryPartFormWorld(FirstOrSecondArray).X - usgxcomp
-                        deeplyStupidPt1.Y = geometryPartFormWorld(FirstOrSecondArray).Y - usgycomp
-                        deeplyStupidPt2.X = geometryPartFormWorld(FirstOrSecondArraySecondSet).X - usgxcomp
-                        deeplyStupidPt2.Y = geometryPartFormWorld(FirstOrSecondArraySecondSet).Y - usgycomp
+                        offsetEdgeStart.X = geometryPartFormWorld(FirstOrSecondArray).X - usgxcomp
+                        offsetEdgeStart.Y = geometryPartFormWorld(FirstOrSecondArray).Y - usgycomp
+                        offsetEdgeEnd.X = geometryPartFormWorld(FirstOrSecondArraySecondSet).X - usgxcomp
+                        offsetEdgeEnd.Y = geometryPartFormWorld(FirstOrSecondArraySecondSet).Y - usgycomp
                     End If
                 End If
 
@@ -363,16 +363,16 @@ Partial Public Class Form1
                     Dim cp1Ycord As Double
                     Dim cp2Xcord As Double
                     Dim cp2Ycord As Double
-                    cp1Xcord = deeplyStupidPt1.X
-                    cp1Ycord = deeplyStupidPt1.Y
-                    cp2Xcord = deeplyStupidPt2.X
-                    cp2Ycord = deeplyStupidPt2.Y
+                    cp1Xcord = offsetEdgeStart.X
+                    cp1Ycord = offsetEdgeStart.Y
+                    cp2Xcord = offsetEdgeEnd.X
+                    cp2Ycord = offsetEdgeEnd.Y
                     p1242Pt.X = cp1Xcord
                     p1242Pt.Y = cp1Ycord
                     p2420Pt.X = cp2Xcord
                     p2420Pt.Y = cp2Ycord
-                    rp1241Pt = deeplyStupidPt1
-                    rp2421Pt = deeplyStupidPt2
+                    prevOffsetEdgeStart = offsetEdgeStart
+                    prevOffsetEdgeEnd = offsetEdgeEnd
                     w = True
                 End If
                 'check for a circle and if it is the same don't add.
@@ -382,7 +382,7 @@ Partial Public Class Form1
                 ' Offset segments shorter than 10 units are skipped. After more than five short
                 ' ones in a row, the next one is kept and the count restarts, so a run of short
                 ' edges still leaves every sixth point.
-                If CPointDistance(deeplyStupidPt1, deeplyStupidPt2) < 10 Then
+                If CPointDistance(offsetEdgeStart, offsetEdgeEnd) < 10 Then
                     bChecker = True
                     intCompareBufferCounter = intCompareBufferCounter + 1
                 Else
@@ -404,9 +404,9 @@ Partial Public Class Form1
 
                     pGraphPath = New System.Drawing.Drawing2D.GraphicsPath
                     Dim BIGarc As Single
-                    BIGarc = GetAngle(rp2421Pt.X, rp2421Pt.Y, geometryPartFormWorld(FirstOrSecondArray).X, geometryPartFormWorld(FirstOrSecondArray).Y, geometryPartFormWorld(FirstOrSecondArray).X + 10, geometryPartFormWorld(FirstOrSecondArray).Y)
+                    BIGarc = GetAngle(prevOffsetEdgeEnd.X, prevOffsetEdgeEnd.Y, geometryPartFormWorld(FirstOrSecondArray).X, geometryPartFormWorld(FirstOrSecondArray).Y, geometryPartFormWorld(FirstOrSecondArray).X + 10, geometryPartFormWorld(FirstOrSecondArray).Y)
                     Dim smallAngle As Single
-                    smallAngle = GetAngle(rp2421Pt.X, rp2421Pt.Y, geometryPartFormWorld(FirstOrSecondArray).X, geometryPartFormWorld(FirstOrSecondArray).Y, deeplyStupidPt1.X, deeplyStupidPt1.Y)
+                    smallAngle = GetAngle(prevOffsetEdgeEnd.X, prevOffsetEdgeEnd.Y, geometryPartFormWorld(FirstOrSecondArray).X, geometryPartFormWorld(FirstOrSecondArray).Y, offsetEdgeStart.X, offsetEdgeStart.Y)
                     Dim startAngle As Single
                     Dim sweepAngle As Single
                     startAngle = BIGarc * 57.29577951308232
@@ -414,26 +414,26 @@ Partial Public Class Form1
                     ' These branches set the arc's start direction by which side of the vertex the
                     ' previous offset end lies on. Quadrants 3 and 4 are mirrored as 360 minus the
                     ' angle.
-                    If geometryPartFormWorld(FirstOrSecondArray).X >= rp2421Pt.X And geometryPartFormWorld(FirstOrSecondArray).Y >= rp2421Pt.Y Then
+                    If geometryPartFormWorld(FirstOrSecondArray).X >= prevOffsetEdgeEnd.X And geometryPartFormWorld(FirstOrSecondArray).Y >= prevOffsetEdgeEnd.Y Then
                         'QUADRANT 1
-                        BIGarc = (GetAngle(rp2421Pt.X, rp2421Pt.Y, geometryPartFormWorld(FirstOrSecondArray).X, geometryPartFormWorld(FirstOrSecondArray).Y, geometryPartFormWorld(FirstOrSecondArray).X + 10, geometryPartFormWorld(FirstOrSecondArray).Y))
+                        BIGarc = (GetAngle(prevOffsetEdgeEnd.X, prevOffsetEdgeEnd.Y, geometryPartFormWorld(FirstOrSecondArray).X, geometryPartFormWorld(FirstOrSecondArray).Y, geometryPartFormWorld(FirstOrSecondArray).X + 10, geometryPartFormWorld(FirstOrSecondArray).Y))
                         BIGarc = BIGarc * 57.29577951308232
                     End If
-                    If geometryPartFormWorld(FirstOrSecondArray).X <= rp2421Pt.X And geometryPartFormWorld(FirstOrSecondArray).Y <= rp2421Pt.Y Then
+                    If geometryPartFormWorld(FirstOrSecondArray).X <= prevOffsetEdgeEnd.X And geometryPartFormWorld(FirstOrSecondArray).Y <= prevOffsetEdgeEnd.Y Then
                         'quadrant 3
-                        BIGarc = (GetAngle(rp2421Pt.X, rp2421Pt.Y, geometryPartFormWorld(FirstOrSecondArray).X, geometryPartFormWorld(FirstOrSecondArray).Y, geometryPartFormWorld(FirstOrSecondArray).X + 10, geometryPartFormWorld(FirstOrSecondArray).Y))
+                        BIGarc = (GetAngle(prevOffsetEdgeEnd.X, prevOffsetEdgeEnd.Y, geometryPartFormWorld(FirstOrSecondArray).X, geometryPartFormWorld(FirstOrSecondArray).Y, geometryPartFormWorld(FirstOrSecondArray).X + 10, geometryPartFormWorld(FirstOrSecondArray).Y))
                         BIGarc = (BIGarc * 57.29577951308232)
                         BIGarc = 360 - BIGarc
                     End If
-                    If geometryPartFormWorld(FirstOrSecondArray).X >= rp2421Pt.X And geometryPartFormWorld(FirstOrSecondArray).Y < rp2421Pt.Y Then
+                    If geometryPartFormWorld(FirstOrSecondArray).X >= prevOffsetEdgeEnd.X And geometryPartFormWorld(FirstOrSecondArray).Y < prevOffsetEdgeEnd.Y Then
                         'quadrant 4
-                        BIGarc = (GetAngle(rp2421Pt.X, rp2421Pt.Y, geometryPartFormWorld(FirstOrSecondArray).X, geometryPartFormWorld(FirstOrSecondArray).Y, geometryPartFormWorld(FirstOrSecondArray).X + 10, geometryPartFormWorld(FirstOrSecondArray).Y))
+                        BIGarc = (GetAngle(prevOffsetEdgeEnd.X, prevOffsetEdgeEnd.Y, geometryPartFormWorld(FirstOrSecondArray).X, geometryPartFormWorld(FirstOrSecondArray).Y, geometryPartFormWorld(FirstOrSecondArray).X + 10, geometryPartFormWorld(FirstOrSecondArray).Y))
                         BIGarc = BIGarc * 57.29577951308232
                         BIGarc = 360 - BIGarc
                     End If
-                    If geometryPartFormWorld(FirstOrSecondArray).X < rp2421Pt.X And geometryPartFormWorld(FirstOrSecondArray).Y >= rp2421Pt.Y Then
+                    If geometryPartFormWorld(FirstOrSecondArray).X < prevOffsetEdgeEnd.X And geometryPartFormWorld(FirstOrSecondArray).Y >= prevOffsetEdgeEnd.Y Then
                         'quadrant 2
-                        BIGarc = (GetAngle(rp2421Pt.X, rp2421Pt.Y, geometryPartFormWorld(FirstOrSecondArray).X, geometryPartFormWorld(FirstOrSecondArray).Y, geometryPartFormWorld(FirstOrSecondArray).X + 10, geometryPartFormWorld(FirstOrSecondArray).Y))
+                        BIGarc = (GetAngle(prevOffsetEdgeEnd.X, prevOffsetEdgeEnd.Y, geometryPartFormWorld(FirstOrSecondArray).X, geometryPartFormWorld(FirstOrSecondArray).Y, geometryPartFormWorld(FirstOrSecondArray).X + 10, geometryPartFormWorld(FirstOrSecondArray).Y))
                         BIGarc = BIGarc * 57.29577951308232
                     End If
                     ' This replaces the startAngle set above. AddArc takes degrees measured
@@ -459,21 +459,21 @@ Partial Public Class Form1
                 If bChecker = False Then
                     ReDim Preserve combinedArray(combinedArray.Length)
                     combinedArray(combinedArray.Length - 1) = New ms1138.CPoint
-                    combinedArray(combinedArray.Length - 1).X = deeplyStupidPt1.X
-                    combinedArray(combinedArray.Length - 1).Y = deeplyStupidPt1.Y
+                    combinedArray(combinedArray.Length - 1).X = offsetEdgeStart.X
+                    combinedArray(combinedArray.Length - 1).Y = offsetEdgeStart.Y
                     ReDim Preserve combinedArray(combinedArray.Length)
                     combinedArray(combinedArray.Length - 1) = New ms1138.CPoint
-                    combinedArray(combinedArray.Length - 1).X = deeplyStupidPt2.X
-                    combinedArray(combinedArray.Length - 1).Y = deeplyStupidPt2.Y
+                    combinedArray(combinedArray.Length - 1).X = offsetEdgeEnd.X
+                    combinedArray(combinedArray.Length - 1).Y = offsetEdgeEnd.Y
                 End If
 
 ' The current offset edge becomes the previous one for the next corner arc. Values are copied
 ' field by field rather than by reference.
 nextone:
-                rp1241Pt.X = deeplyStupidPt1.X
-                rp1241Pt.Y = deeplyStupidPt1.Y
-                rp2421Pt.X = deeplyStupidPt2.X
-                rp2421Pt.Y = deeplyStupidPt2.Y
+                prevOffsetEdgeStart.X = offsetEdgeStart.X
+                prevOffsetEdgeStart.Y = offsetEdgeStart.Y
+                prevOffsetEdgeEnd.X = offsetEdgeEnd.X
+                prevOffsetEdgeEnd.Y = offsetEdgeEnd.Y
                 GeoInRange = True
 
             Next
