@@ -256,10 +256,10 @@ Partial Public Class Form1
             rect_SouthArrow.Width = PB_print_arrow_small.Width
             rect_SouthArrow.Height = PB_print_arrow_small.Height
 
-            Dim ISouhArrow As New Bitmap(pbArrowGreySM.Image, pbArrowGreySM.Width, pbArrowGreySM.Height)
+            Dim ISouthArrow As New Bitmap(pbArrowGreySM.Image, pbArrowGreySM.Width, pbArrowGreySM.Height)
             ' The net vertical offset is 20 - 75 + 20 = -35, so the arrow is drawn 35 above and 30
             ' right of its rectangle.
-            mapGraphics.DrawImage(ISouhArrow, rect_SouthArrow.X + 30, rect_SouthArrow.Y + 20 - 25 * 3 + 20)
+            mapGraphics.DrawImage(ISouthArrow, rect_SouthArrow.X + 30, rect_SouthArrow.Y + 20 - 25 * 3 + 20)
 
             mapGraphics.InterpolationMode = Drawing2D.InterpolationMode.HighQualityBicubic
 
@@ -435,7 +435,7 @@ Partial Public Class Form1
             br_w.Dispose()
             iScaledLocus.Dispose()
             IBigLogo.Dispose()
-            ISouhArrow.Dispose()
+            ISouthArrow.Dispose()
 
         End If
 

@@ -301,7 +301,7 @@ Partial Public Class Form1
     Private Sub txtDrawingText_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtDrawingText.KeyPress
 
         If (e.KeyChar = ChrW(13)) Then
-            Dim myBush As New SolidBrush(g_DrawingColor)
+            Dim myBrush As New SolidBrush(g_DrawingColor)
             Dim newBM As Bitmap
             Dim i As Image
             Dim G As Graphics
@@ -320,9 +320,9 @@ Partial Public Class Form1
             G = Graphics.FromImage(newBM)
 
             ' The text box's Left and Top are used directly as pixel positions on the image.
-            G.DrawString(Me.txtDrawingText.Text, g_DrawingFont, myBush, txtDrawingText.Left, txtDrawingText.Top)
+            G.DrawString(Me.txtDrawingText.Text, g_DrawingFont, myBrush, txtDrawingText.Left, txtDrawingText.Top)
             G.Dispose()
-            myBush.Dispose()
+            myBrush.Dispose()
             PB1.Image = newBM
 
             txtDrawingText.Visible = False
