@@ -38,8 +38,8 @@ Partial Public Class Form1
             swGIS.Write(strEncrypted)
             swGIS.WriteLine()
             i = i + 1
-            ' i counts lines, not characters. If the marker never appears, this cap is the only
-            ' other way out of the loop.
+            ' i counts lines, not characters. If the marker never appears, the loop ends at the end
+            ' of the file or at this cap.
             If i > 10000 Then
                 MsgBox("10000 character limit reached")
                 Exit Do
@@ -74,7 +74,7 @@ Partial Public Class Form1
             swMap.Write(str)
             swMap.WriteLine()
             i = i + 1
-            ' i counts lines. Without the marker, the loop ends only at this cap.
+            ' i counts lines. Without the marker, the loop ends at the end of the file or at this cap.
             If i > 10000 Then
                 MsgBox("10000 character limit reached")
                 Exit Do

@@ -562,8 +562,8 @@ Partial Public Class frmMapConfig2
     End Sub
 
     ''' <summary>
-    ''' Requires the _tmp1 working copy to exist, because the project file is deleted before the
-    ''' move.
+    ''' The project file is deleted before the _tmp1 working copy is moved onto it, so without
+    ''' that copy the save only reports it and changes nothing.
     ''' </summary>
     Private Sub btnLayerSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnLayerSave.Click
         Me.Cursor = Cursors.WaitCursor
