@@ -98,7 +98,7 @@ Partial Public Class Form1
         Dim strLayerDataOS As String
 
         ' The flag blocks re-entry while a map is loading, because the selections made below can
-        ' raise this event again. Some early exits further down return without clearing it.
+        ' raise this event again. Every exit after this point clears it.
         If comboOpenMap.SelectedItem = "" Then Exit Sub
         If m_isInitializingMainfromList = True Then Exit Sub
 
@@ -180,6 +180,7 @@ Partial Public Class Form1
             PB1.Cursor = Cursors.Default
             ProgressBar1.Visible = False
             txtNotice.Visible = False
+            m_isInitializingMainfromList = False
             Exit Sub
         End If
 
@@ -380,6 +381,7 @@ Partial Public Class Form1
                     PB1.Cursor = Cursors.Default
                     ProgressBar1.Visible = False
                     txtNotice.Visible = False
+                    m_isInitializingMainfromList = False
                     Exit Sub
                 End If
             Else
@@ -389,6 +391,7 @@ Partial Public Class Form1
                     PB1.Cursor = Cursors.Default
                     ProgressBar1.Visible = False
                     txtNotice.Visible = False
+                    m_isInitializingMainfromList = False
                     Exit Sub
                 End If
             End If
