@@ -12,6 +12,8 @@ Public Class DataLoaderTests
         For Each d In Directory.GetDirectories(here & "../GarvoTo", "*", SearchOption.AllDirectories)
             Directory.CreateDirectory(d.Replace(here & "../GarvoTo", here & "installed"))
         Next
+        ' The bundle has no Labels folder; the installed one is skipped and the later folders still come.
+        Directory.CreateDirectory(here & "installed/Plugins/AbuttersTool/Labels")
 
         Dialogs.Answered.Clear()
         Dialogs.AnswerMessageBoxes(Sub() Application.Run(New DataLoader.Form1()))

@@ -64,9 +64,9 @@ Public Class Form1
         ' The copy loops block the message pump, so the label must be repainted by hand.
         Label3.Refresh()
         ProgressBar2.Value = 0
-        ' A folder is only filled if the installed folder already exists; it is never created. If
-        ' the source folder is missing while the destination exists, GetFiles throws.
-        If System.IO.Directory.Exists(putMapsHere) Then
+        ' A folder is only filled if the installed folder already exists; it is never created. A
+        ' folder missing from the bundle is skipped.
+        If System.IO.Directory.Exists(putMapsHere) AndAlso System.IO.Directory.Exists(getMapsFromHere) Then
             ' GetFiles returns full paths of top-level files only, so subfolders are not copied.
             k = System.IO.Directory.GetFiles(getMapsFromHere, "*.*")
             ProgressBar2.Maximum = k.Length
@@ -90,7 +90,7 @@ Public Class Form1
         Label3.Text = "Installing Documents..."
         Label3.Refresh()
         ProgressBar2.Value = 0
-        If System.IO.Directory.Exists(putDocumentsHere) Then
+        If System.IO.Directory.Exists(putDocumentsHere) AndAlso System.IO.Directory.Exists(getDocumentsFromHere) Then
             k = System.IO.Directory.GetFiles(getDocumentsFromHere, "*.*")
             ProgressBar2.Maximum = k.Length
             For i = 0 To k.GetLength(0) - 1
@@ -104,7 +104,7 @@ Public Class Form1
         Label3.Text = "Installing Data Files..."
         Label3.Refresh()
         ProgressBar2.Value = 0
-        If System.IO.Directory.Exists(putDataHere) Then
+        If System.IO.Directory.Exists(putDataHere) AndAlso System.IO.Directory.Exists(getDataFromHere) Then
             k = System.IO.Directory.GetFiles(getDataFromHere, "*.*")
             ProgressBar2.Maximum = k.Length
             For i = 0 To k.GetLength(0) - 1
@@ -119,7 +119,7 @@ Public Class Form1
         Label3.Text = "Installing Config Files..."
         Label3.Refresh()
         ProgressBar2.Value = 0
-        If System.IO.Directory.Exists(putConfigHere) Then
+        If System.IO.Directory.Exists(putConfigHere) AndAlso System.IO.Directory.Exists(getConfigFromHere) Then
             k = System.IO.Directory.GetFiles(getConfigFromHere, "*.*")
             ProgressBar2.Maximum = k.Length
             For i = 0 To k.GetLength(0) - 1
@@ -134,7 +134,7 @@ Public Class Form1
         Label3.Text = "Installing Lookup Tables..."
         Label3.Refresh()
         ProgressBar2.Value = 0
-        If System.IO.Directory.Exists(putLookupHere) Then
+        If System.IO.Directory.Exists(putLookupHere) AndAlso System.IO.Directory.Exists(getLookupFromHere) Then
             k = System.IO.Directory.GetFiles(getLookupFromHere, "*.*")
             ProgressBar2.Maximum = k.Length
             For i = 0 To k.GetLength(0) - 1
@@ -149,7 +149,7 @@ Public Class Form1
         Label3.Text = "Installing Tables..."
         Label3.Refresh()
         ProgressBar2.Value = 0
-        If System.IO.Directory.Exists(putTablesHere) Then
+        If System.IO.Directory.Exists(putTablesHere) AndAlso System.IO.Directory.Exists(getTablesFromHere) Then
             k = System.IO.Directory.GetFiles(getTablesFromHere, "*.*")
             ProgressBar2.Maximum = k.Length
             For i = 0 To k.GetLength(0) - 1
@@ -163,7 +163,7 @@ Public Class Form1
         Label3.Text = "Installing Labels..."
         Label3.Refresh()
         ProgressBar2.Value = 0
-        If System.IO.Directory.Exists(putLabelsHere) Then
+        If System.IO.Directory.Exists(putLabelsHere) AndAlso System.IO.Directory.Exists(getLabelsFromHere) Then
             k = System.IO.Directory.GetFiles(getLabelsFromHere, "*.*")
             ProgressBar2.Maximum = k.Length
             For i = 0 To k.GetLength(0) - 1
@@ -178,7 +178,7 @@ Public Class Form1
         Label3.Text = "Installing Logos..."
         Label3.Refresh()
         ProgressBar2.Value = 0
-        If System.IO.Directory.Exists(putLogoHere) Then
+        If System.IO.Directory.Exists(putLogoHere) AndAlso System.IO.Directory.Exists(getLogoFromHere) Then
             k = System.IO.Directory.GetFiles(getLogoFromHere, "*.*")
             ProgressBar2.Maximum = k.Length
             For i = 0 To k.GetLength(0) - 1
@@ -192,7 +192,7 @@ Public Class Form1
         Label3.Text = "Installing Photos..."
         Label3.Refresh()
         ProgressBar2.Value = 0
-        If System.IO.Directory.Exists(putPhotosHere) Then
+        If System.IO.Directory.Exists(putPhotosHere) AndAlso System.IO.Directory.Exists(getPhotosFromHere) Then
             k = System.IO.Directory.GetFiles(getPhotosFromHere, "*.*")
             ProgressBar2.Maximum = k.Length
             For i = 0 To k.GetLength(0) - 1
