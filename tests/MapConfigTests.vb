@@ -225,6 +225,10 @@ Public Class MapConfigTests
                       Handle(ed, "btnLayersApply_Click")
                       Assert.Equal(wasBefore, blocks().IndexOf("#CLASS_BEGIN_LAY_" & moved) < blocks().IndexOf("#CLASS_BEGIN_LAY_" & above))
                       Assert.True(names(f.lstLayers.Items).IndexOf(moved) > names(f.lstLayers.Items).IndexOf(above))
+                      ' Down with no layer chosen moves nothing.
+                      ed.lstLayerOrder.SelectedIndex = -1
+                      Handle(ed, "btnDown_Click")
+                      Assert.Equal(wasBefore, blocks().IndexOf("#CLASS_BEGIN_LAY_" & moved) < blocks().IndexOf("#CLASS_BEGIN_LAY_" & above))
                       ed.lstLayerOrder.SelectedItem = "streets"
                       Dim before = f.PB1.Image
                       Handle(ed, "btnRemoveLayer_Click")

@@ -36,7 +36,7 @@ Partial Public Class frmMapConfig2
             ' A raster layer is one whose name starts with g_RasterPrefix or is exactly
             ' AerialPhoto.
             If curLayerName.StartsWith(g_RasterPrefix) Or curLayerName = "AerialPhoto" Then
-                If aboveLayerName.StartsWith(g_RasterPrefix) Or Not aboveLayerName = "AerialPhoto" Then
+                If Not aboveLayerName.StartsWith(g_RasterPrefix) And Not aboveLayerName = "AerialPhoto" Then
                     MsgBox("Raster layers must remain below shapefiles")
                     Me.Cursor = Nothing
                     Exit Sub
@@ -318,10 +318,10 @@ Partial Public Class frmMapConfig2
 
     End Sub
     ''' <summary>
-    ''' The last item cannot move down.
+    ''' The last item cannot move down, and nothing moves while no layer is selected.
     ''' </summary>
     Private Sub btnDown_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDown.Click
-        If Me.lstLayerOrder.SelectedIndex > Me.lstLayerOrder.Items.Count - 2 Then
+        If Me.lstLayerOrder.SelectedIndex < 0 Or Me.lstLayerOrder.SelectedIndex > Me.lstLayerOrder.Items.Count - 2 Then
             Exit Sub
         Else
             m_isInitializingMainfromList = False
@@ -350,7 +350,7 @@ Partial Public Class frmMapConfig2
                 isEndTransform = True
             End If
 
-            If Not curLayerName.StartsWith(g_RasterPrefix) Or Not curLayerName = "AerialPhoto" Then
+            If Not curLayerName.StartsWith(g_RasterPrefix) And Not curLayerName = "AerialPhoto" Then
                 Dim aboveLayerName As String = lstLayerOrder.Items(lstLayerOrder.SelectedIndex + 1)
                 If aboveLayerName.StartsWith(g_RasterPrefix) Or aboveLayerName = "AerialPhoto" Then
                     MsgBox("Raster layers must remain below shapefiles")
