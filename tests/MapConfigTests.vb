@@ -123,6 +123,43 @@ Public Class MapConfigTests
     End Sub
 
     <Fact>
+    Public Sub RasterLayersAreListedByGroupAndMoveAmongThemselves()
+        Dim photo = Path.Combine(Application.StartupPath, "Data", "photo.png")
+        Using picture As New Drawing.Bitmap(8, 8)
+            picture.Save(photo, Drawing.Imaging.ImageFormat.Png)
+        End Using
+        Try
+            UseEditor(Sub(f, ed)
+                          Dim blocks = Function() File.ReadAllLines(Gis).Select(Function(l) GarvoTo.modEncrypt.DeCrypt(l, "skywalker")).Where(Function(l) l.StartsWith("#CLASS_BEGIN_LAY_")).ToList()
+                          ed.lstShapefiles.SelectedItem = "photo.png"
+                          For Each name In {"PH_a", "PH_b", "PH_c"}
+                              ed.txtAddLayerLayerName.Text = name
+                              Handle(ed, "btnAddLayerAdd_Click")
+                          Next
+                          Assert.True(blocks().IndexOf("#CLASS_BEGIN_LAY_PH_b") < blocks().IndexOf("#CLASS_BEGIN_LAY_PH_a"))
+                          ' A raster moves up over another raster.
+                          ed.lstLayerOrder.SelectedItem = "PH_b"
+                          Handle(ed, "btnUp_Click")
+                          Handle(ed, "btnLayersApply_Click")
+                          Assert.True(blocks().IndexOf("#CLASS_BEGIN_LAY_PH_b") > blocks().IndexOf("#CLASS_BEGIN_LAY_PH_a"))
+                          ' Two rasters in one group are listed once, and the layers after them still are.
+                          Dim lines = File.ReadAllLines(Gis)
+                          Dim group = Array.FindIndex(lines, Function(l) GarvoTo.modEncrypt.DeCrypt(l, "skywalker") = "#LAY_PH_b_GROUP") + 1
+                          lines(group) = GarvoTo.modEncrypt.Crypt("GROUP 'PH_a'", "skywalker")
+                          File.WriteAllLines(Gis, lines)
+                          f.comboOpenMap.SelectedItem = Nothing
+                          f.comboOpenMap.SelectedItem = "Pleasantville"
+                          Dim listed = f.lstLayers.Items.Cast(Of Object)().Select(Function(o) o.ToString()).ToList()
+                          Assert.Equal(1, listed.Where(Function(l) l = "PH_a").Count())
+                          Assert.DoesNotContain("PH_b", listed)
+                          Assert.Contains("PH_c", listed)
+                      End Sub)
+        Finally
+            File.Delete(photo)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub LayerLabelSettingsAreSavedAndDrawn()
         UseEditor(Sub(f, ed)
                       Dim lines = File.ReadAllLines(Gis).Length

@@ -408,9 +408,9 @@ Partial Public Class Form1
                 strGroup = strGroup.Trim("'"c)
                 If Not lstLayers.Items.Contains(strGroup) Then
                     lstLayers.Items.Add(strGroup)
-                    lngNumberOfLayers = lngNumberOfLayers - 1
                     numberOfGroups = numberOfGroups + 1
                 End If
+                lngNumberOfLayers = lngNumberOfLayers - 1
             End If
         Next
 
