@@ -74,6 +74,14 @@ Public Class ReportTests
                                Threading.Thread.Sleep(200)
                            Next
                            Assert.True(PdfCount() >= pdfs + 3, "cups-pdf wrote no PDF for each record")
+                           ' A print that fails leaves the window usable.
+                           AddHandler f.MyPrintDocument2.PrintPage, Sub(o, e) Throw New InvalidOperationException("printer gone")
+                           Assert.Throws(Of InvalidOperationException)(Sub() f.btnPrintAllRecords.PerformClick())
+                           ' Read, then enabled for the window to close.
+                           Dim usable = f.Enabled, cursor = f.Cursor
+                           f.Enabled = True
+                           Assert.True(usable)
+                           Assert.Equal(Cursors.Default, cursor)
                        End Sub)
         Assert.Contains(Dialogs.Answered, Function(s) s.Contains("exeeds the print limit of 2"))
     End Sub

@@ -240,45 +240,48 @@ Partial Public Class Form1
     Private Sub btnPrintRecord_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPrintRecord.Click
         Me.Cursor = Cursors.WaitCursor
         ' The form stays disabled while the preview or print runs, so the selection cannot change
-        ' mid-print.
+        ' mid-print. It is enabled again when the print fails too.
         Me.Enabled = False
+        Try
 
-        Dim ThePrintPAGES As New System.Windows.Forms.PageSetupDialog
+            Dim ThePrintPAGES As New System.Windows.Forms.PageSetupDialog
 
-        ThePrintPAGES.Document = MyPrintDocument2
+            ThePrintPAGES.Document = MyPrintDocument2
 
-        ThePrintPAGES.PageSettings.Landscape = False
+            ThePrintPAGES.PageSettings.Landscape = False
 
-        ' Page margins are in hundredths of an inch, so 50 is half an inch on every side.
-        ThePrintPAGES.PageSettings.Margins.Bottom = 50
-        ThePrintPAGES.PageSettings.Margins.Top = 50
-        ThePrintPAGES.PageSettings.Margins.Left = 50
-        ThePrintPAGES.PageSettings.Margins.Right = 50
+            ' Page margins are in hundredths of an inch, so 50 is half an inch on every side.
+            ThePrintPAGES.PageSettings.Margins.Bottom = 50
+            ThePrintPAGES.PageSettings.Margins.Top = 50
+            ThePrintPAGES.PageSettings.Margins.Left = 50
+            ThePrintPAGES.PageSettings.Margins.Right = 50
 
-        Dim PrintPREVIEWPage As New PrintPreviewDialog
+            Dim PrintPREVIEWPage As New PrintPreviewDialog
 
-        PrintPREVIEWPage.Document = MyPrintDocument2      'associate this (me control object) with printing object.
-        PrintPREVIEWPage.Text = "Print Preview"
-        ' Mono's preview leaves its own controller on the document and its Print button unwired, so the
-        ' document is sent to the printer again here, and the Print button (first) prints the record.
-        MyPrintDocument2.PrintController = New StandardPrintController
-        AddHandler CType(PrintPREVIEWPage.Controls(0), ToolBar).ButtonClick, AddressOf PrintPREVIEWPage_ButtonClick
+            PrintPREVIEWPage.Document = MyPrintDocument2      'associate this (me control object) with printing object.
+            PrintPREVIEWPage.Text = "Print Preview"
+            ' Mono's preview leaves its own controller on the document and its Print button unwired, so the
+            ' document is sent to the printer again here, and the Print button (first) prints the record.
+            MyPrintDocument2.PrintController = New StandardPrintController
+            AddHandler CType(PrintPREVIEWPage.Controls(0), ToolBar).ButtonClick, AddressOf PrintPREVIEWPage_ButtonClick
 
-        PrintPREVIEWPage.Size = Me.Size
-        ' A preview is shown only outside kiosk mode when printing one record. Kiosk mode and
-        ' batch printing always print directly.
-        If g_PMB_strKioskMode <> "1" Then
-            If m_isPrintMulti = False Then
-                PrintPREVIEWPage.ShowDialog()
+            PrintPREVIEWPage.Size = Me.Size
+            ' A preview is shown only outside kiosk mode when printing one record. Kiosk mode and
+            ' batch printing always print directly.
+            If g_PMB_strKioskMode <> "1" Then
+                If m_isPrintMulti = False Then
+                    PrintPREVIEWPage.ShowDialog()
+                Else
+                    ThePrintPAGES.Document.Print()
+                End If
             Else
                 ThePrintPAGES.Document.Print()
             End If
-        Else
-            ThePrintPAGES.Document.Print()
-        End If
 
-        Me.Enabled = True
-        Me.Cursor = Nothing
+        Finally
+            Me.Enabled = True
+            Me.Cursor = Nothing
+        End Try
 
         If (m_isPrintMulti = False) AndAlso (g_PMB_strKioskMode = "1") Then
             If g_PMB_strPrintMessage <> "NONE" Then
