@@ -172,7 +172,8 @@ Public Class ToolTests
                            pal.comboFonts.SelectedItem = "DejaVu Sans"
                            pal.chkBold.Checked = True
                            pal.comboFontSize.SelectedItem = 40
-                           Assert.True(g_DrawingFont.Bold AndAlso g_DrawingFont.Size = 40)
+                           pal.chkIt.Checked = True
+                           Assert.True(g_DrawingFont.Bold AndAlso g_DrawingFont.Italic AndAlso g_DrawingFont.Size = 40)
                            Click(f.PB1, 30, 150)
                            f.txtDrawingText.Text = "WWWW"
                            GetType(Control).GetMethod("OnKeyPress", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f.txtDrawingText, {New KeyPressEventArgs(ChrW(13))})

@@ -248,21 +248,21 @@ Public Class frmDrawing
 		' g_DrawingFont takes the size chosen in comboFontSize.
 		f = New Font(strFonts, Me.Label1.Font.Size)
 		If chkBold.Checked = True Then
-			f = New Font(f, FontStyle.Bold)
-			g_DrawingFont = New Font(g_DrawingFont, FontStyle.Bold)
+			f = New Font(f, f.Style Or FontStyle.Bold)
+			g_DrawingFont = New Font(g_DrawingFont, g_DrawingFont.Style Or FontStyle.Bold)
 		End If
 		If chkIt.Checked = True Then
-			f = New Font(f, FontStyle.Italic)
-			g_DrawingFont = New Font(g_DrawingFont, FontStyle.Italic)
+			f = New Font(f, f.Style Or FontStyle.Italic)
+			g_DrawingFont = New Font(g_DrawingFont, g_DrawingFont.Style Or FontStyle.Italic)
 
 		End If
 		If chkUnder.Checked = True Then
-			f = New Font(f, FontStyle.Underline)
-			g_DrawingFont = New Font(g_DrawingFont, FontStyle.Underline)
+			f = New Font(f, f.Style Or FontStyle.Underline)
+			g_DrawingFont = New Font(g_DrawingFont, g_DrawingFont.Style Or FontStyle.Underline)
 		End If
 		If chkStrike.Checked = True Then
-			f = New Font(f, FontStyle.Strikeout)
-			g_DrawingFont = New Font(g_DrawingFont, FontStyle.Strikeout)
+			f = New Font(f, f.Style Or FontStyle.Strikeout)
+			g_DrawingFont = New Font(g_DrawingFont, g_DrawingFont.Style Or FontStyle.Strikeout)
 		End If
 		lblFont.Font = f
 		lblFont.Text = "Current Font Text"
@@ -343,21 +343,21 @@ Public Class frmDrawing
 		Dim f As Font
 		f = New Font(strFonts, Me.Label1.Font.Size)
 		If chkBold.Checked = True Then
-			f = New Font(f, FontStyle.Bold)
-			g_DrawingFont = New Font(g_DrawingFont, FontStyle.Bold)
+			f = New Font(f, f.Style Or FontStyle.Bold)
+			g_DrawingFont = New Font(g_DrawingFont, g_DrawingFont.Style Or FontStyle.Bold)
 		End If
 		If chkIt.Checked = True Then
-			f = New Font(f, FontStyle.Italic)
-			g_DrawingFont = New Font(g_DrawingFont, FontStyle.Italic)
+			f = New Font(f, f.Style Or FontStyle.Italic)
+			g_DrawingFont = New Font(g_DrawingFont, g_DrawingFont.Style Or FontStyle.Italic)
 		End If
 		If chkUnder.Checked = True Then
 
-			f = New Font(f, FontStyle.Underline)
-			g_DrawingFont = New Font(g_DrawingFont, FontStyle.Underline)
+			f = New Font(f, f.Style Or FontStyle.Underline)
+			g_DrawingFont = New Font(g_DrawingFont, g_DrawingFont.Style Or FontStyle.Underline)
 		End If
 		If chkStrike.Checked = True Then
-			f = New Font(f, FontStyle.Strikeout)
-			g_DrawingFont = New Font(g_DrawingFont, FontStyle.Strikeout)
+			f = New Font(f, f.Style Or FontStyle.Strikeout)
+			g_DrawingFont = New Font(g_DrawingFont, g_DrawingFont.Style Or FontStyle.Strikeout)
 		End If
 		lblFont.Font = f
 		lblFont.Text = "Current Font Text"
@@ -382,20 +382,20 @@ Public Class frmDrawing
 		Dim f As Font
 		f = New Font(strFonts, Me.Label1.Font.Size)
 		If chkBold.Checked = True Then
-			f = New Font(f, FontStyle.Bold)
-			g_DrawingFont = New Font(g_DrawingFont, FontStyle.Bold)
+			f = New Font(f, f.Style Or FontStyle.Bold)
+			g_DrawingFont = New Font(g_DrawingFont, g_DrawingFont.Style Or FontStyle.Bold)
 		End If
 		If chkIt.Checked = True Then
-			f = New Font(f, FontStyle.Italic)
-			g_DrawingFont = New Font(g_DrawingFont, FontStyle.Italic)
+			f = New Font(f, f.Style Or FontStyle.Italic)
+			g_DrawingFont = New Font(g_DrawingFont, g_DrawingFont.Style Or FontStyle.Italic)
 		End If
 		If chkUnder.Checked = True Then
-			f = New Font(f, FontStyle.Underline)
-			g_DrawingFont = New Font(g_DrawingFont, FontStyle.Underline)
+			f = New Font(f, f.Style Or FontStyle.Underline)
+			g_DrawingFont = New Font(g_DrawingFont, g_DrawingFont.Style Or FontStyle.Underline)
 		End If
 		If chkStrike.Checked = True Then
-			f = New Font(f, FontStyle.Strikeout)
-			g_DrawingFont = New Font(g_DrawingFont, FontStyle.Strikeout)
+			f = New Font(f, f.Style Or FontStyle.Strikeout)
+			g_DrawingFont = New Font(g_DrawingFont, g_DrawingFont.Style Or FontStyle.Strikeout)
 		End If
 		lblFont.Font = f
 		lblFont.Text = "Current Font Text"
@@ -413,20 +413,20 @@ Public Class frmDrawing
 		Dim f As Font
 		f = New Font(strFonts, Me.Label1.Font.Size)
 		If chkBold.Checked = True Then
-			f = New Font(f, FontStyle.Bold)
-			g_DrawingFont = New Font(g_DrawingFont, FontStyle.Bold)
+			f = New Font(f, f.Style Or FontStyle.Bold)
+			g_DrawingFont = New Font(g_DrawingFont, g_DrawingFont.Style Or FontStyle.Bold)
 		End If
 		If chkIt.Checked = True Then
-			f = New Font(f, FontStyle.Italic)
-			g_DrawingFont = New Font(g_DrawingFont, FontStyle.Italic)
+			f = New Font(f, f.Style Or FontStyle.Italic)
+			g_DrawingFont = New Font(g_DrawingFont, g_DrawingFont.Style Or FontStyle.Italic)
 		End If
 		If chkUnder.Checked = True Then
-			f = New Font(f, FontStyle.Underline)
-			g_DrawingFont = New Font(g_DrawingFont, FontStyle.Underline)
+			f = New Font(f, f.Style Or FontStyle.Underline)
+			g_DrawingFont = New Font(g_DrawingFont, g_DrawingFont.Style Or FontStyle.Underline)
 		End If
 		If chkStrike.Checked = True Then
-			f = New Font(f, FontStyle.Strikeout)
-			g_DrawingFont = New Font(g_DrawingFont, FontStyle.Strikeout)
+			f = New Font(f, f.Style Or FontStyle.Strikeout)
+			g_DrawingFont = New Font(g_DrawingFont, g_DrawingFont.Style Or FontStyle.Strikeout)
 		End If
 		lblFont.Font = f
 		lblFont.Text = "Current Font Text"
@@ -444,21 +444,21 @@ Public Class frmDrawing
 		Dim f As Font
 		f = New Font(strFonts, Me.Label1.Font.Size)
 		If chkBold.Checked = True Then
-			f = New Font(f, FontStyle.Bold)
-			g_DrawingFont = New Font(g_DrawingFont, FontStyle.Bold)
+			f = New Font(f, f.Style Or FontStyle.Bold)
+			g_DrawingFont = New Font(g_DrawingFont, g_DrawingFont.Style Or FontStyle.Bold)
 
 		End If
 		If chkIt.Checked = True Then
-			f = New Font(f, FontStyle.Italic)
-			g_DrawingFont = New Font(g_DrawingFont, FontStyle.Italic)
+			f = New Font(f, f.Style Or FontStyle.Italic)
+			g_DrawingFont = New Font(g_DrawingFont, g_DrawingFont.Style Or FontStyle.Italic)
 		End If
 		If chkUnder.Checked = True Then
-			f = New Font(f, FontStyle.Underline)
-			g_DrawingFont = New Font(g_DrawingFont, FontStyle.Underline)
+			f = New Font(f, f.Style Or FontStyle.Underline)
+			g_DrawingFont = New Font(g_DrawingFont, g_DrawingFont.Style Or FontStyle.Underline)
 		End If
 		If chkStrike.Checked = True Then
-			f = New Font(f, FontStyle.Strikeout)
-			g_DrawingFont = New Font(g_DrawingFont, FontStyle.Strikeout)
+			f = New Font(f, f.Style Or FontStyle.Strikeout)
+			g_DrawingFont = New Font(g_DrawingFont, g_DrawingFont.Style Or FontStyle.Strikeout)
 		End If
 		lblFont.Font = f
 		lblFont.Text = "Current Font Text"
@@ -476,20 +476,20 @@ Public Class frmDrawing
 		Dim f As Font
 		f = New Font(strFonts, Me.Label1.Font.Size)
 		If chkBold.Checked = True Then
-			f = New Font(f, FontStyle.Bold)
-			g_DrawingFont = New Font(g_DrawingFont, FontStyle.Bold)
+			f = New Font(f, f.Style Or FontStyle.Bold)
+			g_DrawingFont = New Font(g_DrawingFont, g_DrawingFont.Style Or FontStyle.Bold)
 		End If
 		If chkIt.Checked = True Then
-			f = New Font(f, FontStyle.Italic)
-			g_DrawingFont = New Font(g_DrawingFont, FontStyle.Italic)
+			f = New Font(f, f.Style Or FontStyle.Italic)
+			g_DrawingFont = New Font(g_DrawingFont, g_DrawingFont.Style Or FontStyle.Italic)
 		End If
 		If chkUnder.Checked = True Then
-			f = New Font(f, FontStyle.Underline)
-			g_DrawingFont = New Font(g_DrawingFont, FontStyle.Underline)
+			f = New Font(f, f.Style Or FontStyle.Underline)
+			g_DrawingFont = New Font(g_DrawingFont, g_DrawingFont.Style Or FontStyle.Underline)
 		End If
 		If chkStrike.Checked = True Then
-			f = New Font(f, FontStyle.Strikeout)
-			g_DrawingFont = New Font(g_DrawingFont, FontStyle.Strikeout)
+			f = New Font(f, f.Style Or FontStyle.Strikeout)
+			g_DrawingFont = New Font(g_DrawingFont, g_DrawingFont.Style Or FontStyle.Strikeout)
 		End If
 		lblFont.Font = f
 		lblFont.Text = "Current Font Text"
@@ -507,21 +507,21 @@ Public Class frmDrawing
 		Dim f As Font
 		f = New Font(strFonts, Me.Label1.Font.Size)
 		If chkBold.Checked = True Then
-			f = New Font(f, FontStyle.Bold)
-			g_DrawingFont = New Font(g_DrawingFont, FontStyle.Bold)
+			f = New Font(f, f.Style Or FontStyle.Bold)
+			g_DrawingFont = New Font(g_DrawingFont, g_DrawingFont.Style Or FontStyle.Bold)
 
 		End If
 		If chkIt.Checked = True Then
-			f = New Font(f, FontStyle.Italic)
-			g_DrawingFont = New Font(g_DrawingFont, FontStyle.Italic)
+			f = New Font(f, f.Style Or FontStyle.Italic)
+			g_DrawingFont = New Font(g_DrawingFont, g_DrawingFont.Style Or FontStyle.Italic)
 		End If
 		If chkUnder.Checked = True Then
-			f = New Font(f, FontStyle.Underline)
-			g_DrawingFont = New Font(g_DrawingFont, FontStyle.Underline)
+			f = New Font(f, f.Style Or FontStyle.Underline)
+			g_DrawingFont = New Font(g_DrawingFont, g_DrawingFont.Style Or FontStyle.Underline)
 		End If
 		If chkStrike.Checked = True Then
-			f = New Font(f, FontStyle.Strikeout)
-			g_DrawingFont = New Font(g_DrawingFont, FontStyle.Strikeout)
+			f = New Font(f, f.Style Or FontStyle.Strikeout)
+			g_DrawingFont = New Font(g_DrawingFont, g_DrawingFont.Style Or FontStyle.Strikeout)
 		End If
 		lblFont.Font = f
 		lblFont.Text = "Current Font Text"
