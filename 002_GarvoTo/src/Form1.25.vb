@@ -334,8 +334,8 @@ Partial Public Class Form1
             m_LayerJoinFileField = m_LayerJoinFileField.Remove(0, 1)
         End If
         ' A relative table path is rebased to the per-user app data folder when g_UseUserDir is
-        ' positive, otherwise to the startup folder.
-        If m_LayerJoinFile.StartsWith("..\Data\Tables\") Then
+        ' positive, otherwise to the startup folder. A layer without a join has no table path.
+        If m_LayerJoinFile IsNot Nothing AndAlso m_LayerJoinFile.StartsWith("..\Data\Tables\") Then
             If g_UseUserDir > 0 Then
                 m_LayerJoinFile = m_LayerJoinFile.Replace("..\Data\Tables\", Application.UserAppDataPath & "\Data\Tables\")
             Else
