@@ -599,8 +599,8 @@ skipLink1:
             tempThing = True
         Next i
 
-        ' Slot 0 repeats the first corner. At least one corner must have been stored, since
-        ' tempArr(1) is otherwise Nothing and the filter below reads X from it.
+        ' Slot 0 repeats the first corner. With no corner stored there is no outline to draw.
+        If NewYptX = 0 Then Me.ProgressBar1.Hide() : Me.txtNotice.Visible = False : Exit Sub
         tempArr(0) = tempArr(1)
 
         Dim kn As Integer                                 'this block creates a new array for the buffer to draw
