@@ -144,11 +144,13 @@ Partial Public Class Form1
         p2.X = p2.X + PB1.Location.X
         p2.Y = p2.Y + PB1.Location.Y
 
-        ' The loose end is clamped to PB1's location plus its size on each axis.
-        If p1.X > PB1.Location.X + PB1.Width Then p1.X = PB1.Location.X + PB1.Width
-        If p1.X < PB1.Location.X Then p1.X = PB1.Location.X
-        If p1.Y > PB1.Location.Y + PB1.Height Then p1.Y = PB1.Location.Y + PB1.Height
-        If p1.Y < PB1.Location.Y Then p1.Y = PB1.Location.Y
+        ' The loose end is clamped to PB1's area on the screen, from its location's screen point
+        ' plus its size on each axis.
+        Dim p As Point = PointToScreen(PB1.Location)
+        If p1.X > p.X + PB1.Width Then p1.X = p.X + PB1.Width
+        If p1.X < p.X Then p1.X = p.X
+        If p1.Y > p.Y + PB1.Height Then p1.Y = p.Y + PB1.Height
+        If p1.Y < p.Y Then p1.Y = p.Y
 
         ControlPaint.DrawReversibleLine(p2, p1, Color.Cyan)
 
@@ -218,9 +220,11 @@ Partial Public Class Form1
         If p2.Y > p.Y + PB1.Height Then p2.Y = p.Y + PB1.Height
         If p2.Y < p.Y Then p2.Y = p.Y
 
-        ReDim ScreenPoint(2)
-        ScreenPoint(1) = p1
-        ScreenPoint(2) = p2
+        ' The line is drawn on PB1's own surface, so the screen points go back to PB1's client
+        ' coordinates.
+        ReDim ScreenPoint(1)
+        ScreenPoint(0) = PB1.PointToClient(p1)
+        ScreenPoint(1) = PB1.PointToClient(p2)
 
         Dim mypen = New Pen(Color.Plum, 3)
         PB1.CreateGraphics.DrawLines(mypen, ScreenPoint)
