@@ -74,14 +74,23 @@ Public Class ReportTests
                                Threading.Thread.Sleep(200)
                            Next
                            Assert.True(PdfCount() >= pdfs + 3, "cups-pdf wrote no PDF for each record")
-                           ' A print that fails leaves the window usable.
-                           AddHandler f.MyPrintDocument2.PrintPage, Sub(o, e) Throw New InvalidOperationException("printer gone")
+                           ' A print that fails leaves the window usable, and Print Record previews again.
+                           Dim fail As PrintPageEventHandler = Sub(o, e) Throw New InvalidOperationException("printer gone")
+                           AddHandler f.MyPrintDocument2.PrintPage, fail
                            Assert.Throws(Of InvalidOperationException)(Sub() f.btnPrintAllRecords.PerformClick())
+                           RemoveHandler f.MyPrintDocument2.PrintPage, fail
                            ' Read, then enabled for the window to close.
                            Dim usable = f.Enabled, cursor = f.Cursor
                            f.Enabled = True
                            Assert.True(usable)
                            Assert.Equal(Cursors.Default, cursor)
+                           Dim previewed = False
+                           Answering(Function(o)
+                                         If PreviewPage(o) Is Nothing Then Return False
+                                         previewed = True
+                                         Return Close(o)
+                                     End Function, Sub() f.btnPrintRecord.PerformClick())
+                           Assert.True(previewed)
                        End Sub)
         Assert.Contains(Dialogs.Answered, Function(s) s.Contains("exeeds the print limit of 2"))
     End Sub

@@ -613,17 +613,20 @@ Partial Public Class Form1
         End If
         ' While this flag is set, btnPrintRecord_Click prints straight to the printer with no
         ' preview and skips its own kiosk message. The message is shown once after the loop
-        ' instead.
+        ' instead. A failed print clears the flag too.
         m_isPrintMulti = True
-        For i = 0 To Me.lstSelParcelIDs.Items.Count - 1
+        Try
+            For i = 0 To Me.lstSelParcelIDs.Items.Count - 1
 
-            ' The page handler reads lstSelParcelIDs.SelectedIndex for the location image, so the
-            ' selection must be set before each print call.
-            Me.lstSelParcelIDs.SelectedIndex = i
-            btnPrintRecord_Click(Me, e)
+                ' The page handler reads lstSelParcelIDs.SelectedIndex for the location image, so the
+                ' selection must be set before each print call.
+                Me.lstSelParcelIDs.SelectedIndex = i
+                btnPrintRecord_Click(Me, e)
 
-        Next i
-        m_isPrintMulti = False
+            Next i
+        Finally
+            m_isPrintMulti = False
+        End Try
         If g_PMB_strKioskMode = "1" Then
             If g_PMB_strPrintMessage <> "NONE" Then
                 MsgBox(g_PMB_strPrintMessage)
