@@ -58,6 +58,11 @@ Public Class MapConfigTests
 
     Private Const Flags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
 
+    ''' <summary>The map project's layer block markers (#CLASS_BEGIN_LAY_name), in file order.</summary>
+    Private Shared Function LayerBlocks() As List(Of String)
+        Return File.ReadAllLines(Gis).Select(Function(l) GarvoTo.modEncrypt.DeCrypt(l, "skywalker")).Where(Function(l) l.StartsWith("#CLASS_BEGIN_LAY_")).ToList()
+    End Function
+
     ''' <summary>The colours (ARGB) of a picture's pixels.</summary>
     Private Shared Function Colours(picture As Drawing.Image) As HashSet(Of Integer)
         Dim bitmap As New Drawing.Bitmap(picture), seen As New HashSet(Of Integer)
@@ -130,18 +135,17 @@ Public Class MapConfigTests
         End Using
         Try
             UseEditor(Sub(f, ed)
-                          Dim blocks = Function() File.ReadAllLines(Gis).Select(Function(l) GarvoTo.modEncrypt.DeCrypt(l, "skywalker")).Where(Function(l) l.StartsWith("#CLASS_BEGIN_LAY_")).ToList()
                           ed.lstShapefiles.SelectedItem = "photo.png"
                           For Each name In {"PH_a", "PH_b", "PH_c"}
                               ed.txtAddLayerLayerName.Text = name
                               Handle(ed, "btnAddLayerAdd_Click")
                           Next
-                          Assert.True(blocks().IndexOf("#CLASS_BEGIN_LAY_PH_b") < blocks().IndexOf("#CLASS_BEGIN_LAY_PH_a"))
+                          Assert.True(LayerBlocks().IndexOf("#CLASS_BEGIN_LAY_PH_b") < LayerBlocks().IndexOf("#CLASS_BEGIN_LAY_PH_a"))
                           ' A raster moves up over another raster.
                           ed.lstLayerOrder.SelectedItem = "PH_b"
                           Handle(ed, "btnUp_Click")
                           Handle(ed, "btnLayersApply_Click")
-                          Assert.True(blocks().IndexOf("#CLASS_BEGIN_LAY_PH_b") > blocks().IndexOf("#CLASS_BEGIN_LAY_PH_a"))
+                          Assert.True(LayerBlocks().IndexOf("#CLASS_BEGIN_LAY_PH_b") > LayerBlocks().IndexOf("#CLASS_BEGIN_LAY_PH_a"))
                           ' Two rasters in one group are listed once, and the layers after them still are.
                           Dim lines = File.ReadAllLines(Gis)
                           Dim group = Array.FindIndex(lines, Function(l) GarvoTo.modEncrypt.DeCrypt(l, "skywalker") = "#LAY_PH_b_GROUP") + 1
@@ -249,28 +253,27 @@ Public Class MapConfigTests
     Public Sub LayersAreMovedUpAndRemoved()
         UseEditor(Sub(f, ed)
                       Dim names = Function(items As IEnumerable) items.Cast(Of Object)().Select(Function(o) o.ToString()).ToList()
-                      Dim blocks = Function() File.ReadAllLines(Gis).Select(Function(l) GarvoTo.modEncrypt.DeCrypt(l, "skywalker")).Where(Function(l) l.StartsWith("#CLASS_BEGIN_LAY_")).ToList()
                       Dim moved = ed.lstLayerOrder.Items(1).ToString(), above = ed.lstLayerOrder.Items(0).ToString()
-                      Dim wasBefore = blocks().IndexOf("#CLASS_BEGIN_LAY_" & moved) < blocks().IndexOf("#CLASS_BEGIN_LAY_" & above)
+                      Dim wasBefore = LayerBlocks().IndexOf("#CLASS_BEGIN_LAY_" & moved) < LayerBlocks().IndexOf("#CLASS_BEGIN_LAY_" & above)
                       ed.lstLayerOrder.SelectedIndex = 1
                       Handle(ed, "btnUp_Click")
                       Handle(ed, "btnLayersApply_Click")
-                      Assert.Equal(wasBefore, blocks().IndexOf("#CLASS_BEGIN_LAY_" & moved) > blocks().IndexOf("#CLASS_BEGIN_LAY_" & above))
+                      Assert.Equal(wasBefore, LayerBlocks().IndexOf("#CLASS_BEGIN_LAY_" & moved) > LayerBlocks().IndexOf("#CLASS_BEGIN_LAY_" & above))
                       Assert.True(names(f.lstLayers.Items).IndexOf(moved) < names(f.lstLayers.Items).IndexOf(above))
                       ed.lstLayerOrder.SelectedIndex = 0
                       Handle(ed, "btnDown_Click")
                       Handle(ed, "btnLayersApply_Click")
-                      Assert.Equal(wasBefore, blocks().IndexOf("#CLASS_BEGIN_LAY_" & moved) < blocks().IndexOf("#CLASS_BEGIN_LAY_" & above))
+                      Assert.Equal(wasBefore, LayerBlocks().IndexOf("#CLASS_BEGIN_LAY_" & moved) < LayerBlocks().IndexOf("#CLASS_BEGIN_LAY_" & above))
                       Assert.True(names(f.lstLayers.Items).IndexOf(moved) > names(f.lstLayers.Items).IndexOf(above))
                       ' Down with no layer chosen moves nothing.
                       ed.lstLayerOrder.SelectedIndex = -1
                       Handle(ed, "btnDown_Click")
-                      Assert.Equal(wasBefore, blocks().IndexOf("#CLASS_BEGIN_LAY_" & moved) < blocks().IndexOf("#CLASS_BEGIN_LAY_" & above))
+                      Assert.Equal(wasBefore, LayerBlocks().IndexOf("#CLASS_BEGIN_LAY_" & moved) < LayerBlocks().IndexOf("#CLASS_BEGIN_LAY_" & above))
                       ed.lstLayerOrder.SelectedItem = "streets"
                       Dim before = f.PB1.Image
                       Handle(ed, "btnRemoveLayer_Click")
                       Handle(ed, "btnLayersApply_Click")
-                      Assert.DoesNotContain("#CLASS_BEGIN_LAY_streets", blocks())
+                      Assert.DoesNotContain("#CLASS_BEGIN_LAY_streets", LayerBlocks())
                       Assert.DoesNotContain("streets", names(f.lstLayers.Items))
                       Assert.DoesNotContain("streets", names(ed.comboLayers.Items))
                       Assert.NotSame(before, f.PB1.Image)
