@@ -497,6 +497,12 @@ Public Class MapConfigTests
                       ed.hatchSEL.SelectedItem = "Cross"
                       ed.hatchB.SelectedItem = "SOLID"
                       ed.hatchBF.SelectedItem = "Horizontal"
+                      ' Other settings that rewrite the config keep these lines too.
+                      Dim lines = File.ReadAllLines(Cfg).Length
+                      ed.chkPMBHideExport.Checked = Not ed.chkPMBHideExport.Checked
+                      Assert.Equal(lines, File.ReadAllLines(Cfg).Length)
+                      PickColour(ed.ColorDialog1, Drawing.Color.Navy, Sub() Handle(ed, "C_btnForTextColor_Click"))
+                      Assert.Equal(lines, File.ReadAllLines(Cfg).Length)
                       GarvoTo.modPublic.g_FILL_Selection = "NONE"
                       GarvoTo.modPublic.g_isFILL_Buffer = "FALSE"
                   End Sub,

@@ -141,6 +141,42 @@ Partial Public Class frmMapConfig2
         SW.Write(modEncrypt.Crypt(modPublic.g_PMB_strPrintInfo, "CONFIG_KEY"))
         SW.WriteLine()
 
+        SW.Write(modEncrypt.Crypt(modPublic.g_COL_GetInfo, "CONFIG_KEY"))
+        SW.WriteLine()
+
+        SW.Write(modEncrypt.Crypt(modPublic.g_COL_Selection, "CONFIG_KEY"))
+        SW.WriteLine()
+
+        SW.Write(modEncrypt.Crypt(modPublic.g_COL_Buffer, "CONFIG_KEY"))
+        SW.WriteLine()
+
+        SW.Write(modEncrypt.Crypt(modPublic.g_COL_BufferFeature, "CONFIG_KEY"))
+        SW.WriteLine()
+
+        SW.Write(modEncrypt.Crypt(modPublic.g_isFILL_GetInfo, "CONFIG_KEY"))
+        SW.WriteLine()
+
+        SW.Write(modEncrypt.Crypt(modPublic.g_isFILL_Selection, "CONFIG_KEY"))
+        SW.WriteLine()
+
+        SW.Write(modEncrypt.Crypt(modPublic.g_isFILL_Buffer, "CONFIG_KEY"))
+        SW.WriteLine()
+
+        SW.Write(modEncrypt.Crypt(modPublic.g_isFILL_BufferFeature, "CONFIG_KEY"))
+        SW.WriteLine()
+
+        SW.Write(modEncrypt.Crypt(modPublic.g_FILL_GetInfo, "CONFIG_KEY"))
+        SW.WriteLine()
+
+        SW.Write(modEncrypt.Crypt(modPublic.g_FILL_Selection, "CONFIG_KEY"))
+        SW.WriteLine()
+
+        SW.Write(modEncrypt.Crypt(modPublic.g_FILL_Buffer, "CONFIG_KEY"))
+        SW.WriteLine()
+
+        SW.Write(modEncrypt.Crypt(modPublic.g_FILL_BufferFeature, "CONFIG_KEY"))
+        SW.WriteLine()
+
         'Finished - Close the file
         SW.Close()
         'Change the Cursor to Default
