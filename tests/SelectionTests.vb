@@ -145,15 +145,28 @@ Public Class SelectionTests
     End Sub
 
     <Fact>
-    Public Sub EnterInTheOwnerAndStreetSearchOfLongListsFindsTheTypedName()
+    Public Sub OwnerStreetAndParcelSearchesFindTheTypedTextAndPassOverBlankRows()
         MainWindow.Use(Sub(f)
                            GarvoTo.modPublic.g_TooManyRecordsToSearchListsOnEachCharClick = "1"
+                           ' Each list begins with a row left blank in the data, which the search passes over.
+                           For Each list In {f.lstZoom4, f.lstStreet, f.lstZoom2}
+                               Dim table = CType(list.DataSource, Data.DataTable)
+                               table.Rows.InsertAt(table.NewRow(), 0)
+                           Next
                            f.txtSearchOwner.Text = "car"
                            PressEnter(f, "txtSearchOwner_KeyPress")
                            Assert.Equal("CARTER ROBERT", f.lstZoom4.Text)
                            f.txtSearchStreet.Text = "mai"
                            PressEnter(f, "txtSearchStreet_KeyPress")
                            Assert.Equal("MAIN ST", f.lstStreet.Text)
+                           f.txtSearchParcel.Text = "02-006"
+                           PressEnter(f, "txtSearchParcel_KeyPress")
+                           Assert.Equal("02-006", f.lstZoom2.Text)
+                           ' A shorter list is searched at each key, with the key's character added.
+                           GarvoTo.modPublic.g_TooManyRecordsToSearchListsOnEachCharClick = "50000"
+                           f.txtSearchParcel.Text = "01-00"
+                           GetType(GarvoTo.Form1).GetMethod("txtSearchParcel_KeyPress", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {Nothing, New KeyPressEventArgs("2"c)})
+                           Assert.Equal("01-002", f.lstZoom2.Text)
                        End Sub)
     End Sub
 

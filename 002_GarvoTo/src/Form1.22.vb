@@ -498,6 +498,7 @@ Err:
                 For i = 0 To Me.lstZoom2.Items.Count - 1
                     Dim r As DataRowView
                     r = CType(Me.lstZoom2.Items.Item(i), DataRowView)
+                    If IsDBNull(r(0)) Then Continue For
                     ' Option Compare Text does not reach String.StartsWith, so both the list
                     ' value and the search text are upper-cased to make the match ignore case.
                     varLineage = (UCase(r(0)))
@@ -537,6 +538,8 @@ Err:
             For j = 0 To Me.lstZoom2.Items.Count - 1
                 Dim r As DataRowView
                 r = CType(Me.lstZoom2.Items.Item(j), DataRowView)
+                ' A row with no value is passed over.
+                If IsDBNull(r(0)) Then Continue For
                 varLineage = (UCase(r(0)))
                 If varLineage.StartsWith(sst) Then
                     m_isInitializingMainfromList = True

@@ -40,6 +40,8 @@ Partial Public Class Form1
 
                 For j = 0 To lstZoom4.Items.Count - 1
                     rowview = lstZoom4.Items(j)
+                    ' A row with no value is passed over, as in the search of shorter lists.
+                    If IsDBNull(rowview(0)) Then Continue For
                     tempx = UCase(rowview(0))
                     If tempx.StartsWith(strS) Then
                         m_isInitializingMainfromList = True
@@ -125,6 +127,8 @@ Partial Public Class Form1
 
                 For j = 0 To lstStreet.Items.Count - 1
                     rowview = lstStreet.Items(j)
+                    ' A row with no value is passed over, as in the search of shorter lists.
+                    If IsDBNull(rowview(0)) Then Continue For
                     tempx = UCase(rowview(0))
                     If tempx.StartsWith(strS) Then
                         m_isInitializingMainfromList = True
