@@ -371,6 +371,8 @@ Public Class MapConfigTests
         UseEditor(Sub(f, ed)
                       TypeIntoInputBoxes("secret", Sub() ed.C_chkPasswordProtect.Checked = True)
                       TypeIntoInputBoxes("opensesame", Sub() Handle(ed, "C_btnSetPassword_Click"))
+                      ' An empty answer keeps the password.
+                      TypeIntoInputBoxes("", Sub() Handle(ed, "C_btnSetPassword_Click"))
                       GarvoTo.modPublic.m_strPasswordProtect = "0"
                   End Sub,
                   Sub(f)

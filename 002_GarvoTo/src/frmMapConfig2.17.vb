@@ -358,6 +358,11 @@ Partial Public Class frmMapConfig2
         Dim fs As FileStream
 
         Dim newPassword As String = InputBox("Please enter a password:")
+        ' Cancel or an empty answer keeps the password that stands.
+        If newPassword = "" Then
+            Me.Cursor = Nothing
+            Exit Sub
+        End If
         modPublic.m_strPassword = newPassword
 
         'Note: the Write method of the StreamWriter class does not automatically append a CrLf.
