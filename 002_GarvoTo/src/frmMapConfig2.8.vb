@@ -440,6 +440,9 @@ Partial Public Class frmMapConfig2
         callingForm.comboOpenMap.SelectedItem = Nothing
         callingForm.comboOpenMap.SelectedItem = m_Map
 
+        ' The reload empties the Temp folder, so the temp pair is made again for the next edit.
+        BuildTempFiles()
+
         Me.Cursor = Nothing
     End Sub
 
