@@ -555,6 +555,10 @@ Partial Public Class Form1
 
         If System.IO.File.Exists(g_TempPath & "legend" & strImageExt) Then
             pbLegend.Image = Bitmap.FromFile(Replace(g_TempPath & "legend" & strImageExt, "\", "/"))
+        Else
+            ' The old legend was disposed above, so with no new one the legend starts blank for the
+            ' steps below to draw on.
+            pbLegend.Image = New Bitmap(1, 1)
         End If
 
         ProgressBar1.Value = 80
