@@ -644,13 +644,14 @@ Partial Public Class frmMapConfig2
 
             cycles = cycles + 1
 
-            ' The same 500000-line cap as in the reader. The streams are closed here before the
-            ' loop is left.
+            ' The same 500000-line cap as in the reader. The streams are closed and the sub is
+            ' left, so the working file is not replaced by the part copied so far.
             If cycles > 500000 Then
                 MsgBox("500000 line limit reached")
                 fileReader.Close()
                 fileWriter.Close()
-                Exit Do
+                Me.Cursor = Nothing
+                Exit Sub
             End If
         Loop
 
