@@ -229,8 +229,9 @@ Partial Public Class Form1
         Dim mypen = New Pen(Color.Plum, 3)
         PB1.CreateGraphics.DrawLines(mypen, ScreenPoint)
 
-        m_LastPoint1 = p1
-        m_LastPoint2 = p2
+        ' This line is not reversible, so -1 marks that there is no line for the next call to erase.
+        m_LastPoint1 = New Point(-1, -1)
+        m_LastPoint2 = m_LastPoint1
 
     End Sub
     '**************************************************************************************************************************
