@@ -154,24 +154,24 @@ Public Class SelectionTests
                                table.Rows.InsertAt(table.NewRow(), 0)
                            Next
                            f.txtSearchOwner.Text = "car"
-                           PressEnter(f, "txtSearchOwner_KeyPress")
+                           PressKey(f, "txtSearchOwner_KeyPress", ChrW(13))
                            Assert.Equal("CARTER ROBERT", f.lstZoom4.Text)
                            f.txtSearchStreet.Text = "mai"
-                           PressEnter(f, "txtSearchStreet_KeyPress")
+                           PressKey(f, "txtSearchStreet_KeyPress", ChrW(13))
                            Assert.Equal("MAIN ST", f.lstStreet.Text)
                            f.txtSearchParcel.Text = "02-006"
-                           PressEnter(f, "txtSearchParcel_KeyPress")
+                           PressKey(f, "txtSearchParcel_KeyPress", ChrW(13))
                            Assert.Equal("02-006", f.lstZoom2.Text)
                            ' A shorter list is searched at each key, with the key's character added.
                            GarvoTo.modPublic.g_TooManyRecordsToSearchListsOnEachCharClick = "50000"
                            f.txtSearchParcel.Text = "01-00"
-                           GetType(GarvoTo.Form1).GetMethod("txtSearchParcel_KeyPress", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {Nothing, New KeyPressEventArgs("2"c)})
+                           PressKey(f, "txtSearchParcel_KeyPress", "2"c)
                            Assert.Equal("01-002", f.lstZoom2.Text)
                        End Sub)
     End Sub
 
-    Private Sub PressEnter(f As GarvoTo.Form1, handler As String)
-        GetType(GarvoTo.Form1).GetMethod(handler, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {Nothing, New KeyPressEventArgs(ChrW(13))})
+    Private Sub PressKey(f As GarvoTo.Form1, handler As String, key As Char)
+        GetType(GarvoTo.Form1).GetMethod(handler, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {Nothing, New KeyPressEventArgs(key)})
     End Sub
 
     ' A left click of the current map tool on parcel gisId's box centre, as PB1 reports it.
